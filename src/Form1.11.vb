@@ -1,8 +1,8 @@
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Dim dsys9#, dsys6#, dsys2#, dsys#, dsys1#, dsys5#, dsys7#, dsyss#
-    Dim sys99$, sys9$, sys3$, sys1$, sys$, sys2$, sys4$, sys8$, ss$
+    Dim dsys9#
+    Dim sys99$
 
     ''' <summary>
     ''' Builds the hardware fingerprint, checks it against the stored key, and saves a new key

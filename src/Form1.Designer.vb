@@ -73,4 +73,7 @@ Partial Class Form1
     Public WithEvents _t1_26 As System.Windows.Forms.TextBox
     Public WithEvents _t1_25 As System.Windows.Forms.TextBox
     Public WithEvents _t1_18 As System.Windows.Forms.TextBox
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        ' Filled by issue "Start: Form1's window, its start-up, and the host data the licence code reads".
+    End Sub
 End Class

@@ -89,28 +89,28 @@ Friend Class Form_kr
         ' (ys + xsm - xlm/2) * yo is its left face and XZ1/2 - (ys - xlm/2) * yo its right face.
         ' The extra pixel on the height overlaps the fill below, so rounding cannot leave a white
         ' row between the two fills.
-        objGraphics.FillRectangle(Brushes.LightGreen, (XZ1 / 2 - (ys + xsm - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), (xsm * yo), CInt((yf + ihz_public_) * yo) + 1)
-        objGraphics.FillRectangle(Brushes.LightGreen, (XZ1 / 2 - (xlm / 2 * yo)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), (xlm * yo), (ip1y * yo))
+        objGraphics.FillRectangle(Brushes.LightGreen, CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), CInt(xsm * yo), CInt((yf + ihz_public_) * yo) + 1)
+        objGraphics.FillRectangle(Brushes.LightGreen, CInt(XZ1 / 2 - (xlm / 2 * yo)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), CInt(xlm * yo), CInt(ip1y * yo))
 
         pen1.Color = Color.Black
         ' linia shurpa
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys + xsm - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), (XZ1 / 2 - (ys + xsm - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
         ' linia shurpa -
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
 
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys + xsm - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo))
         ' low izo grunt
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys + xsm - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), (XZ1 / 2 - xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), (XZ1 / 2 - xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), (XZ1 / 2 + xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
-        objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), (XZ1 / 2 + xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
-        objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), (XZ1 / 2 + xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
-        objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), CInt(XZ1 / 2 - xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), CInt(XZ1 / 2 - xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), CInt(XZ1 / 2 + xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), CInt(XZ1 / 2 + xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), CInt(XZ1 / 2 + xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ihz_public_) * yo))
 
         pen1.Width = 2
         ' The left ground line lies yf - visota, that is Val(TextBox1), below the top and runs
         ' from the wall's left face to the picture edge.
-        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys + xsm - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo), 0, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo))
+        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo), CInt(0), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo))
         '   V1/2 jestgriv
         yton = XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo
         pen1.Width = 1
@@ -125,7 +125,7 @@ Friend Class Form_kr
         pen1.Width = 2
         If grunt.Check3.CheckState = CheckState.Unchecked Then
 
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), p1.ClientRectangle.Width, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(p1.ClientRectangle.Width), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo))
         Else
             dy = p1.ClientRectangle.Width - (XZ1 / 2 - (ys - xlm / 2) * yo)
             ' The slope angle is in degrees from _t1_29, converted with 3.1415, and dy is the rise
@@ -133,7 +133,7 @@ Friend Class Form_kr
             ' 0.364 and dy = 73.
             dy = dy * Math.Tan(Val(grunt._t1_29.Text) / 180 * 3.1415)
             ' y decreases by dy at the right edge, so the surface rises away from the wall.
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), p1.ClientRectangle.Width, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - dy))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(p1.ClientRectangle.Width), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - dy))
         End If
         pen1.Width = 1
         yton = XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo
@@ -175,7 +175,7 @@ Friend Class Form_kr
                     Exit For
                 End If
 
-                objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma - yton * 2) / 2 * yo + yf * yo - yfp * yo), p1.ClientRectangle.Width, (XZ2 / 2 - (yf + ip1y + xma - yton * 2) / 2 * yo + yf * yo - yfp * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma - yton * 2) / 2 * yo + yf * yo - yfp * yo), CInt(p1.ClientRectangle.Width), CInt(XZ2 / 2 - (yf + ip1y + xma - yton * 2) / 2 * yo + yf * yo - yfp * yo))
             Next
         End If
 6:
@@ -186,7 +186,7 @@ Friend Class Form_kr
         If ToolStripButton1.Checked Then
             pen1.Width = 2
             pen1.Color = Color.Red
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo + 20), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - 10), (XZ1 / 2 - (ys + xsm - xlm / 2) * yo - 20), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - 10))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + 20), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - 10), CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo - 20), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - 10))
             objGraphics.DrawString("1", shrift, Brushes.Black, (XZ1 / 2 - (ys - xlm / 2) * yo + 10), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - 40))
             pen1.Color = Color.Black
             ' Group 1 shows M1 and Q1 as the absolute difference of the right and left values;
@@ -262,16 +262,16 @@ Friend Class Form_kr
             pen1.Width = 2
             ' The left diagram's axis is 100 px left of the wall, and 50 px of width stands for
             ' dx4s + dx3s. The term 50 * dx1s / dx2s * dx2s reduces to 50 * dx1s on that scale.
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo), (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo))
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo), (XZ1 / 2 - xlm / 2 * yo - 100), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 100), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo))
             If Not (dx2s = 0 Or dx2s_ = 0) Then
 
                 If Option1.Checked Then
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s / dx2s * dx2s / (dx4s + dx3s)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo))
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s / dx2s * dx2s / (dx4s + dx3s)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s / dx2s * dx2s / (dx4s + dx3s)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s / dx2s * dx2s / (dx4s + dx3s)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo))
                 Else
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s_ / dx2s_ * dx2s_ / (dx4s_ + dx3s_)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo))
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s_ / dx2s_ * dx2s_ / (dx4s_ + dx3s_)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s)), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s_ / dx2s_ * dx2s_ / (dx4s_ + dx3s_)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx1s_ / dx2s_ * dx2s_ / (dx4s_ + dx3s_)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s)), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo))
                 End If
 
                 If Option1.Checked Then objGraphics.DrawString(Format(dx2s, "0.0##") & "т/м2", shrift, Brushes.Black, XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s) - 30, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo)
@@ -287,7 +287,7 @@ Friend Class Form_kr
                     ipy = XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + xsm_) * yo - (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + yb_) * yo - visota * yo)
                     ratio = dy / ipy
                     dx1 = yton * ratio
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 100), i, (XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s) + dx1), i)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 100), CInt(i), CInt(XZ1 / 2 - xlm / 2 * yo - 100 - 50 * dx2s / (dx4s + dx3s) + dx1), CInt(i))
                 Next
 
             End If
@@ -364,11 +364,11 @@ Friend Class Form_kr
                 If Option2.Checked Then ybot = ybase + 50 * dx3_ / adx4s_dx3s_
                 pen1.Width = 2
                 ' The layer occupies depths smet_ - smet to smet_ below the top.
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ytop), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo)
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ybot), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo)
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ytop), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybot), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo))
 
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo)
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 + ytop), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ybot), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo)
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ytop), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (smet_ - smet) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybot), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + smet_ * yo))
 
                 If Option1.Checked Then
                     ' The top value is printed for every layer except the first.
@@ -391,7 +391,7 @@ Friend Class Form_kr
                 ' slanted side between ytop and ybot.
                 For i = YB1 To YB2 Step 10
                     dx1 = ((CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybot) - CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ytop)) * (i - YB1)) / (YB2 - YB1)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), i, (XZ1 / 2 + xlm / 2 * yo + 50 + ytop + dx1), i)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(i), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ytop + dx1), CInt(i))
                 Next
 
                 If dh >= ip Then Exit For '20140703
@@ -402,15 +402,15 @@ Friend Class Form_kr
                 pen1.Width = 2
                 pen1.Color = Color.DodgerBlue
                 ytop = 50 * (Val(grunt.TextBox1.Text) - Val(grunt.TextBox2.Text)) / 1000 / (dx4s + dx3s)
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 120), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo), (XZ1 / 2 + xlm / 2 * yo + 120 + ytop), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 120), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), (XZ1 / 2 + xlm / 2 * yo + 120), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 120), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), (XZ1 / 2 + xlm / 2 * yo + 120 + ytop), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 120 + ytop), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 120 + ytop), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
                 yton = (-(XZ1 / 2 + xlm / 2 * yo + 120) + (XZ1 / 2 + xlm / 2 * yo + 120 + ytop))
                 pen1.Width = 1
                 ' Hatches step upward every 100 twips and shrink to zero at the water level.
                 For i = (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo) To (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo) Step -TwipsToPixelsX(100)
                     dx1 = yton * (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo - i) / (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo - (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo))
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 120), i, (XZ1 / 2 + xlm / 2 * yo + 120 + ytop - dx1), i)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(i), CInt(XZ1 / 2 + xlm / 2 * yo + 120 + ytop - dx1), CInt(i))
                 Next
 
 
@@ -433,26 +433,26 @@ Friend Class Form_kr
                     yb0 = yfp - dyas_ + ip1y
                 End If
 
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo)
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo, (XZ1 / 2 + xlm / 2 * yo + 50), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo)
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo)
-                objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo)
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo))
                 pen1.Width = 1
 
 
                 ' Dimension marks for Ya and Yb are drawn only when Ya lies within the total
                 ' height yfp + ip1y. The Ya label also needs Ya above zero.
                 If dyas < yfp + ip1y Then
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo, (XZ1 / 2 + xlm / 2 * yo + 60 - 30), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 60 - 30), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo - 5, (XZ1 / 2 + xlm / 2 * yo + 60 - 20), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo + 5)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 30), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 30), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo - 5), CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 20), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo + 5))
 
 
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo, (XZ1 / 2 + xlm / 2 * yo + 50 - 30), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 60 - 30), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo - 5, (XZ1 / 2 + xlm / 2 * yo + 60 - 20), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo + 5)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 60 - 25), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo + 5, (XZ1 / 2 + xlm / 2 * yo + 60 - 25), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 5)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 60 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo, (XZ1 / 2 + xlm / 2 * yo + 50 - 30), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 - 30), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 30), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo - 5), CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 20), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo + 5))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 25), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo + 5), CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 25), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 5))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 50 - 30), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo))
 
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 60 - 30), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 5, (XZ1 / 2 + xlm / 2 * yo + 60 - 20), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + 5)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 30), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 5), CInt(XZ1 / 2 + xlm / 2 * yo + 60 - 20), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + 5))
                     If Option1.Checked Then objGraphics.DrawString("Yb", shrift, Brushes.Black, XZ1 / 2 + xlm / 2 * yo + 50 - 45, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo + 30)
                     If Option2.Checked Then objGraphics.DrawString("Yb'", shrift, Brushes.Black, XZ1 / 2 + xlm / 2 * yo + 50 - 45, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo + 30)
                     If dyas > 0 Then
@@ -468,7 +468,7 @@ Friend Class Form_kr
 
                 pen1.Width = 1
                 For i = (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - sgr0 * yo) To (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - yb0 * yo) Step -TwipsToPixelsX(200)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 + xlm / 2 * yo + 50), i, (XZ1 / 2 + xlm / 2 * yo + 50 + ybase), i)
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 50), CInt(i), CInt(XZ1 / 2 + xlm / 2 * yo + 50 + ybase), CInt(i))
 
                 Next
 
@@ -498,7 +498,7 @@ Friend Class Form_kr
                 Else
                     i_ton = 200
                 End If
-                objGraphics.DrawLine(pen1, XZ1 / 2 - xlm / 2 * yo - i_ton, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo, XZ1 / 2 + xlm / 2 * yo + 200, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo)
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - i_ton), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 200), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo))
                 If ib_ugv > 1 Then
                     objGraphics.DrawString("УГВ", shrift2, Brushes.DodgerBlue, CInt(XZ1 / 2 - xlm / 2 * yo - 75), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + hugv * yo))
                 Else
@@ -514,7 +514,7 @@ Friend Class Form_kr
                     pen1.Width = 2
                     ' The load strip starts Text20 mm right of the wall face, is Text21 mm wide,
                     ' and sits 30 px tall on the ground line.
-                    objGraphics.DrawRectangle(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30), Val(grunt.Text21.Text) * yo, 30)
+                    objGraphics.DrawRectangle(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30), CInt(Val(grunt.Text21.Text) * yo), CInt(30))
                     If Option1.Checked Then objGraphics.DrawString("Q2=" & grunt._t1_6.Text & "т/м2" & "  (b0=" & Format(Val(grunt.Text21.Text), "0") & " мм)", shrift, Brushes.Black, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 20, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55)
                     ' For group 2 the load is shown divided by Form1.kprklkf and rounded to whole
                     ' units.
@@ -522,28 +522,28 @@ Friend Class Form_kr
                     ' Downward arrows are drawn every 200 twips inside the strip.
                     For i = XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + TwipsToPixelsX(200) To XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo Step TwipsToPixelsX(200)
                         pen1.Width = 1
-                        objGraphics.DrawLine(pen1, i, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), i, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30))
+                        objGraphics.DrawLine(pen1, CInt(i), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(i), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30))
                         pen1.Width = 2
-                        objGraphics.DrawLine(pen1, i, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), i - 7, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 7))
-                        objGraphics.DrawLine(pen1, i, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), i + 7, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 7))
+                        objGraphics.DrawLine(pen1, CInt(i), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(i - 7), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 7))
+                        objGraphics.DrawLine(pen1, CInt(i), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(i + 7), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 7))
                     Next
                     pen1.Width = 1
                     ' The offset dimension from the wall face to the strip is shown only when
                     ' Text20 is positive.
                     If Val(grunt.Text20.Text) > 0 Then
-                        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 5), (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 65))
-                        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30 - 5), (XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 65))
+                        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 5), CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 65))
+                        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30 - 5), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 65))
 
-                        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo - 10), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55), (XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 10), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55))
-                        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo - 5), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 50), (XZ1 / 2 - (ys - xlm / 2) * yo + 5), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 60))
+                        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo - 10), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 10), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55))
+                        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 50), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 60))
 
-                        objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - 5), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 50), (XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 5), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 60))
+                        objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 50), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 60))
                         objGraphics.DrawString(Format(Val(grunt.Text20.Text), "0"), shrift, Brushes.Black, XZ1 / 2 - (ys - xlm / 2) * yo + 10, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 75)
                     End If
                 Else
                     dy = p1.ClientRectangle.Width - (XZ1 / 2 - (ys - xlm / 2) * yo)
                     dy = dy * Math.Tan(Val(grunt._t1_29.Text) / 180 * 3.1415)
-                    objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30), p1.ClientRectangle.Width, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - dy - 30))
+                    objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30), CInt(p1.ClientRectangle.Width), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - dy - 30))
                     yton = XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo
                     pen1.Width = 2
                     For i = (XZ1 / 2 - (ys - xlm / 2) * yo) To p1.ClientRectangle.Width Step TwipsToPixelsX(200)
@@ -577,15 +577,15 @@ Friend Class Form_kr
             pen1.Width = 1
             ' The left dimension chain lies 57 px left of the wall, with slash ticks at the lowest
             ' level, at yf + ip1y, at the ground level and at the top.
-            objGraphics.DrawLine(pen1, XZ1 / 2 - xlm / 2 * yo - 10, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo, XZ1 / 2 - xlm / 2 * yo - 70, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo)
-            objGraphics.DrawLine(pen1, XZ1 / 2 - xlm / 2 * yo - 10, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo, XZ1 / 2 - xlm / 2 * yo - 70, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo)
-            objGraphics.DrawLine(pen1, XZ1 / 2 - xlm / 2 * yo - 57, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo + 10, XZ1 / 2 - xlm / 2 * yo - 57, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo - 10)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 10), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 70), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 10), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 70), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 57), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo + 10), CInt(XZ1 / 2 - xlm / 2 * yo - 57), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo - 10))
 
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys + xsm - xlm / 2) * yo - 10, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo, XZ1 / 2 - xlm / 2 * yo - 70, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo)
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 57 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo - 5, (XZ1 / 2 - xlm / 2 * yo - 57 + 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo + 5)
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 57 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - 5, (XZ1 / 2 - xlm / 2 * yo - 57 + 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo + 5)
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 57 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo - 5, (XZ1 / 2 - xlm / 2 * yo - 57 + 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo + 5)
-            objGraphics.DrawLine(pen1, (XZ1 / 2 - xlm / 2 * yo - 57 - 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo - 5, (XZ1 / 2 - xlm / 2 * yo - 57 + 5), XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + 5)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys + xsm - xlm / 2) * yo - 10), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo), CInt(XZ1 / 2 - xlm / 2 * yo - 70), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 57 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo - 5), CInt(XZ1 / 2 - xlm / 2 * yo - 57 + 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo + 5))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 57 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo - 5), CInt(XZ1 / 2 - xlm / 2 * yo - 57 + 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y) * yo + 5))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 57 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo - 5), CInt(XZ1 / 2 - xlm / 2 * yo - 57 + 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - visota * yo + 5))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - xlm / 2 * yo - 57 - 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo - 5), CInt(XZ1 / 2 - xlm / 2 * yo - 57 + 5), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + 5))
 
 
             objGraphics.DrawString(Format(ihz_public_, "0"), shrift, Brushes.Black, XZ1 / 2 - xlm / 2 * yo - 50, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf + ip1y + ihz_public_) * yo - 15)
@@ -595,11 +595,11 @@ Friend Class Form_kr
 56:
             If grunt.Check3.CheckState = CheckState.Checked And Val(grunt._t1_29.Text) > 0 Then
                 pen1.DashStyle = Drawing2D.DashStyle.Dot
-                objGraphics.DrawLine(pen1, (XZ1 / 2 - (ys - xlm / 2) * yo), (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), p1.ClientRectangle.Width, (XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo))
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(p1.ClientRectangle.Width), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo))
                 objGraphics.DrawString("p=" & Format(Val(grunt._t1_29.Text), "0.0##"), shrift, Brushes.Black, p1.ClientRectangle.Width - 70, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + 5)
                 pen1.DashStyle = Drawing2D.DashStyle.Solid
                 ' The small circle after the value serves as the degree mark.
-                objGraphics.DrawEllipse(pen1, p1.ClientRectangle.Width - 70 + 40, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + 5, 4, 4)
+                objGraphics.DrawEllipse(pen1, CInt(p1.ClientRectangle.Width - 70 + 40), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + 5), CInt(4), CInt(4))
             End If
         End If
 
@@ -611,14 +611,14 @@ Friend Class Form_kr
             pen1.DashStyle = Drawing2D.DashStyle.Dot
             W = (yfp + ip1y) * yo
             vs1 = Math.Tan(deeg) * W
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo, XZ1 / 2 - (ys - xlm / 2) * yo + vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W))
             If Option1.Checked Then
                 W = dyas * yo
             Else
                 W = dyas_ * yo
             End If
             vs1 = Math.Tan(deeg) * W
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo, XZ1 / 2 - (ys - xlm / 2) * yo + vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W))
             'визуализация Э0
 
             If Option1.Checked Then
@@ -630,7 +630,7 @@ Friend Class Form_kr
                 W = dyas_ * yo + 50
                 vs1 = Math.Tan(deegs2) * W
             End If
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W))
             If Option1.Checked Then
                 W = dyas * yo
                 vs1 = Math.Tan(deegs1) * W
@@ -638,8 +638,8 @@ Friend Class Form_kr
                 W = dyas_ * yo
                 vs1 = Math.Tan(deegs2) * W
             End If
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W)
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + 50)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + 50))
 
             If Option1.Checked Then
                 objGraphics.DrawString("Э0'", shrift, Brushes.Black, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1 + 10 - 45, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + 50 - 10)
@@ -655,8 +655,8 @@ Friend Class Form_kr
 
             ' This line spreads from the far edge of the strip to the right at the same angle;
             ' together with the next line it closes the trapezoid at depth Ya.
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W)
-            objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W)
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W))
+            objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo - vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W))
 
             ' The second stage down to Ya + Yb is drawn only when it ends at least 1 mm above the
             ' total height ip1y + yfp.
@@ -668,9 +668,9 @@ Friend Class Form_kr
                     dhbet1 = dybs_ * yo
                     hbet1 = Math.Tan(deegs2) * dhbet1
                 End If
-                objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1 - hbet1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + dhbet1)
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W), CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1 - hbet1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + dhbet1))
                 ' The stage is closed with a horizontal line back to 15 px right of the wall face.
-                objGraphics.DrawLine(pen1, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1 - hbet1, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + dhbet1, XZ1 / 2 + xlm / 2 * yo + 50 - 35, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + dhbet1)
+                objGraphics.DrawLine(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo + vs1 - hbet1), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + dhbet1), CInt(XZ1 / 2 + xlm / 2 * yo + 50 - 35), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo + W + dhbet1))
             End If
         End If
 

@@ -63,4 +63,7 @@ Partial Class grunt
     Friend WithEvents Tab1 As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Private Sub InitializeComponent()
+        ' Filled by issue "Supports module: grunt's window, its sheet-pile calculation, report and scheme".
+    End Sub
 End Class

@@ -53,6 +53,8 @@ Partial Public Class grunt
     Friend WithEvents Button9 As System.Windows.Forms.Button
     Public WithEvents Label27 As System.Windows.Forms.Label
     Public WithEvents TextBox17 As System.Windows.Forms.TextBox
+    ' Text20 and Text21 as entered, kept while Check3 forces them.
+    Dim stext20, stext21 As String
 
     Private Sub grunt_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 

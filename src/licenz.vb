@@ -47,7 +47,7 @@ Public Class licenz
             ' This keeps the folder part and swaps the licence name for the selected list entry.
             ' Example: "h/ab.key" with "cd" selected becomes Left(8 - 2 - 4 = 2) = "h/" & "cd" &
             ' ".key".
-            s_adres = Left(s_s55_, Len(s_s55_) - Len(s_nom) - 4) & ListBox1.Items(ListBox1.SelectedIndex).ToString & ".key"
+            s_adres = Strings.Left(s_s55_, Len(s_s55_) - Len(s_nom) - 4) & ListBox1.Items(ListBox1.SelectedIndex).ToString & ".key"
 
             TextBox1.Text = ListBox1.Items(ListBox1.SelectedIndex).ToString
         End If
@@ -219,7 +219,7 @@ Public Class licenz
                 Exit For
             End If
         Next
-        s_path = Left(s_s55_, a) & "lic.lic"
+        s_path = Strings.Left(s_s55_, a) & "lic.lic"
 
         Using MyWebClient As New WebClient
             Dim wp_proxy As WebProxy

@@ -1,0 +1,4 @@
+Friend Class Form12
+    Inherits System.Windows.Forms.Form
+    ' Filled by issue "Licence, agreement, key entry, proxy, help and folder items".
+End Class

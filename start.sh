@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Builds the program and starts it as its users run it: Russian locale, paths with "\" allowed.
+set -e
+cd "$(dirname "$0")"
+dotnet build src/wall.vbproj -c Release -v q -nologo > /dev/null
+export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
+exec mono src/bin/Release/net48/wall.exe "$@"

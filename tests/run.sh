@@ -1,0 +1,17 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, runs the tests under Mono and Xvfb on one thread, and ends
+# with the line "N passed, N failed".
+set -e
+cd "$(dirname "$0")/.."
+dotnet build tests/WallTests.vbproj -c Release -v q -nologo
+export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
+runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+xml=$(mktemp)
+set +e
+xvfb-run -a -s "-screen 0 1600x1200x24" mono "$runner" tests/bin/Release/net48/WallTests.dll -noshadow -parallel none -xml "$xml" "$@"
+rc=$?
+set -e
+passed=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*' || echo 0)
+failed=$(grep -o 'failed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*' || echo 0)
+echo "${passed:-0} passed, ${failed:-0} failed"
+[ "$rc" -eq 0 ] && [ "${failed:-1}" -eq 0 ] && [ "${passed:-0}" -gt 0 ]
