@@ -21,11 +21,45 @@ Public Module UI
         Return t
     End Function
 
+    ''' <summary>Title and text of each message or input box the program showed, oldest first.</summary>
+    Public ReadOnly Dialogs As New List(Of String)
+    ''' <summary>Answers for the next boxes: a DialogResult for a message box, a String for an
+    ''' input box. With none queued a message box gets its first button and an input box OK.</summary>
+    Public ReadOnly Answers As New Queue(Of Object)
+    Private answerer As System.Windows.Forms.Timer
+
+    ''' <summary>Answers the modal message and input boxes on the UI thread, as a user would.</summary>
+    Private Sub AnswerBoxes()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
+            Dim box = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim input = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+            If box Is Nothing AndAlso (input Is Nothing OrElse f.GetType() IsNot GetType(Form)) Then Continue For
+            f.Tag = "answered"
+            Dim answer = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+            If box IsNot Nothing Then
+                Dialogs.Add(f.Text & ": " & CStr(box.GetValue(f)))
+                Dim buttons = CType(f.GetType().GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button())
+                Dim wanted = If(answer IsNot Nothing, CType(answer, DialogResult), buttons.First(Function(b) b IsNot Nothing).DialogResult)
+                buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = wanted).PerformClick()
+            Else
+                Dialogs.Add(f.Text & ": " & String.Join(" ", f.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
+                If answer IsNot Nothing Then input.Text = CStr(answer)
+                CType(f.AcceptButton, Button).PerformClick()
+            End If
+        Next
+    End Sub
+
     Public Sub Run(ByVal body As Action)
         Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim
             work.Add(Sub()
                          Try
+                             If answerer Is Nothing Then
+                                 answerer = New System.Windows.Forms.Timer With {.Interval = 50}
+                                 AddHandler answerer.Tick, Sub() AnswerBoxes()
+                                 answerer.Start()
+                             End If
                              body()
                          Catch ex As Exception
                              failure = ex

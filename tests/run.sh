@@ -3,7 +3,7 @@
 # with the line "N passed, N failed".
 set -e
 cd "$(dirname "$0")/.."
-dotnet build tests/WallTests.vbproj -c Release -v q -nologo
+dotnet build tests/WallTests.vbproj -c Release -v q -nologo -clp:ErrorsOnly
 export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
 runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 xml=$(mktemp)
