@@ -46,17 +46,17 @@ err_:
         Dim ff As String = Form1.Text
         If LCase(Microsoft.VisualBasic.Right(Form1.Text, 5)) = "rps )" Then
             ' Builds the title from the main window's title when it ends in "rps )". Mid from
-            ' character 30 drops the first 29 characters, and the length Len - 34 also drops the
-            ' trailing "rps )", which is then replaced by "rtf )". For a 50-character main title,
-            ' characters 30 to 45 are kept.
-            Me.Text = "Отчет" & Microsoft.VisualBasic.Mid(Form1.Text, 30, Microsoft.VisualBasic.Len(Form1.Text) - 34) & "rtf )"
+            ' character 33 drops the first 32 characters (of the 36-character prefix that
+            ' Form1.6/Form1.7 write, "ы ( " stays), and the length Len - 37 also drops the
+            ' trailing "rps )", which is then replaced by "rtf )": "Отчеты ( <path>.rtf )".
+            Me.Text = "Отчет" & Microsoft.VisualBasic.Mid(Form1.Text, 33, Microsoft.VisualBasic.Len(Form1.Text) - 37) & "rtf )"
         Else
             Me.Text = "Отчет"
         End If
     End Sub
     Private Sub Form3_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         If LCase(Microsoft.VisualBasic.Right(Form1.Text, 5)) = "rps )" Then
-            Me.Text = "Отчет" & Microsoft.VisualBasic.Mid(Form1.Text, 30, Microsoft.VisualBasic.Len(Form1.Text) - 34) & "rtf )"
+            Me.Text = "Отчет" & Microsoft.VisualBasic.Mid(Form1.Text, 33, Microsoft.VisualBasic.Len(Form1.Text) - 37) & "rtf )"
         Else
             Me.Text = "Отчет"
         End If

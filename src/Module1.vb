@@ -78,6 +78,30 @@ Module Module1
 
     ''' <summary>Re-applies the report's emphasis in Form3.R1.</summary>
     Public Sub redss()
-        ' Filled by issue "Report and scheme: Form3, Form_gr and the resources the forms load".
+        ' Line by line: the title "{...}" bold, headings "*** ... ***" bold blue, sub-headings
+        ' "<<< ... >>>" bold underlined, figure and table captions underlined, lines with "!"
+        ' (failed checks) bold red. The text and the font size stay as they are.
+        Dim s As String = Form3.R1.Text
+        Dim p, q As Integer
+        Dim l As String
+        Dim st As FontStyle
+        Dim c As Color
+        Do While p < Len(s)
+            q = InStr(p + 1, s, vbLf)
+            If q = 0 Then q = Len(s) + 1
+            l = Trim(Mid(s, p + 1, q - p - 1))
+            st = FontStyle.Regular : c = Color.Black
+            If l.StartsWith("{") Then st = FontStyle.Bold
+            If l.StartsWith("***") Then st = FontStyle.Bold : c = Color.Blue
+            If l.StartsWith("<<<") Then st = FontStyle.Bold Or FontStyle.Underline
+            If l.StartsWith("Рис") Or l.StartsWith("Таблица") Then st = FontStyle.Underline
+            If InStr(l, "!") > 0 Then st = FontStyle.Bold : c = Color.Red
+            If st <> FontStyle.Regular Then
+                Form3.R1.Select(p, q - p - 1)
+                Form3.R1.SelectionFont = New Font(Form3.R1.Font, st)
+                Form3.R1.SelectionColor = c
+            End If
+            p = q
+        Loop
     End Sub
 End Module
