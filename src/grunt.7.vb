@@ -111,25 +111,28 @@ Partial Class grunt
         Next j
         k = Val(kprklkf.Text)
 
-        ' Shear and moment from the top down, 1 mm steps; O is where the moment returns to 0.
+        ' Shear and moment from the top down in 1 mm steps (pressure at mid-step, moment by the
+        ' trapezoid rule); O is where the moment returns to 0, found between two steps.
         Dim dz As Double = 0.001
-        Dim q, m, mmax, qmax, z0 As Double
+        Dim q, m, m0, q0, mmax, qmax, z0 As Double
         Dim qq, mm, mmax_ As Double
         z0 = -1
-        For z = dz / 2 To ztot Step dz
+        For z = dz To ztot Step dz
             j = 0
-            Do While zb(j) < z And j < n - 1
+            Do While zb(j) < z - dz / 2 And j < n - 1
                 j = j + 1
             Loop
             zt = zb(j) - th(j)
-            q = q + (davl(z, zt, th(j), pa1(j), pz1(j), q1, dyas_kr, dybs_kr, hk) - ppas(z, hk, zb(j), pp(j))) * dz
-            m = m + q * dz
+            q0 = q : m0 = m
+            q = q + (davl(z - dz / 2, zt, th(j), pa1(j), pz1(j), q1, dyas_kr, dybs_kr, hk) - ppas(z - dz / 2, hk, zb(j), pp(j))) * dz
+            m = m + (q0 + q) / 2 * dz
             If Math.Abs(q) > qmax Then qmax = Math.Abs(q)
             If m > mmax Then mmax = m
-            qq = qq + (davl(z, zt, th(j), pa2(j), pz2(j), q2, dyas_kr_, dybs_kr_, hk) - ppas(z, hk, zb(j), pp(j)) / k) * dz
-            mm = mm + qq * dz
+            q0 = qq
+            qq = qq + (davl(z - dz / 2, zt, th(j), pa2(j), pz2(j), q2, dyas_kr_, dybs_kr_, hk) - ppas(z - dz / 2, hk, zb(j), pp(j)) / k) * dz
+            mm = mm + (q0 + qq) / 2 * dz
             If mm > mmax_ Then mmax_ = mm
-            If z > hk And m <= 0 Then z0 = z - hk : Exit For
+            If z > hk And m <= 0 And m0 > 0 Then z0 = z - dz * m / (m - m0) - hk : Exit For
         Next z
         If z0 < 0 Then
             MsgBox("Недостаточная мощность слоев: точка поворота крепи ниже подошвы нижнего слоя. Увеличьте мощность нижнего слоя.", MsgBoxStyle.Exclamation, "Расчет заделки")
