@@ -4,4 +4,6 @@ set -e
 cd "$(dirname "$0")"
 dotnet build src/wall.vbproj -c Release -v q -nologo > /dev/null
 export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
+# Stand-ins for the Windows programs the code starts (explorer.exe, cmd): stubs/bin.
+export PATH="$PWD/stubs/bin:$PATH"
 exec mono src/bin/Release/net48/wall.exe "$@"

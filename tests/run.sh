@@ -5,6 +5,8 @@ set -e
 cd "$(dirname "$0")/.."
 dotnet build tests/WallTests.vbproj -c Release -v q -nologo -clp:ErrorsOnly
 export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
+# Stand-ins for the Windows programs the code starts (explorer.exe, cmd): stubs/bin.
+export PATH="$PWD/stubs/bin:$PATH"
 runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 xml=$(mktemp)
 set +e
