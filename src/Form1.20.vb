@@ -6,39 +6,24 @@ Partial Friend Class Form1
     ''' t2.BackColor after it.
     ''' </summary>
     Private Sub Command3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command3.Click
+        Dim i As Short
+        ' raschet only raises the factors it reaches, so a run starts from 0.
+        For i = 0 To 8
+            fki(i) = 0
+        Next i
+        itr = 0
         raschet()
+        fki_make()
+        ' ikontr = 0: the input passed and the calculation ran; its results are shown.
+        If ikontr = 0 Then
+            If ms1.Visible Then Command9_Click(Command3, New System.EventArgs())
+            Command14.Enabled = True
+            Command1.Enabled = True
+        End If
     End Sub
 
     ''' <summary>Closes the reinforcement panel.</summary>
     Private Sub Command7_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command7.Click
         Frame3.Visible = False
-    End Sub
-
-    Private Sub checkis()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
-    End Sub
-
-    Private Sub raschet_ugol_naklona()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
-    End Sub
-
-    Private Sub pereschet_q2()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
-    End Sub
-
-    Private Sub vespolsprava()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
-    End Sub
-
-    Private Sub sech_1()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
-    End Sub
-
-    Private Sub txtx()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
-    End Sub
-
-    Private Sub fki_make()
-        ' Filled by issue "Wall calculation: Command3, the routines raschet calls, and the options it reads".
     End Sub
 End Class
