@@ -28,14 +28,14 @@ Partial Friend Class Form1
 
         ' If the dialog fails, L4 resumes at L2 and the method returns without opening a file.
         On Error GoTo L4
-        getfileOpen.ShowDialog()
+        If getfileOpen.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 		getfileSave.FileName = getfileOpen.FileName
 
         Me.sys9 = sys8
 
 		On Error GoTo 0
 		sf = getfileOpen.FileName
-		' An empty name, as when the dialog is cancelled, exits before file 1 is opened.
+		' An empty name exits before file 1 is opened.
 		If sf = "" Then Exit Sub
 		Me.Text = "ZENMETRO - Расчет подпорной стены ( " & sf & " )"
 		FileOpen(1, sf, OpenMode.Input)
@@ -449,10 +449,10 @@ Partial Friend Class Form1
 		Me.kprklkf1.Checked = sa
 
         Input(1, sa)
-        Me.sdgt5.Checked = sa
+        Me.sdgt6.Checked = sa
 
         Input(1, sa)
-        Me.sdgt6.Checked = sa
+        Me.sdgt7.Checked = sa
 
         Input(1, sa)
         Me.m_sp1.Checked = sa

@@ -40,7 +40,7 @@ Partial Friend Class Form1
 			' An error raised by the dialog jumps to 999 and leaves the sub. No file is open yet,
 			' so nothing needs closing.
 			On Error GoTo 999
-			getfileSave.ShowDialog()
+			If getfileSave.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 			' sf is read from getfileOpen, so the save dialog's choice is copied there first.
 			getfileOpen.FileName = getfileSave.FileName
 			sys9 = sys8
@@ -49,8 +49,7 @@ Partial Friend Class Form1
 			
 			
 			sf = getfileOpen.FileName
-			' A cancelled dialog leaves sf empty, so nothing is written and the next save asks
-			' again.
+			' An empty name writes nothing, and the next save asks again.
 			If sf = "" Then Exit Sub
 			Me.Text = "ZENMETRO - Расчет подпорной стены ( " & sf & " )"
 		End If
@@ -302,7 +301,7 @@ Partial Friend Class Form1
 		WriteLine(1, grunt.dgv1.RowCount)
 		For ts = 0 To grunt.dgv1.ColumnCount - 1
 			For ww = 0 To grunt.dgv1.RowCount - 1
-				If grunt.dgv1.Item(ts, ww).Value <> Nothing Then
+				If Not IsDBNull(grunt.dgv1.Item(ts, ww).Value) AndAlso grunt.dgv1.Item(ts, ww).Value <> Nothing Then
 					WriteLine(1, grunt.dgv1.Item(ts, ww).Value.ToString)
 				Else
 					' An empty cell still takes one line, so later positions stay fixed.
@@ -423,5 +422,15 @@ WriteE:
 		Resume WriteD
 999:
 		Resume 99
+	End Sub
+
+	''' <summary>
+	''' Save as: sohr asks for a name while sf is empty; a cancelled dialog keeps the current one.
+	''' </summary>
+	Private Sub sohrk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles sohrk.Click
+		Dim sf_ As String = sf
+		sf = ""
+		sohr_Click(sohr, New System.EventArgs())
+		If sf = "" Then sf = sf_
 	End Sub
 End Class

@@ -223,8 +223,8 @@ Partial Friend Class Form1
     Dim dm3sn As Double
     Dim dq4 As Double
     Dim dm4 As Double
-    Dim stext20 As String 'переменная для печати облицовки
-    Dim stext21 As String 'переменная для печати облицовки
+    Dim stext20 As String = "" 'переменная для печати облицовки
+    Dim stext21 As String = "" 'переменная для печати облицовки
     Dim iresch As Short
     Dim ikontr As Short 'перемунная признака  контрфорсов
     Dim dm1sltr As Double
