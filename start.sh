@@ -3,5 +3,7 @@
 set -e
 cd "$(dirname "$0")"
 dotnet build src/wall.vbproj -c Release -v q -nologo > /dev/null
+# The processor description Windows writes at boot, which the licence code reads.
+mono src/bin/Release/net48/regsetup.exe
 export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
 exec mono src/bin/Release/net48/wall.exe "$@"

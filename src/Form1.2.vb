@@ -52,6 +52,7 @@ Partial Friend Class Form1
 	Public WithEvents Frame11 As System.Windows.Forms.GroupBox
 	Public WithEvents cboHKey As System.Windows.Forms.ComboBox
 	Public WithEvents Text19 As System.Windows.Forms.TextBox
+	' Command29 "Ввод": accepts the key typed in Text19 (issue "Licence, agreement, key entry").
 	Public WithEvents Command29 As System.Windows.Forms.Button
 	Public WithEvents Frame8 As System.Windows.Forms.GroupBox
 	''' <summary>
@@ -86,6 +87,7 @@ Partial Friend Class Form1
 	Public WithEvents Text11 As System.Windows.Forms.TextBox
 	Public WithEvents Command7 As System.Windows.Forms.Button
 	Public WithEvents Op2 As System.Windows.Forms.RadioButton
+	' Op1/Op2: no job the code implies beyond the 1/0 flag Command8 writes to 1.rms.
 	Public WithEvents Op1 As System.Windows.Forms.RadioButton
 	Public WithEvents Combo10 As System.Windows.Forms.ComboBox
 	Public WithEvents Combo9 As System.Windows.Forms.ComboBox

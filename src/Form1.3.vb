@@ -5,6 +5,7 @@ Partial Friend Class Form1
     ''' Declaring each control WithEvents lets handlers attach through Handles clauses. Assigning a
     ''' different control to one of these fields moves those handlers with it.
     ''' </summary>
+    ' Command11 "УГВ ?": the groundwater help text (grunt's Command11 twin).
     Public WithEvents Command11 As System.Windows.Forms.Button
     ''' <summary>
     ''' A trailing number in a name follows the pattern of control-array members, but the name alone
@@ -12,12 +13,14 @@ Partial Friend Class Form1
     ''' </summary>
     Public WithEvents _t1_24 As System.Windows.Forms.TextBox
     Public WithEvents _t1_23 As System.Windows.Forms.TextBox
+    ' Command9: switches Frame2 between the soil grid and the results.
     Public WithEvents Command9 As System.Windows.Forms.Button
     ''' <summary>
     ''' FileListBox and DirListBox come from the Visual Basic 6 compatibility library, so the
     ''' project must keep its reference to Microsoft.VisualBasic.Compatibility.
     ''' </summary>
     Public WithEvents File1 As Microsoft.VisualBasic.Compatibility.VB6.FileListBox
+    ' Command6: no job the code implies; hidden.
     Public WithEvents Command6 As System.Windows.Forms.Button
     Public WithEvents Text6 As System.Windows.Forms.TextBox
     Public WithEvents Text5 As System.Windows.Forms.TextBox
@@ -32,14 +35,19 @@ Partial Friend Class Form1
     Public WithEvents _t1_15 As System.Windows.Forms.TextBox
     Public WithEvents _t1_14 As System.Windows.Forms.TextBox
     Public WithEvents _t1_13 As System.Windows.Forms.TextBox
+    ' Command5: no job the code implies; hidden.
     Public WithEvents Command5 As System.Windows.Forms.Button
     Public WithEvents _t1_12 As System.Windows.Forms.TextBox
     Public WithEvents _t1_11 As System.Windows.Forms.TextBox
     Public WithEvents _t1_10 As System.Windows.Forms.TextBox
     Public WithEvents _t1_9 As System.Windows.Forms.TextBox
+    ' Command4 "Коэффициенты": shows Frame11, the long-term load fractions and utilisation factors.
     Public WithEvents Command4 As System.Windows.Forms.Button
+    ' Command3 "Расчет": the wall check, raschet.
     Public WithEvents Command3 As System.Windows.Forms.Button
+    ' Command2 "Армирование": shows the reinforcement panel Frame3 (issue "Reinforcement").
     Public WithEvents Command2 As System.Windows.Forms.Button
+    ' Command1 "Отчет": the report, shown in Form3 (issue "Report and scheme").
     Public WithEvents Command1 As System.Windows.Forms.Button
     Public WithEvents _t1_8 As System.Windows.Forms.TextBox
     Public WithEvents _t1_7 As System.Windows.Forms.TextBox

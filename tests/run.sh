@@ -4,6 +4,8 @@
 set -e
 cd "$(dirname "$0")/.."
 dotnet build tests/WallTests.vbproj -c Release -v q -nologo -clp:ErrorsOnly
+# The processor description Windows writes at boot, which the licence code reads.
+mono src/bin/Release/net48/regsetup.exe
 export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
 runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 xml=$(mktemp)
