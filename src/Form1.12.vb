@@ -180,6 +180,7 @@ Partial Friend Class Form1
         '
         dsys = Val(s3)
         '
+        On Error GoTo 1
         FileOpen(1, "pro", OpenMode.Input)
         Input(1, ss)
         FileClose(1)

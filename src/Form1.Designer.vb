@@ -729,7 +729,7 @@ Partial Class Form1
         Me.Frame1.Controls.Add(Me.Label9)
         Me.Combo3.Name = "Combo3"
         Me.Combo3.Location = New System.Drawing.Point(342, 176)
-        Me.Combo3.Size = New System.Drawing.Size(146, 20)
+        Me.Combo3.Size = New System.Drawing.Size(240, 20)
         Me.Frame1.Controls.Add(Me.Combo3)
         Me.Label10.Name = "Label10"
         Me.Label10.Location = New System.Drawing.Point(8, 205)
