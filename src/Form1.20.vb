@@ -14,9 +14,8 @@ Partial Friend Class Form1
         itr = 0
         raschet()
         fki_make()
-        ' ikontr = 0: the input passed and the calculation ran; its results are shown.
+        ' ikontr = 0: the input passed and the calculation ran (raschet showed Frame2 with the report).
         If ikontr = 0 Then
-            If ms1.Visible Then Command9_Click(Command3, New System.EventArgs())
             Command14.Enabled = True
             Command1.Enabled = True
         End If

@@ -391,12 +391,13 @@ Partial Friend Class Form1
     End Sub
 
     ''' <summary>
-    ''' Friction presets of the base: the value leads the item's caption; like ffr_Click the
-    ''' value goes into t1(12) first (its handler clears the group), then the item is checked.
+    ''' Friction presets of the base: the value follows "=" in the item's caption (ffr: "f = 0.3");
+    ''' like ffr_Click the value goes into t1(12) first (its handler clears the group), then the
+    ''' item is checked.
     ''' </summary>
     Public Sub gt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles gt.Click, sfg.Click, sdgt.Click, sdgt1.Click, sdgt2.Click, sdgt3.Click, sdgt4.Click, sdgt5.Click, sdgt6.Click, sdgt7.Click, m_fi1.Click
         Dim m As System.Windows.Forms.ToolStripMenuItem
-        t1(12).Text = Replace(Str(Val(eventSender.Text)), " ", "")
+        t1(12).Text = Replace(CStr(Val(Mid(eventSender.Text, InStr(eventSender.Text, "=") + 1))), ",", ".")
         For Each m In New System.Windows.Forms.ToolStripMenuItem() {ffr, gt, sfg, sdgt, sdgt1, sdgt2, sdgt3, sdgt4, sdgt5, sdgt6, sdgt7, m_fi1}
             m.Checked = m Is eventSender
         Next m
@@ -451,7 +452,7 @@ Partial Friend Class Form1
         k = InStr(1, s, ",", CompareMethod.Text)
         If k > 0 Then s = Strings.Left(s, k - 1) & "." & Strings.Right(s, Len(s) - k)
         If s = "" Or Val(s) = 0 Then Exit Sub
-        Me.fvgg.Text = s & " - Объемный вес бетона (т/м3)"
+        Me.fvgg.Text = s & " - Удельный вес бетона, т/м3"
     End Sub
 
     ''' <summary>Design code of the reinforcement: only СП63 can be calculated now (o_Click
