@@ -448,7 +448,7 @@ Partial Friend Class Form1
 
             db1_w1 = nsnizu * db1_w
             db1_w2 = nsnizu * (db1_w2 - db1_w) / 2
-            db1r_w = (nsverhu) * Val(tb3.Text) * dyyr
+            db1r_w = (nsverhu) * Val(t1(9).Text) * dyyr
             dx12s_w_ = db1r_w
             db1r_w2 = (nsverhu * Val(t1(9).Text) + nsnizu * Val(tb3.Text)) * dyyr
             dx2r = db1r_w2

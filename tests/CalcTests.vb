@@ -121,6 +121,7 @@ Public Class CalcTests
     ''' The groundwater case by the level Hw (tb1) against h2 - h1 = 1.9, h2 = 2.5 and h2 + h = 2.9.
     ''' At Hw = 1.5 the stem's backfill diagram turns at the water level (submerged weight 1 below it)
     ''' and the water adds (2.9-1.5-1.0)²/2 = 0.08 т at 0.733 m: M1-1 on the right = 3.335 тм.
+    ''' At Hw = 2.2 the water table cuts the front soil 0.3 m below its top.
     ''' </summary>
     <Fact>
     Public Sub GroundwaterCaseFollowsTheLevel()
@@ -133,6 +134,10 @@ Public Class CalcTests
                        f.Command3.PerformClick()
                        Assert.Equal(CShort(c(1)), Module1.ib_ugv)
                        If CShort(c(1)) = 1 Then Assert.Equal(3.335, Module1.dm1r, 3)
+                       ' With the water table in the front soil (case 2) the front diagram of each group
+                       ' carries on at the water level from its dry triangle: YI'·V(I)·1.15, YII'·V(II).
+                       If CShort(c(1)) = 2 Then Assert.Equal(Module1.dx12s, Module1.dx12s_w, 6)
+                       If CShort(c(1)) = 2 Then Assert.Equal(Module1.dx12s_, Module1.dx12s_w_, 6)
                    Next
                    f.tb1.Text = "10"
                End Sub)
