@@ -1618,9 +1618,9 @@ L2:
             dq2sv = (d3 + d4 - Val(tb1.Text)) * (d8 - d7 - d0) * Val(tb2.Text) * 1.2 + dp44
             q2TopII = (d3 + d4 - Val(tb1.Text)) * (d8 - d7 - d0) * Val(tb2.Text) + dp44r
             dq2svtr = (d3 + d4 - Val(tb1.Text)) * (d8 - d7 - d0) * Val(tb2.Text) + p44Tr
-            dq2sv = dq2sv + (d2 - (d3 - Val(tb1.Text))) * (d8 - d7 - d0) * Val(t1(25).Text) * 1.2 + dp44
-            q2TopII = q2TopII + (d2 - (d3 - Val(tb1.Text))) * (d8 - d7 - d0) * Val(t1(25).Text) + dp44r
-            dq2svtr = dq2svtr + (d2 - (d3 - Val(tb1.Text))) * (d8 - d7 - d0) * Val(t1(25).Text) + p44Tr
+            dq2sv = dq2sv + (d2 - (d3 - Val(tb1.Text))) * (d8 - d7 - d0) * Val(t1(25).Text) * 1.2
+            q2TopII = q2TopII + (d2 - (d3 - Val(tb1.Text))) * (d8 - d7 - d0) * Val(t1(25).Text)
+            dq2svtr = dq2svtr + (d2 - (d3 - Val(tb1.Text))) * (d8 - d7 - d0) * Val(t1(25).Text)
         End If
         If d8 - d7 - d0 > 0 Then
             ' Shear at h0 and at 3·h0 from the section falls off linearly along the heel and

@@ -129,6 +129,7 @@ Public Class CalcTests
                    Dim f = Ready()
                    EnterWall(f)
                    f.Check1.Checked = False
+                   f.t1(5).Text = "1"
                    For Each c In {New Object() {"1.5", 1S}, New Object() {"2.2", 2S}, New Object() {"2.7", 3S}, New Object() {"2.9", 0S}}
                        f.tb1.Text = CStr(c(0))
                        f.Command3.PerformClick()
@@ -138,8 +139,12 @@ Public Class CalcTests
                        ' carries on at the water level from its dry triangle: YI'·V(I)·1.15, YII'·V(II).
                        If CShort(c(1)) = 2 Then Assert.Equal(Module1.dx12s, Module1.dx12s_w, 6)
                        If CShort(c(1)) = 2 Then Assert.Equal(Module1.dx12s_, Module1.dx12s_w_, 6)
+                       ' Section 2-2 from above: the toe soil (0.7 m submerged, 0.3 m dry, ×1.2) and
+                       ' Q1 = 1 over 0.5 m once: 0.42 + 0.342 + 0.5.
+                       If CShort(c(1)) = 2 Then Assert.Equal(1.262, Module1.dq2r, 3)
                    Next
                    f.tb1.Text = "10"
+                   f.t1(5).Text = "0"
                End Sub)
     End Sub
 
