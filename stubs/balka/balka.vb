@@ -1,0 +1,156 @@
+' Stand-in for balka.exe, the outside reinforcement module (a Windows program that can't be had
+' here). Form1's Command8 starts it as "balka.exe wall|<work folder>", grunt's Button4 as
+' "balka.exe svaya_kr|<work folder>"; it reads <work folder>1.rms in the layout of its caller and
+' writes <work folder>1.rmo in the layout that caller's Timer1 reads (Form1.9.vb, grunt.4.vb).
+' Each section is computed from its own input by the basic formulas of СП 63.13330 (rectangular
+' stress block, no compression reinforcement), units kgf and cm:
+' - wall meshes S1..S5: a rectangular section b × h (b, h in m, cover a in cm): αm = M/(Rb·b·h0²),
+'   ξR = 0.8/(1 + Rs/(Es·0.0035)), αR = ξR(1 - ξR/2); αm < αR gives ξ = 1 - √(1 - 2αm) and the
+'   required tension area As = Rb·b·ξ·h0/Rs; utilisation M/(αR·Rb·b·h0²); shear capacity of the
+'   concrete without stirrups Qb = 0.5·Rbt·b·h0 (its least value for any crack length).
+' - pile: the circular section of diameter D with its bars spread evenly over the circle of
+'   radius D/2 - a (the layout asks for at least 7 bars): equilibrium of the concrete segment at
+'   Rb and the bars at ±Rs gives Mu; utilisation M/Mu, required total area from Mu(As) = M;
+'   shear as above on the square of equal area, stirrups (one hoop: 2 legs) Qsw = 0.75·Rsw·Asw/s·h0.
+' Answered plainly: crack width ("---": not computed), no axial force in the wall (N ratio 0),
+' fields the readers skip carry the section's own intermediate figures, and no report files for
+' Form3 are written.
+Imports System.Math
+
+Module balka
+    Const Es As Double = 2040000  ' кгс/см2 (200 000 МПа)
+
+    Sub Main(ByVal args() As String)
+        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        Dim p() As String = String.Join(" ", args).Split("|"c)
+        Dim f As List(Of String) = Fields(p(1) & "1.rms")
+        Dim o As New List(Of Object)
+        If p(0) = "wall" Then
+            ' The header's length depends on the seismicity items, so the five 14-line section
+            ' blocks are taken from the end; meshes S1 and S2 carry an N ratio.
+            For k As Integer = f.Count - 70 To f.Count - 14 Step 14
+                o.AddRange(Mesh(f, k, k < f.Count - 42))
+            Next
+        Else
+            o.AddRange(Pile(f))
+        End If
+        ' The answer is written under another name and then renamed, so the reader never meets a
+        ' half-written 1.rmo.
+        FileOpen(1, p(1) & "1.rm$", OpenMode.Output)
+        For Each x As Object In o
+            WriteLine(1, x)
+        Next
+        FileClose(1)
+        IO.File.Delete(p(1) & "1.rmo")
+        IO.File.Move(p(1) & "1.rm$", p(1) & "1.rmo")
+    End Sub
+
+    ' The fields of a file written by Write #: quoted texts (may hold commas and line ends) or bare
+    ' values, separated by commas or line ends.
+    Function Fields(ByVal path As String) As List(Of String)
+        Dim t As String = IO.File.ReadAllText(path, Text.Encoding.Default)
+        Dim f As New List(Of String)
+        Dim i As Integer = 0, j As Integer
+        Do While i < t.Length
+            If t(i) = """"c Then
+                j = t.IndexOf(""""c, i + 1)
+                f.Add(t.Substring(i + 1, j - i - 1))
+                j += 1
+            Else
+                j = t.IndexOfAny({","c, ControlChars.Cr, ControlChars.Lf}, i)
+                If j < 0 Then j = t.Length
+                f.Add(t.Substring(i, j - i).Trim())
+            End If
+            If j < t.Length AndAlso t(j) = ","c Then j += 1
+            Do While j < t.Length AndAlso (t(j) = ControlChars.Cr Or t(j) = ControlChars.Lf)
+                j += 1
+            Loop
+            i = j
+        Loop
+        Return f
+    End Function
+
+    Function V(ByVal s As String) As Double
+        Return Val(Replace(s, ",", "."))
+    End Function
+
+    Function N(ByVal x As Double) As String
+        Return Format(x, "0.0##")
+    End Function
+
+    ' One wall mesh: As, μ, report, Qb ratio, Qa, two crack fields, M and Mult, (N ratio).
+    Function Mesh(ByVal f As List(Of String), ByVal k As Integer, ByVal withN As Boolean) As List(Of Object)
+        Dim M As Double = V(f(k + 2)), Q As Double = V(f(k + 3)), Rs As Double = V(f(k + 4))
+        Dim a As Double = V(f(k + 5)), Rb As Double = V(f(k + 6)), Rbt As Double = V(f(k + 7))
+        Dim h As Double = V(f(k + 8)) * 100, b As Double = V(f(k + 9)) * 100, h0 As Double = h - a
+        Dim xiR As Double = 0.8 / (1 + Rs / (Es * 0.0035)), aR As Double = xiR * (1 - xiR / 2)
+        Dim Mult As Double = aR * Rb * b * h0 ^ 2, Qb As Double = 0.5 * Rbt * b * h0
+        Dim t As String = "b = " & N(b) & " см, h = " & N(h) & " см, a = " & N(a) & " см, h0 = h - a = " & N(h0) & " см" & vbCrLf &
+            "Rb = " & N(Rb) & " кгс/см2, Rbt = " & N(Rbt) & " кгс/см2, Rs = " & N(Rs) & " кгс/см2" & vbCrLf &
+            "M = " & N(M / 100000) & " тс*м, Q = " & N(Q / 1000) & " тс" & vbCrLf
+        Dim r As New List(Of Object)
+        If h0 <= 0 Or Rb <= 0 Or Rbt <= 0 Or Rs <= 0 Then
+            r.AddRange({"!", "", t & "Прочность сечения не обеспечена (неверные данные сечения)" & vbCrLf, "Qb:!", "---", "---", "---", "!", "1"})
+        Else
+            Dim am As Double = M / (Rb * b * h0 ^ 2)
+            t &= "Aм = M/(Rb*b*h0^2) = " & N(am) & ", ξR = 0.8/(1 + Rs/(Es*0.0035)) = " & N(xiR) & ", Ar = ξR*(1 - ξR/2) = " & N(aR) & vbCrLf
+            Dim sA As String = "none", sMu As String = ""
+            If am >= aR Then
+                t &= "Aм >= Ar: нужна сжатая арматура или большее сечение" & vbCrLf & "Прочность сечения не обеспечена" & vbCrLf
+                sA = "!"
+            ElseIf M > 0 Then
+                Dim xi As Double = 1 - Sqrt(1 - 2 * am), As_ As Double = Rb * b * xi * h0 / Rs
+                sA = Format(As_, "0.00")
+                sMu = Format(As_ / (b * h0) * 100, "0.00#")
+                t &= "ξ = 1 - (1 - 2*Aм)^0.5 = " & N(xi) & " < ξR" & vbCrLf & "Прочность сечения обеспечена" & vbCrLf &
+                    "Требуемая площадь растянутой арматуры As = Rb*b*ξ*h0/Rs = " & sA & " см2 (μ = " & sMu & " %)" & vbCrLf
+            End If
+            t &= "Qb = 0.5*Rbt*b*h0 = " & N(Qb / 1000) & " тс, Q/Qb = " & N(Q / Qb) & vbCrLf & "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
+            r.AddRange({sA, sMu, t, "Qb:" & N(Q / Qb), "---", "---", "---", Format(M, "0.###"), Format(Mult, "0.###")})
+        End If
+        If withN Then r.Add("0")
+        Return r
+    End Function
+
+    ' Mu of the circular section (radius R, bars of total area As on radius rs); xi gets the
+    ' share of the depth in compression.
+    Function Mu(ByVal R As Double, ByVal rs As Double, ByVal As_ As Double, ByVal Rb As Double, ByVal Rs_ As Double, ByRef xi As Double) As Double
+        Dim lo As Double = 0, hi As Double = PI, fc As Double, fs As Double
+        For i As Integer = 1 To 60
+            fc = (lo + hi) / 2
+            fs = Acos(Max(-1, Min(1, R * Cos(fc) / rs)))
+            If Rb * R ^ 2 * (fc - Sin(fc) * Cos(fc)) + Rs_ * As_ * (2 * fs / PI - 1) > 0 Then hi = fc Else lo = fc
+        Next
+        xi = (1 - Cos(fc)) / 2
+        Return Rb * 2 / 3 * (R * Sin(fc)) ^ 3 + 2 * Rs_ * As_ * rs * Sin(fs) / PI
+    End Function
+
+    ' The pile: flag, M, Mu, ξ, Q, Qb, As required/given, bars, diameter, Qb and Qa ratios, two
+    ' crack fields, M ratio, three skipped fields, Qa flag, stirrup legs.
+    Function Pile(ByVal f As List(Of String)) As List(Of Object)
+        Dim T As Integer = f.Count
+        Dim nb As Double = V(f(15)), d As Double = V(f(16)) / 10, stirrups As Boolean = V(f(26)) = 1
+        Dim dw As Double = V(f(T - 19)) / 10, Rsw As Double = V(f(T - 18)), R As Double = V(f(T - 14)) * 50
+        Dim a As Double = V(f(T - 12)), M As Double = V(f(T - 11)), Q As Double = V(f(T - 9)), Rs As Double = V(f(T - 8))
+        Dim Rb As Double = V(f(T - 6)), Rbt As Double = V(f(T - 5)), sw As Double = V(f(T - 1)) / 10
+        Dim As_ As Double = nb * PI * d ^ 2 / 4, xi As Double, x2 As Double
+        Dim Mu0 As Double = Mu(R, R - a, As_, Rb, Rs, xi)
+        ' Required area: Mu grows with As, so halve the interval up to the whole section.
+        Dim lo As Double = 0, hi As Double = PI * R ^ 2, need As String = "!"
+        If Mu(R, R - a, hi, Rb, Rs, x2) >= M Then
+            For i As Integer = 1 To 60
+                If Mu(R, R - a, (lo + hi) / 2, Rb, Rs, x2) >= M Then hi = (lo + hi) / 2 Else lo = (lo + hi) / 2
+            Next
+            need = Format(hi, "0.00")
+        End If
+        Dim h0 As Double = R * Sqrt(PI) - a, Qb As Double = 0.5 * Rbt * R * Sqrt(PI) * h0
+        Dim sQa As String = "---", k3 As Integer = -1
+        If stirrups And Rsw > 0 And sw > 0 And dw > 0 Then
+            sQa = "Qa:" & N(Max(Q - Qb, 0) / (0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0))
+            k3 = 0
+        End If
+        Return New List(Of Object)({False, Format(M, "0.###"), Format(Mu0, "0.###"), N(xi), Format(Q, "0.###"), Format(Qb, "0.###"),
+            need, Format(As_, "0.00"), CInt(nb), CInt(d * 10), "Qb:" & N(Q / Qb), sQa, "---", "---", Format(M / Mu0, "0.0###"),
+            0, "---", "---", k3, 2})
+    End Function
+End Module
