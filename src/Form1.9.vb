@@ -86,10 +86,10 @@ Partial Friend Class Form1
 		
 		'ввод РР-  коефициент рабочей высоты сечения
 		Input(1, s_)
-		Input(1, p1)
-		' The ratio is s_ / p1, for example 12.5 / 25 = 0.5. "!" gives Val = 0 first and is then
+		Input(1, s2_)
+		' The ratio is s_ / s2_, for example 12.5 / 25 = 0.5. "!" gives Val = 0 first and is then
 		' overwritten with -1.
-		If Val(p1) <> 0 Then fkim = Val(s_) / Val(p1)
+		If Val(s2_) <> 0 Then fkim = Val(s_) / Val(s2_)
 		If s_ = "!" Then fkim = -1
 		'ввод fkin--1-ая сетка
 		Input(1, s_)
@@ -145,10 +145,10 @@ Partial Friend Class Form1
 		Input(1, skf14)
 		
 		Input(1, s_)
-		Input(1, p1)
-		If Val(p1) <> 0 Then ak = Val(s_) / Val(p1)
+		Input(1, s2_)
+		If Val(s2_) <> 0 Then ak = Val(s_) / Val(s2_)
 		If s_ = "!" Then fkim = -1
-		' fkim keeps the largest ratio over the meshes, and -1 sticks. ak is not reset, so when p1
+		' fkim keeps the largest ratio over the meshes, and -1 sticks. ak is not reset, so when s2_
 		' is zero the previous mesh's ratio is compared again.
 		If ak > fkim And fkim >= 0 And Val(s_) >= 0 Then fkim = ak
 		If Val(s_) < 0 Then fkim = -1
@@ -209,8 +209,8 @@ Partial Friend Class Form1
 		Input(1, skf14)
 		
 		Input(1, s_)
-		Input(1, p1)
-		If Val(p1) <> 0 Then ak = Val(s_) / Val(p1)
+		Input(1, s2_)
+		If Val(s2_) <> 0 Then ak = Val(s_) / Val(s2_)
 		If s_ = "!" Then fkim = -1
 		If ak > fkim And fkim >= 0 And Val(s_) >= 0 Then fkim = ak
 		If Val(s_) < 0 Then fkim = -1
@@ -259,8 +259,8 @@ Partial Friend Class Form1
 		
 		'ввод РР-  коефициент рабочей высоты сечения
 		Input(1, s_)
-		Input(1, p1)
-		If Val(p1) <> 0 Then ak = Val(s_) / Val(p1)
+		Input(1, s2_)
+		If Val(s2_) <> 0 Then ak = Val(s_) / Val(s2_)
 		If s_ = "!" Then fkim = -1
 		If ak > fkim And fkim >= 0 And Val(s_) >= 0 Then fkim = ak
 		If Val(s_) < 0 Then fkim = -1
@@ -310,8 +310,8 @@ Partial Friend Class Form1
 		
 		'ввод РР-  коефициент рабочей высоты сечения
 		Input(1, s_)
-		Input(1, p1)
-		If Val(p1) <> 0 Then ak = Val(s_) / Val(p1)
+		Input(1, s2_)
+		If Val(s2_) <> 0 Then ak = Val(s_) / Val(s2_)
 		If s_ = "!" Then fkim = -1
 		If ak > fkim And fkim >= 0 And Val(s_) >= 0 Then fkim = ak
 		If Val(s_) < 0 Then fkim = -1
@@ -465,9 +465,10 @@ label567:
 		Timer1.Enabled = False
 		itm = 0
 		
-' Any runtime error jumps here. Only the guard is cleared and the timer stays enabled, so the next
-' tick retries and itm keeps counting toward the 30-tick limit.
+' Any runtime error jumps here. File 1 is closed and the guard cleared; the timer stays enabled, so
+' the next tick retries and itm keeps counting toward the 30-tick limit.
 label6:  
+		FileClose(1)
 		itmz = 0
 	End Sub
 End Class
