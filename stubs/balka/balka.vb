@@ -13,8 +13,8 @@
 '   Rb and the bars at ±Rs gives Mu; utilisation M/Mu, required total area from Mu(As) = M;
 '   shear as above on the square of equal area, stirrups (one hoop: 2 legs) Qsw = 0.75·Rsw·Asw/s·h0.
 ' Answered plainly: crack width ("---": not computed), no axial force in the wall (N ratio 0),
-' fields the readers skip carry the section's own intermediate figures, and no report files for
-' Form3 are written.
+' fields the readers skip carry the section's own intermediate figures. The reports Form3 loads
+' (sys$$$s2..s5.rrr for meshes S2..S5, sysvamax.rrr for the pile) are the same texts as RTF.
 Imports System.Math
 
 Module balka
@@ -28,11 +28,15 @@ Module balka
         If p(0) = "wall" Then
             ' The header's length depends on the seismicity items, so the five 14-line section
             ' blocks are taken from the end; meshes S1 and S2 carry an N ratio.
-            For k As Integer = f.Count - 70 To f.Count - 14 Step 14
-                o.AddRange(Mesh(f, k, k < f.Count - 42))
+            For m As Integer = 1 To 5
+                Dim r As List(Of Object) = Mesh(f, f.Count - 84 + 14 * m, m <= 2)
+                o.AddRange(r)
+                If m > 1 Then Rtf(p(1) & "sys$$$s" & m & ".rrr", r(2))
             Next
         Else
-            o.AddRange(Pile(f))
+            Dim t As String = ""
+            o.AddRange(Pile(f, t))
+            Rtf(p(1) & "sysvamax.rrr", t)
         End If
         ' The answer is written under another name and then renamed, so the reader never meets a
         ' half-written 1.rmo.
@@ -69,6 +73,20 @@ Module balka
         Loop
         Return f
     End Function
+
+    Sub Rtf(ByVal path As String, ByVal t As String)
+        Dim sb As New Text.StringBuilder("{\rtf1\ansi\deff0{\fonttbl{\f0 Courier New;}}\f0\fs20 ")
+        For Each c As Char In t.Replace(vbCr, "")
+            If c = vbLf Then
+                sb.Append("\par ")
+            ElseIf AscW(c) > 127 Or "\{}".Contains(c) Then
+                sb.Append("\u" & AscW(c) & "?")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        IO.File.WriteAllText(path, sb.Append("}").ToString())
+    End Sub
 
     Function V(ByVal s As String) As Double
         Return Val(Replace(s, ",", "."))
@@ -127,12 +145,12 @@ Module balka
 
     ' The pile: flag, M, Mu, ξ, Q, Qb, As required/given, bars, diameter, Qb and Qa ratios, two
     ' crack fields, M ratio, three skipped fields, Qa flag, stirrup legs.
-    Function Pile(ByVal f As List(Of String)) As List(Of Object)
-        Dim T As Integer = f.Count
+    Function Pile(ByVal f As List(Of String), ByRef t As String) As List(Of Object)
+        Dim T_ As Integer = f.Count
         Dim nb As Double = V(f(15)), d As Double = V(f(16)) / 10, stirrups As Boolean = V(f(26)) = 1
-        Dim dw As Double = V(f(T - 19)) / 10, Rsw As Double = V(f(T - 18)), R As Double = V(f(T - 14)) * 50
-        Dim a As Double = V(f(T - 12)), M As Double = V(f(T - 11)), Q As Double = V(f(T - 9)), Rs As Double = V(f(T - 8))
-        Dim Rb As Double = V(f(T - 6)), Rbt As Double = V(f(T - 5)), sw As Double = V(f(T - 1)) / 10
+        Dim dw As Double = V(f(T_ - 19)) / 10, Rsw As Double = V(f(T_ - 18)), R As Double = V(f(T_ - 14)) * 50
+        Dim a As Double = V(f(T_ - 12)), M As Double = V(f(T_ - 11)), Q As Double = V(f(T_ - 9)), Rs As Double = V(f(T_ - 8))
+        Dim Rb As Double = V(f(T_ - 6)), Rbt As Double = V(f(T_ - 5)), sw As Double = V(f(T_ - 1)) / 10
         Dim As_ As Double = nb * PI * d ^ 2 / 4, xi As Double, x2 As Double
         Dim Mu0 As Double = Mu(R, R - a, As_, Rb, Rs, xi)
         ' Required area: Mu grows with As, so halve the interval up to the whole section.
@@ -145,10 +163,18 @@ Module balka
         End If
         Dim h0 As Double = R * Sqrt(PI) - a, Qb As Double = 0.5 * Rbt * R * Sqrt(PI) * h0
         Dim sQa As String = "---", k3 As Integer = -1
+        t = "D = " & N(2 * R) & " см, a = " & N(a) & " см, " & nb & " ст. d = " & N(d * 10) & " мм, As = " & Format(As_, "0.00") & " см2" & vbCrLf &
+            "Rb = " & N(Rb) & " кгс/см2, Rbt = " & N(Rbt) & " кгс/см2, Rs = " & N(Rs) & " кгс/см2" & vbCrLf &
+            "M = " & N(M / 100000) & " тс*м, Q = " & N(Q / 1000) & " тс" & vbCrLf &
+            "Mu = " & N(Mu0 / 100000) & " тс*м (ξ = " & N(xi) & "), M/Mu = " & Format(M / Mu0, "0.0###") & vbCrLf &
+            "Требуемая площадь продольной арматуры As = " & need & " см2" & vbCrLf &
+            "Qb = 0.5*Rbt*b*h0 = " & N(Qb / 1000) & " тс (b = h = " & N(R * Sqrt(PI)) & " см), Q/Qb = " & N(Q / Qb) & vbCrLf
         If stirrups And Rsw > 0 And sw > 0 And dw > 0 Then
             sQa = "Qa:" & N(Max(Q - Qb, 0) / (0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0))
             k3 = 0
+            t &= "Qsw = 0.75*Rsw*Asw/sw*h0 = " & N(0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0 / 1000) & " тс, " & sQa & vbCrLf
         End If
+        t &= "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
         Return New List(Of Object)({False, Format(M, "0.###"), Format(Mu0, "0.###"), N(xi), Format(Q, "0.###"), Format(Qb, "0.###"),
             need, Format(As_, "0.00"), CInt(nb), CInt(d * 10), "Qb:" & N(Q / Qb), sQa, "---", "---", Format(M / Mu0, "0.0###"),
             0, "---", "---", k3, 2})
