@@ -11,9 +11,11 @@
 ' - pile: the circular section of diameter D with its bars spread evenly over the circle of
 '   radius D/2 - a (the layout asks for at least 7 bars): equilibrium of the concrete segment at
 '   Rb and the bars at ±Rs gives Mu; utilisation M/Mu, required total area from Mu(As) = M;
-'   shear as above on the square of equal area, stirrups (one hoop: 2 legs) Qsw = 0.75·Rsw·Asw/s·h0.
-' Answered plainly: crack width ("---": not computed), no axial force in the wall (N ratio 0),
-' fields the readers skip carry the section's own intermediate figures. The reports Form3 loads
+'   shear as above on the square of equal area, stirrups (one hoop: 2 legs) Qsw = 0.75·Rsw·Asw/s·h0
+'   (bar diameters and the stirrup step s in mm, a in cm as in Form1).
+' Answered plainly: crack width ("---": not computed, so the crack inputs, load ratios and mesh
+' choices of 1.rms are not read), no axial force in the wall (N ratio 0), fields the readers skip
+' carry the section's own intermediate figures. The reports Form3 loads
 ' (sys$$$s2..s5.rrr for meshes S2..S5, sysvamax.rrr for the pile) are the same texts as RTF.
 Imports System.Math
 
