@@ -4,6 +4,8 @@
 set -e
 cd "$(dirname "$0")/.."
 dotnet build tests/WallTests.vbproj -c Release -v q -nologo -clp:ErrorsOnly
+# The processor description Windows writes at boot, which the licence code reads.
+mono src/bin/Release/net48/regsetup.exe
 export LANG=ru_RU.UTF-8 LC_ALL=ru_RU.UTF-8 MONO_IOMAP=all
 # Stand-ins for the Windows programs the code starts (explorer.exe, cmd): stubs/bin.
 export PATH="$PWD/stubs/bin:$PATH"
