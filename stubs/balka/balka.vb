@@ -109,7 +109,9 @@ Module balka
             "Rb = " & N(Rb) & " кгс/см2, Rbt = " & N(Rbt) & " кгс/см2, Rs = " & N(Rs) & " кгс/см2" & vbCrLf &
             "M = " & N(M / 100000) & " тс*м, Q = " & N(Q / 1000) & " тс" & vbCrLf
         Dim r As New List(Of Object)
-        If h0 <= 0 Or Rb <= 0 Or Rbt <= 0 Or Rs <= 0 Then
+        If M = 0 And Q = 0 Then
+            r.AddRange({"none", "", t, "Qb:0", "---", "---", "---", "0", "1"})
+        ElseIf h0 <= 0 Or Rb <= 0 Or Rbt <= 0 Or Rs <= 0 Then
             r.AddRange({"!", "", t & "Прочность сечения не обеспечена (неверные данные сечения)" & vbCrLf, "Qb:!", "---", "---", "---", "!", "1"})
         Else
             Dim am As Double = M / (Rb * b * h0 ^ 2)
