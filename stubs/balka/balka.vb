@@ -12,7 +12,7 @@
 '   radius D/2 - a (the layout asks for at least 7 bars): equilibrium of the concrete segment at
 '   Rb and the bars at ±Rs gives Mu; utilisation M/Mu, required total area from Mu(As) = M;
 '   shear as above on the square of equal area, stirrups (one hoop: 2 legs) Qsw = 0.75·Rsw·Asw/s·h0
-'   (bar diameters and the stirrup step s in mm, a in cm as in Form1).
+'   (grunt's diameters, cover a and stirrup step s in mm).
 ' Answered plainly: crack width ("---": not computed, so the crack inputs, load ratios and mesh
 ' choices of 1.rms are not read), no axial force in the wall (N ratio 0), fields the readers skip
 ' carry the section's own intermediate figures. The reports Form3 loads
@@ -153,7 +153,7 @@ Module balka
         Dim T_ As Integer = f.Count
         Dim nb As Double = V(f(15)), d As Double = V(f(16)) / 10, stirrups As Boolean = V(f(26)) = 1
         Dim dw As Double = V(f(T_ - 19)) / 10, Rsw As Double = V(f(T_ - 18)), R As Double = V(f(T_ - 14)) * 50
-        Dim a As Double = V(f(T_ - 12)), M As Double = V(f(T_ - 11)), Q As Double = V(f(T_ - 9)), Rs As Double = V(f(T_ - 8))
+        Dim a As Double = V(f(T_ - 12)) / 10, M As Double = V(f(T_ - 11)), Q As Double = V(f(T_ - 9)), Rs As Double = V(f(T_ - 8))
         Dim Rb As Double = V(f(T_ - 6)), Rbt As Double = V(f(T_ - 5)), sw As Double = V(f(T_ - 1)) / 10
         Dim As_ As Double = nb * PI * d ^ 2 / 4, xi As Double, x2 As Double
         Dim Mu0 As Double = Mu(R, R - a, As_, Rb, Rs, xi)
