@@ -1,11 +1,11 @@
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code "
+    ' Command11 "УГВ ?": the groundwater help text (grunt's Command11 twin).
     ''' <summary>
     ''' Declaring each control WithEvents lets handlers attach through Handles clauses. Assigning a
     ''' different control to one of these fields moves those handlers with it.
     ''' </summary>
-    ' Command11 "УГВ ?": the groundwater help text (grunt's Command11 twin).
     Public WithEvents Command11 As System.Windows.Forms.Button
     ''' <summary>
     ''' A trailing number in a name follows the pattern of control-array members, but the name alone
