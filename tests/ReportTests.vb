@@ -1,0 +1,133 @@
+Imports System.Drawing
+Imports wall
+
+Public Class ReportTests
+    Private Shared calculated As Boolean
+
+    ''' <summary>Once per run: types a plain wall (no tooth, no water, one soil layer) into Form1,
+    ''' asks for the full report and clicks "Расчет".</summary>
+    Private Shared Function CalculatedWall() As Form1
+        Dim f = wall.My.MyProject.Forms.Form1
+        f.Show()
+        Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled, 15))
+        If calculated AndAlso f.t2.Text.Contains("*** Расчет ***") Then Return f
+        Dim v = Split("0.4 3 0.5 2.5 0.5 1 2 1.6 2.1 1.8 1 30 0.5 - - - - 0.5 0.3 0.2 0 0 10 0.5 0.5 1.9 32 0 0 0")
+        For i = 0 To 29
+            If v(i) <> "-" Then f.t1(i).Text = v(i)
+        Next
+        f.Check2.Checked = True
+        f.Check3.Checked = False
+        f.Text1(20).Text = "5"
+        f.Text20.Text = "0.5" : f.Text21.Text = "2" : f.tb1.Text = "10"
+        f.Text2(0).Text = "0" : f.Text3.Text = "0" : f.Text4.Text = "0" : f.Text5.Text = "0" : f.Text6.Text = "0"
+        f.ms1.Rows = 2 : f.ms1.Row = 1
+        Dim soil = Split("- Суглинок 5 30 1.8 1.9 30 0")
+        For c = 1 To 7
+            f.ms1.Col = c : f.ms1.Text = soil(c)
+        Next
+        f.Check1.Checked = True
+        f.Command3.PerformClick()
+        calculated = True
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub SchemeDrawsTheCalculatedWall()
+        UI.Run(Sub()
+                   Dim f = CalculatedWall()
+                   ' The results view hides the inputs' frame that holds "Схема".
+                   If Not f.Command14.CanSelect Then f.Command9.PerformClick()
+                   f.Command14.PerformClick()
+                   Dim gr = wall.My.MyProject.Forms.Form_gr
+                   Assert.True(gr.Visible)
+                   ' Under Xvfb without a window manager the window is never activated, so the
+                   ' drawing is asked for with the "Нагрузки" preset.
+                   gr.Command3.PerformClick()
+                   Dim b = CType(gr.p1.Image, Bitmap)
+                   Dim inked = 0
+                   For x = 0 To b.Width - 1 Step 2
+                       For y = 0 To b.Height - 1 Step 2
+                           If b.GetPixel(x, y).ToArgb() <> Color.White.ToArgb() Then inked += 1
+                       Next
+                   Next
+                   Assert.True(inked > 500, inked & " inked pixels")
+                   gr.Close()
+                   Assert.False(gr.Visible)
+               End Sub)
+    End Sub
+
+    ''' <summary>Mono drops a RichTextBox's character formatting when its window handle is first
+    ''' made (on Windows the selection setters make it first), so the tests make it beforehand.</summary>
+    Private Shared Function Report() As Form3
+        Dim f = CalculatedWall()
+        If wall.My.MyProject.Forms.Form3.Visible Then wall.My.MyProject.Forms.Form3.Close()
+        Dim h = wall.My.MyProject.Forms.Form3.R1.Handle
+        f.Command1.PerformClick()
+        Return wall.My.MyProject.Forms.Form3
+    End Function
+
+    Private Shared Function Style(ByVal r As RichTextBox, ByVal marker As String) As String
+        r.Select(r.Text.IndexOf(marker) + 1, 2)
+        Return r.SelectionFont.Style.ToString() & "/" & r.SelectionColor.Name
+    End Function
+
+    <Fact>
+    Public Sub ReportShowsTheCalculationAndReloads()
+        UI.Run(Sub()
+                   Dim f3 = Report()
+                   Assert.True(f3.Visible)
+                   Assert.False(f3.eifk.Enabled)
+                   Dim r = f3.R1
+                   Assert.Contains("Рис.3 Схема нагрузок на стену по I группе ПС", r.Text)
+                   Assert.Equal("Bold/Black", Style(r, "{Расчет"))
+                   Assert.Equal("Bold/Blue", Style(r, "*** Расчет ***"))
+                   Assert.Equal("Underline/Black", Style(r, "Рис.3"))
+                   Assert.StartsWith("Regular/", Style(r, "Исходные данные"))
+
+                   Dim rrr = Module1.stempdir_ & "sys$$$.rrr"
+                   Assert.True(File.Exists(rrr))
+                   r.Text = ""
+                   f3.rfqerrerfrqe.PerformClick()
+                   ' Mono writes the .rrr as plain text with "?" for Cyrillic; the rest comes back.
+                   Assert.Contains("*** ", r.Text)
+                   Assert.Equal("Расчет стены", f3.Frame1.Text)
+                   f3.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FontSizeKeepsTheTextAndEmphasis()
+        UI.Run(Sub()
+                   Dim f3 = Report()
+                   Dim r = f3.R1
+                   Dim t = r.Text
+                   f3.shr14.PerformClick()
+                   Assert.Equal(t, r.Text)
+                   Assert.Equal(14, r.Font.Size)
+                   Assert.True(f3.shr14.Checked And Not f3.shr10.Checked)
+                   Assert.Equal("Bold/Blue", Style(r, "*** Расчет ***"))
+                   f3.Close()
+               End Sub)
+    End Sub
+
+    ''' <summary>The report is saved as RTF beside the project file whose name Form1's title
+    ''' shows: the path is cut out of the title at the right places.</summary>
+    <Fact>
+    Public Sub SaveReportWritesTheRtfBesideTheProject()
+        UI.Run(Sub()
+                   Dim f = CalculatedWall()
+                   Dim title = f.Text
+                   Dim rps = Path.Combine(Path.GetTempPath(), "стена1.rps")
+                   Dim rtf = Path.ChangeExtension(rps, "rtf")
+                   File.Delete(rtf)
+                   f.Text = "ZENMETRO - Расчет подпорной стены ( " & rps & " )"
+                   Dim f3 = Report()
+                   Assert.Equal("Отчеты ( " & rtf & " )", f3.Text)
+                   f3.dsf.PerformClick()
+                   Assert.True(UI.PumpUntil(Function() UI.Dialogs.LastOrDefault() = "Сохранение отчета: Отчет сохранен !", 3))
+                   Assert.True(File.Exists(rtf))
+                   f3.Close()
+                   f.Text = title
+               End Sub)
+    End Sub
+End Class
