@@ -276,7 +276,7 @@ Partial Class Form1
         On Error GoTo 0
         tp = getfileOpen.FileName
         If tp = "" Then Exit Sub
-        If Microsoft.VisualBasic.Right(tp, 14) <> "_ZENMETRO_key.key" Then
+        If Microsoft.VisualBasic.Right(tp, 17) <> "_ZENMETRO_key.key" Then
             MsgBox("В названии файла должно быть _ZENMETRO_key.key.", MsgBoxStyle.Exclamation, "Интернет-ключ")
             On Error GoTo 0
             Exit Sub

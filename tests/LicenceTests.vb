@@ -29,6 +29,19 @@ Public Class LicenceTests
         Next
     End Sub
 
+    ''' <summary>Picks the file in the next file dialog the program opens, as a user would.</summary>
+    Private Shared Sub PickFile(ByVal path As String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Controls.OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown))
+                               If d Is Nothing Then Return
+                               t.Dispose()
+                               d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                               d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
     <Fact>
     Public Sub AcceptingTheAgreementWritesItsRecord()
         UI.Run(Sub()
@@ -104,6 +117,32 @@ Public Class LicenceTests
                    init.SetValue(f, False)
                    f.Text19.Text = ""
                    init.SetValue(f, True)
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A key file is refused unless its name ends as the message asks; then it is copied to the work
+    ''' folder as key.key (read at the next start). The ending is taken from the refusal.
+    ''' </summary>
+    <Fact>
+    Public Sub InternetKeyFileIsCopiedOnlyWhenNamedAsAsked()
+        UI.Run(Sub()
+                   Dim f = Shown()
+                   Dim dir = Path.Combine(Path.GetTempPath(), "wall-keys")
+                   Directory.CreateDirectory(dir)
+                   File.WriteAllText(Path.Combine(dir, "a.key"), "")
+                   PickFile(Path.Combine(dir, "a.key"))
+                   f.m_kl_reg.PerformClick()
+                   Dim refusal = UI.Dialogs.Last()
+                   Assert.StartsWith("Интернет-ключ: В названии файла должно быть ", refusal)
+                   Dim name = Path.Combine(dir, "a" & refusal.Substring(44).TrimEnd("."c))
+                   File.WriteAllText(name, "key")
+                   PickFile(name)
+                   f.m_kl_reg.PerformClick()
+                   Assert.Equal("Интернет-ключ: Ключ скопирован успешно. Для завершения регистрации перезапустите программу.", UI.Dialogs.Last())
+                   Assert.Equal("key", File.ReadAllText(Module1.stempdir_ & "key.key"))
+                   File.Delete(Module1.stempdir_ & "key.key")
+                   Directory.Delete(dir, True)
                End Sub)
     End Sub
 
