@@ -142,6 +142,7 @@ Partial Friend Class Form1
             Next j
         Next i
 
+        obnov()
         yyy()
         ttime = TimeOfDay
         dott = 5
