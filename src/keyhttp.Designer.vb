@@ -9,9 +9,8 @@ Partial Class keyhttp
         '
         'Label1
         '
-        Me.Label1.Location = New System.Drawing.Point(12, 20)
+        Me.Label1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(296, 20)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Загрузка обновлений. Подождите..."
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
