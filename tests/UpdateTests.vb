@@ -79,7 +79,7 @@ Public Class UpdateTests
         files.Add("312/readme.txt", "new readme")
         files.Add("312/history.txt", "new history")
         WithServer(files, Sub()
-                              Dim s_new = Path.Combine(stempdir_ & "new", "")
+                              Dim s_new = stempdir_ & "new"
                               ' The boxes get their first buttons: OK, then Yes (download).
                               Try
                                   wall.My.MyProject.Forms.Form1.wefer.PerformClick()
