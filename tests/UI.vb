@@ -24,7 +24,7 @@ Public Module UI
     ''' <summary>Title and text of each message or input box the program showed, oldest first.</summary>
     Public ReadOnly Dialogs As New List(Of String)
     ''' <summary>Answers for the next boxes: a DialogResult for a message box, a String for an
-    ''' input box. With none queued a message box gets its first button and an input box OK.</summary>
+    ''' input box or a file dialog (its path; Nothing cancels it). With none queued a message box gets its first button and an input box OK.</summary>
     Public ReadOnly Answers As New Queue(Of Object)
     Private answerer As System.Windows.Forms.Timer
 
@@ -32,6 +32,20 @@ Public Module UI
     Private Sub AnswerBoxes()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
+            If f.GetType().Name = "DialogForm" Then
+                ' A file dialog: the answer is the file's path; none cancels it. Its form is
+                ' shown again by the next call, so the mark goes when it hides.
+                f.Tag = "answered"
+                AddHandler f.VisibleChanged, Sub(s, e) If Not CType(s, Form).Visible Then CType(s, Form).Tag = Nothing
+                Dialogs.Add("file: " & f.Text)
+                Dim path = If(Answers.Count > 0, CStr(Answers.Dequeue()), Nothing)
+                If String.IsNullOrEmpty(path) Then Click(CType(f.CancelButton, Button)) : Continue For
+                ' Mono's dialog starts in the Desktop folder and refuses to go on where it is missing.
+                IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
+                f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                Click(CType(f.AcceptButton, Button))
+                Continue For
+            End If
             Dim box = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim input = f.Controls.OfType(Of TextBox)().FirstOrDefault()
             If box Is Nothing AndAlso (input Is Nothing OrElse f.GetType() IsNot GetType(Form)) Then Continue For
@@ -41,13 +55,18 @@ Public Module UI
                 Dialogs.Add(f.Text & ": " & CStr(box.GetValue(f)))
                 Dim buttons = CType(f.GetType().GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button())
                 Dim wanted = If(answer IsNot Nothing, CType(answer, DialogResult), buttons.First(Function(b) b IsNot Nothing).DialogResult)
-                buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = wanted).PerformClick()
+                Click(buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = wanted))
             Else
                 Dialogs.Add(f.Text & ": " & String.Join(" ", f.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
                 If answer IsNot Nothing Then input.Text = CStr(answer)
-                CType(f.AcceptButton, Button).PerformClick()
+                Click(CType(f.AcceptButton, Button))
             End If
         Next
+    End Sub
+
+    ''' <summary>Clicks after this tick, so a box the click opens is answered too.</summary>
+    Private Sub Click(ByVal b As Button)
+        b.BeginInvoke(New Action(AddressOf b.PerformClick))
     End Sub
 
     Public Sub Run(ByVal body As Action)

@@ -1,0 +1,76 @@
+Imports wall
+
+Public Class ProjectFileTests
+    Private Shared Function StartedForm1() As Form1
+        Dim f = wall.My.MyProject.Forms.Form1
+        If Not f.Visible Then f.Show()
+        Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled, 15))
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Save as, then open into a changed window: the inputs and options come back, a second save
+    ''' writes the same file, and Cancel in the Open dialog leaves the window as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedWallOpensAsItWas()
+        UI.Run(Sub()
+                   Dim f = StartedForm1()
+                   Dim first = Path.Combine(Path.GetTempPath(), "wall_first.rps"), second = Path.Combine(Path.GetTempPath(), "wall_second.rps")
+                   File.Delete(first) : File.Delete(second)
+                   f.t1(0).Text = "0.45"
+                   f.t1(1).Text = "2.7"
+                   f.Text20.Text = "0.3"
+                   f.sdgt7.PerformClick()
+                   f.sem(3).PerformClick()
+                   f.jjj.PerformClick()
+                   Dim jjj = f.jjj.Checked
+                   f.m_krep.PerformClick()
+                   Dim g = wall.My.MyProject.Forms.grunt
+                   g.t1_10.Text = "2"
+                   g.Command6.PerformClick()
+                   g.dgv1.Item(1, 0).Value = "Песок"
+                   g.dgv1.Item(2, 0).Value = DBNull.Value
+                   g.Close()
+                   UI.Answers.Enqueue(first)
+                   f.sohrk.PerformClick()
+                   Assert.True(File.Exists(first))
+
+                   f.t1(0).Text = "0.2"
+                   f.t1(1).Text = "1.9"
+                   f.Text20.Text = "0.9"
+                   f.gt.PerformClick()
+                   f.sem(1).PerformClick()
+                   f.jjj.PerformClick()
+                   UI.Answers.Enqueue(Nothing)
+                   f.o.PerformClick()
+                   Assert.Equal("0.2", f.t1(0).Text)
+
+                   UI.Answers.Enqueue(first)
+                   f.o.PerformClick()
+                   Assert.Equal({"0.45", "2.7", "0.3"}, {f.t1(0).Text, f.t1(1).Text, f.Text20.Text})
+                   Assert.True(f.sdgt7.Checked AndAlso Not f.sdgt6.Checked AndAlso Not f.sdgt5.Checked AndAlso Not f.gt.Checked)
+                   Assert.True(f.sem(3).Checked AndAlso Not f.sem(1).Checked)
+                   Assert.Equal(jjj, f.jjj.Checked)
+                   Assert.Equal("Песок", g.dgv1.Item(1, 0).Value)
+
+                   UI.Answers.Enqueue(second)
+                   f.sohrk.PerformClick()
+                   Assert.Equal(File.ReadAllBytes(first), File.ReadAllBytes(second))
+               End Sub)
+    End Sub
+
+    ''' <summary>A file of an older version, without the header, opens with the code's message.</summary>
+    <Fact>
+    Public Sub OlderFileWithoutHeaderOpensWithMessage()
+        UI.Run(Sub()
+                   Dim f = StartedForm1()
+                   Dim old = Path.Combine(Path.GetTempPath(), "wall_old.rps")
+                   File.WriteAllLines(old, Enumerable.Repeat("""0.5""", 21).Concat({"0", "1,2,3,4,5"}))
+                   UI.Answers.Enqueue(old)
+                   f.o.PerformClick()
+                   Assert.Equal("0.5", f.t1(0).Text)
+                   Assert.Contains("Чтение файла: Вы открыли файл, сохраненный в предыдущей версии программы.", UI.Dialogs)
+               End Sub)
+    End Sub
+End Class
