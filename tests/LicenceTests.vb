@@ -30,18 +30,6 @@ Public Class LicenceTests
     End Sub
 
     ''' <summary>Picks the file in the next file dialog the program opens, as a user would.</summary>
-    Private Shared Sub PickFile(ByVal path As String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Modal AndAlso x.Controls.OfType(Of ComboBox)().Any(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown))
-                               If d Is Nothing Then Return
-                               t.Dispose()
-                               d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                               d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                           End Sub
-        t.Start()
-    End Sub
-
     <Fact>
     Public Sub AcceptingTheAgreementWritesItsRecord()
         UI.Run(Sub()
@@ -131,13 +119,13 @@ Public Class LicenceTests
                    Dim dir = Path.Combine(Path.GetTempPath(), "wall-keys")
                    Directory.CreateDirectory(dir)
                    File.WriteAllText(Path.Combine(dir, "a.key"), "")
-                   PickFile(Path.Combine(dir, "a.key"))
+                   UI.Answers.Enqueue(Path.Combine(dir, "a.key"))
                    f.m_kl_reg.PerformClick()
                    Dim refusal = UI.Dialogs.Last()
                    Assert.StartsWith("Интернет-ключ: В названии файла должно быть ", refusal)
                    Dim name = Path.Combine(dir, "a" & refusal.Substring(44).TrimEnd("."c))
                    File.WriteAllText(name, "key")
-                   PickFile(name)
+                   UI.Answers.Enqueue(name)
                    f.m_kl_reg.PerformClick()
                    Assert.Equal("Интернет-ключ: Ключ скопирован успешно. Для завершения регистрации перезапустите программу.", UI.Dialogs.Last())
                    Assert.Equal("key", File.ReadAllText(Module1.stempdir_ & "key.key"))

@@ -1,12 +1,24 @@
 Imports wall
 
 Public Class ProjectFileTests
-    Private Shared Function StartedForm1() As Form1
-        Dim f = wall.My.MyProject.Forms.Form1
-        If Not f.Visible Then f.Show()
-        Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled, 15))
-        Return f
-    End Function
+    ''' <summary>Runs the body on the started program and gives the other tests back the window's
+    ''' inputs as they were, through the program's own Save as and Open.</summary>
+    Private Shared Sub OnForm1(ByVal body As Action(Of Form1))
+        UI.Run(Sub()
+                   Dim f = wall.My.MyProject.Forms.Form1
+                   If Not f.Visible Then f.Show()
+                   Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled, 15))
+                   Dim kept = Path.Combine(Path.GetTempPath(), "wall_kept.rps")
+                   UI.Answers.Enqueue(kept)
+                   f.sohrk.PerformClick()
+                   Try
+                       body(f)
+                   Finally
+                       UI.Answers.Enqueue(kept)
+                       f.o.PerformClick()
+                   End Try
+               End Sub)
+    End Sub
 
     ''' <summary>
     ''' Save as, then open into a changed window: the inputs and options come back, a second save
@@ -14,8 +26,7 @@ Public Class ProjectFileTests
     ''' </summary>
     <Fact>
     Public Sub SavedWallOpensAsItWas()
-        UI.Run(Sub()
-                   Dim f = StartedForm1()
+        OnForm1(Sub(f)
                    Dim first = Path.Combine(Path.GetTempPath(), "wall_first.rps"), second = Path.Combine(Path.GetTempPath(), "wall_second.rps")
                    File.Delete(first) : File.Delete(second)
                    f.t1(0).Text = "0.45"
@@ -63,8 +74,7 @@ Public Class ProjectFileTests
     ''' <summary>A file of an older version, without the header, opens with the code's message.</summary>
     <Fact>
     Public Sub OlderFileWithoutHeaderOpensWithMessage()
-        UI.Run(Sub()
-                   Dim f = StartedForm1()
+        OnForm1(Sub(f)
                    Dim old = Path.Combine(Path.GetTempPath(), "wall_old.rps")
                    File.WriteAllLines(old, Enumerable.Repeat("""0.5""", 21).Concat({"0", "1,2,3,4,5"}))
                    UI.Answers.Enqueue(old)

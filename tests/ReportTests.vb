@@ -10,7 +10,7 @@ Public Class ReportTests
         Dim f = wall.My.MyProject.Forms.Form1
         f.Show()
         Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled, 15))
-        If calculated AndAlso f.t2.Text.Contains("*** Расчет ***") Then Return f
+        If calculated AndAlso f.t2.Text.Contains("*** Расчет ***") AndAlso f.Command14.Enabled Then Return f
         Dim v = Split("0.4 3 0.5 2.5 0.5 1 2 1.6 2.1 1.8 1 30 0.5 - - - - 0.5 0.3 0.2 0 0 10 0.5 0.5 1.9 32 0 0 0")
         For i = 0 To 29
             If v(i) <> "-" Then f.t1(i).Text = v(i)
