@@ -55,6 +55,12 @@ Partial Class grunt
             .lin1.Checked = False : .lin2.Checked = True : .rferfr.Checked = True
             ' The backfill is the top layer; its slope and the surcharge Q2 are grunt's (mm to m).
             .Check3.Checked = Check3.Checked
+            ' Form1's Combo3 handler is inert while a file is open (as when a project is read), so
+            ' the load type is copied without asking K again; K itself is grunt's fkk_.
+            FileOpen(1, stempdir_ & "kr$$$.temp", OpenMode.Input)
+            .Combo3.SelectedIndex = Combo3.SelectedIndex
+            FileClose(1)
+            fkk = fkk_
             .t1(29).Text = _t1_29.Text
             .t1(6).Text = _t1_6.Text
             .t1(24).Text = _t1_24.Text

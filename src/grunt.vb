@@ -133,12 +133,13 @@ Partial Public Class grunt
             Combo3.SelectedIndex = 4
             _t1_29.Visible = True
             Label35.Visible = True
-            ' The free-entry values are kept before being forced to "0" and "100" and restored
+            ' The free-entry values are kept before being forced to "0" and "100000" and restored
             ' when the box is cleared.
             stext20 = Text20.Text
             stext21 = Text21.Text
             Text20.Text = "0"
-            Text21.Text = "100"
+            ' b0 is in mm here (Form1's twin writes "100" in m): the load covers the whole slope.
+            Text21.Text = "100000"
             Combo3.Enabled = False
             Label5.Visible = False
             Label6.Visible = False
