@@ -52,7 +52,10 @@ Partial Class grunt
         krepy(1)
         With Form1
             .stgl.Checked = stgl_.Checked : .stgl1.Checked = stgl1_.Checked : .stgl2.Checked = False
+            ' Passive resistance by the Руководство method on a flat base (Check2 with no angle):
+            ' only then does raschet give derr_grunt.
             .lin1.Checked = False : .lin2.Checked = True : .rferfr.Checked = True
+            .Check2.Checked = True : .t1(20).Text = "0"
             ' The backfill is the top layer; its slope and the surcharge Q2 are grunt's (mm to m).
             .Check3.Checked = Check3.Checked
             ' Form1's Combo3 handler is inert while a file is open (as when a project is read), so
