@@ -50,7 +50,12 @@ Partial Class grunt
 
         ' Form1's inputs are kept in kr$$$.temp while Form1 is used for the passive pressure.
         krepy(1)
+        ' Form1's detailed report (Check1, not in the file) is not wanted in these passes; Form1's
+        ' result pane t2, which raschet rewrites, is put back after.
+        Dim ch1 As Boolean = Form1.Check1.Checked
+        Dim st2 As String = Form1.t2.Text, ct2 As System.Drawing.Color = Form1.t2.BackColor
         With Form1
+            .Check1.Checked = False
             .stgl.Checked = stgl_.Checked : .stgl1.Checked = stgl1_.Checked : .stgl2.Checked = False
             ' Passive resistance by the Руководство method on a flat base (Check2 with no angle):
             ' only then does raschet give derr_grunt.
@@ -74,9 +79,12 @@ Partial Class grunt
             .t1(28).Text = Str(ci(0)) : .t1(27).Text = Str(cii(0))
             ' The retained height h2 is H; the front soil h1 is 0, so the passive height hr = h1 + h
             ' is the slab thickness h, set per layer below. Water is taken here, not in Form1.
-            .t1(3).Text = Str(hk) : .t1(2).Text = "0"
-            If Val(.t1(1).Text) < hk Then .t1(1).Text = Str(hk)
+            .t1(3).Text = Str(hk) : .t1(2).Text = "0" : .t1(1).Text = Str(hk)
+            ' A plain wall that passes proverka: b = 0.5, B1 = 1, B = 2 м, a = 5 см, f = 0.5.
+            .t1(0).Text = "0.5" : .t1(7).Text = "1" : .t1(8).Text = "2" : .Text1(20).Text = "5" : .t1(12).Text = "0.5"
             .tb1.Text = "1000"
+            ' One soil under the base: the layer whose passive pressure is wanted (row 1 of ms1).
+            .t1(10).Text = "1" : .ms1.Rows = 2
         End With
         ' For each layer reaching below the excavation, raschet gives derr_grunt = 2·Er/hr: the
         ' ordinate at the layer's bottom of a passive triangle from the excavation bottom.
@@ -84,6 +92,8 @@ Partial Class grunt
             If zb(j) > hk And Not b_kr Then
                 With Form1
                     .ms1.Row = 1
+                    ' R is not used for the passive pressure, but checkis asks for it.
+                    .ms1.Col = 3 : If Trim(.ms1.Text) = "" Then .ms1.Text = "100"
                     .ms1.Col = 4 : .ms1.Text = Str(gii(j))
                     .ms1.Col = 5 : .ms1.Text = Str(gi(j))
                     .ms1.Col = 6 : .ms1.Text = Str(fi(j))
@@ -100,6 +110,7 @@ Partial Class grunt
         dyas_kr = dyas : dyas_kr_ = dyas_ : dybs_kr = dybs : dybs_kr_ = dybs_
         Dim q1 As Double = dx3s, q2 As Double = dx3s_
         krepy(2)
+        Form1.Check1.Checked = ch1 : Form1.t2.Text = st2 : Form1.t2.BackColor = ct2
         If b_kr Then
             MsgBox("Не выполнен расчет пассивного давления грунта.", MsgBoxStyle.Exclamation, "Расчет заделки") : Exit Sub
         End If
