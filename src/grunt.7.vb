@@ -57,6 +57,8 @@ Partial Class grunt
         With Form1
             .Check1.Checked = False
             .stgl.Checked = stgl_.Checked : .stgl1.Checked = stgl1_.Checked : .stgl2.Checked = False
+            ' Seismicity (dak) reduces the passive pressure by (1 − dak).
+            .sem(1).Checked = _sem1.Checked : .sem(2).Checked = _sem2.Checked : .sem(3).Checked = _sem3.Checked : .sem(4).Checked = _sem4.Checked
             ' Passive resistance by the Руководство method on a flat base (Check2 with no angle):
             ' only then does raschet give derr_grunt.
             .lin1.Checked = False : .lin2.Checked = True : .rferfr.Checked = True
