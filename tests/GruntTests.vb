@@ -20,6 +20,7 @@ Public Class GruntTests
         F1.Show()
         ' The start-up countdown unlocks Form1 and shows its menus, as for a user.
         Assert.True(UI.PumpUntil(Function() F1.Frame1.Enabled AndAlso F1.m_raschet.Visible, 15))
+        kl = F1.kl.Visible
         F1.kl.Visible = False
         F1.m_krep.PerformClick()
         UI.PumpUntil(Function() G.Visible, 2)
@@ -40,7 +41,10 @@ Public Class GruntTests
         G.stgl_.PerformClick()
     End Sub
 
-    Private Shared Sub CloseAll(kl As Boolean)
+    ''' <summary>kl as the start left it, put back after each test.</summary>
+    Private Shared kl As Boolean = True
+
+    Private Shared Sub CloseAll()
         G.Close()
         For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) TypeOf x Is Form_kr OrElse TypeOf x Is Form3).ToList()
             f.Hide()
@@ -58,7 +62,6 @@ Public Class GruntTests
     <Fact>
     Public Sub SheetPileEmbedmentAndMoment()
         UI.Run(Sub()
-                   Dim kl = F1.kl.Visible
                    Try
                        OpenSand()
                        G.CheckBox2.Checked = True
@@ -69,7 +72,7 @@ Public Class GruntTests
                        Assert.Equal("48.6", G.dgv1.Item(8, 1).Value)
                        Assert.Contains("hz = " & G.TextBox5.Text & " мм", wall.My.MyProject.Forms.Form3.R1.Text)
                    Finally
-                       CloseAll(kl)
+                       CloseAll()
                    End Try
                End Sub)
     End Sub
@@ -77,7 +80,6 @@ Public Class GruntTests
     <Fact>
     Public Sub GivenEmbedmentTooShortIsRed()
         UI.Run(Sub()
-                   Dim kl = F1.kl.Visible
                    Try
                        OpenSand()
                        G.CheckBox2.Checked = False
@@ -87,7 +89,7 @@ Public Class GruntTests
                        Assert.Equal(Color.Red, G.TextBox4.BackColor)
                    Finally
                        G.CheckBox1.Checked = False
-                       CloseAll(kl)
+                       CloseAll()
                    End Try
                End Sub)
     End Sub
@@ -95,7 +97,6 @@ Public Class GruntTests
     <Fact>
     Public Sub MissingExcavationDepthIsRefused()
         UI.Run(Sub()
-                   Dim kl = F1.kl.Visible
                    Try
                        OpenSand()
                        G.TextBox1.Text = ""
@@ -106,7 +107,7 @@ Public Class GruntTests
                        Assert.Contains("Расчет заделки: Не задана глубина котлована H.", UI.Dialogs)
                    Finally
                        b_kr = False
-                       CloseAll(kl)
+                       CloseAll()
                    End Try
                End Sub)
     End Sub
@@ -114,7 +115,6 @@ Public Class GruntTests
     <Fact>
     Public Sub SchemeDraws()
         UI.Run(Sub()
-                   Dim kl = F1.kl.Visible
                    Try
                        OpenSand()
                        G.CheckBox2.Checked = False
@@ -128,7 +128,7 @@ Public Class GruntTests
                        Assert.NotNull(kr.p1.Image)
                        Assert.Empty(UI.Dialogs)
                    Finally
-                       CloseAll(kl)
+                       CloseAll()
                    End Try
                End Sub)
     End Sub
