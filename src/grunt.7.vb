@@ -106,7 +106,8 @@ Partial Class grunt
                 derr_grunt = 0
                 krepy(3)
                 pp(j) = derr_grunt
-                If b_err Or Double.IsNaN(pp(j)) Or Double.IsInfinity(pp(j)) Then b_kr = True
+                ' A refused input (proverka, checkis) leaves no positive ordinate.
+                If b_err Or Not (pp(j) > 0) Or Double.IsInfinity(pp(j)) Then b_kr = True
             End If
         Next j
         dyas_kr = dyas : dyas_kr_ = dyas_ : dybs_kr = dybs : dybs_kr_ = dybs_
