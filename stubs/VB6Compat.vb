@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 
 Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
 
-    Public MustInherit Class BaseControlArray(Of T As Control)
+    Public MustInherit Class BaseControlArray(Of T As Class)
         Inherits Component
         Protected ReadOnly members As New Dictionary(Of Short, T)
 
@@ -69,32 +69,17 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
     End Class
 
     Public Class ToolStripMenuItemArray
-        Inherits Component
-        Private ReadOnly members As New Dictionary(Of Short, ToolStripMenuItem)
+        Inherits BaseControlArray(Of ToolStripMenuItem)
         Public Event Click As EventHandler
 
         Public Sub New()
         End Sub
 
         Public Sub New(ByVal container As IContainer)
-            If container IsNot Nothing Then container.Add(Me)
+            MyBase.New(container)
         End Sub
 
-        Default Public ReadOnly Property Item(ByVal index As Short) As ToolStripMenuItem
-            Get
-                Return members(index)
-            End Get
-        End Property
-
-        Public Function GetIndex(ByVal o As Object) As Short
-            For Each kv In members
-                If kv.Value Is o Then Return kv.Key
-            Next
-            Return -1
-        End Function
-
-        Public Sub SetIndex(ByVal o As ToolStripMenuItem, ByVal index As Short)
-            members(index) = o
+        Protected Overrides Sub HookUp(ByVal o As ToolStripMenuItem)
             AddHandler o.Click, Sub(s, e) RaiseEvent Click(s, e)
         End Sub
     End Class
