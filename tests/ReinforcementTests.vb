@@ -110,4 +110,59 @@ Public Class ReinforcementTests
                    End Try
                End Sub)
     End Sub
+
+    ''' <summary>
+    ''' grunt's pile tab: two sand layers under the demo's 2 mm excavation with a surcharge of
+    ''' 10 т/м2, a B25 pile of 500 mm with 8 bars of 20 mm (A400) and hoops of 8 mm. Button4 runs
+    ''' the supports calculation and the module; the shear box holds Q1 over the concrete's
+    ''' Qb = 0.5·Rbt·b·h0 of the square of the pile's area (a = 50 mm).
+    ''' </summary>
+    <Fact>
+    Public Sub Button4ReinforcesThePile()
+        UI.Run(Sub()
+                   Dim f = wall.My.MyProject.Forms.Form1, g = wall.My.MyProject.Forms.grunt
+                   f.Show()
+                   UI.PumpUntil(Function() f.Frame1.Enabled AndAlso f.m_raschet.Visible, 15)
+                   f.m_krep.PerformClick()
+                   UI.PumpUntil(Function() g.Visible, 2)
+                   ' The window manager's activation, which bare Xvfb does not send (grunt_Activated).
+                   g.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {EventArgs.Empty})
+                   Try
+                       g.t1_10.Text = "2"
+                       g.Command6.PerformClick()
+                       For r = 0 To 1
+                           Dim row = {"ИГЭ" & (r + 1), If(r = 0, "1000", "10000"), "1.8", "1.8", "0", "0", "30", "30", "", "", ""}
+                           For c = 0 To 10
+                               g.dgv1.Item(c, r).Value = row(c)
+                           Next
+                       Next
+                       g.TextBox1.Text = "2"
+                       g.CheckBox1.Checked = False
+                       g.CheckBox4.Checked = False
+                       g.Check3.Checked = False
+                       g.Combo3.SelectedIndex = 4
+                       g.stgl_.PerformClick()
+                       g._t1_6.Text = "10" : g.Text20.Text = "0" : g.Text21.Text = "5000"
+                       g.Tab1.SelectedTab = g.TabPage2
+                       g.Check2.Checked = False
+                       g.Check4.Checked = True
+                       g.Combo1.SelectedIndex = 8
+                       g.Combo2.SelectedIndex = 1
+                       g.Combo5.SelectedIndex = 1
+                       g.Combo8.SelectedIndex = 4
+                       g.Combo4.SelectedIndex = 1
+                       UI.Dialogs.Clear()
+                       g.Button4.PerformClick()
+                       Assert.True(UI.PumpUntil(Function() Not g.Timer1.Enabled, 40))
+                       Assert.Empty(Boxes())
+                       Dim q1 = Val(Replace(Mid(g.Label12.Text, InStr(g.Label12.Text, "Q1 = ") + 5), ",", ".")) * 1000
+                       Dim b = 50 * Math.Sqrt(Math.PI) / 2, qb = 0.5 * Val(g._Text2_25.Text) / 10 * b * (b - 5)
+                       Assert.Equal("Qb:" & Format(q1 / qb, "0.0###"), g._Text8_3.Text)
+                       Assert.Matches("^M:0[,.]\d+$", g._Text8_1.Text)
+                       Assert.Equal("---", g._Text8_0.Text)
+                   Finally
+                       g.Close()
+                   End Try
+               End Sub)
+    End Sub
 End Class

@@ -174,13 +174,13 @@ Module balka
             "Требуемая площадь продольной арматуры As = " & need & " см2" & vbCrLf &
             "Qb = 0.5*Rbt*b*h0 = " & N(Qb / 1000) & " тс (b = h = " & N(R * Sqrt(PI)) & " см), Q/Qb = " & N(Q / Qb) & vbCrLf
         If stirrups And Rsw > 0 And sw > 0 And dw > 0 Then
-            sQa = "Qa:" & N(Max(Q - Qb, 0) / (0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0))
+            sQa = "Qa:" & Format(Max(Q - Qb, 0) / (0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0), "0.0###")
             k3 = 0
             t &= "Qsw = 0.75*Rsw*Asw/sw*h0 = " & N(0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0 / 1000) & " тс, " & sQa & vbCrLf
         End If
         t &= "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
         Return New List(Of Object)({False, Format(M, "0.###"), Format(Mu0, "0.###"), N(xi), Format(Q, "0.###"), Format(Qb, "0.###"),
-            need, Format(As_, "0.00"), CInt(nb), CInt(d * 10), "Qb:" & N(Q / Qb), sQa, "---", "---", Format(M / Mu0, "0.0###"),
+            need, Format(As_, "0.00"), CInt(nb), CInt(d * 10), "Qb:" & Format(Q / Qb, "0.0###"), sQa, "---", "---", Format(M / Mu0, "0.0###"),
             0, "---", "---", k3, 2})
     End Function
 End Module
