@@ -230,6 +230,7 @@ Partial Public Class grunt
         Me.Enabled = True
 
 6:      itmz = 0
+        FileClose(1)
 
         ' Colour rule: yellow by default, light green at 0.9 or below, red above 1. Red also
         ' applies to negative values, which stand for "!" results. The checks run in this order,
