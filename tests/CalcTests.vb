@@ -6,13 +6,14 @@ Imports wall
 ''' </summary>
 Public Class CalcTests
     ''' <summary>
-    ''' Opens Form1 as the program does and waits for the countdown to unlock it and for the demo
-    ''' message (Timer3) to be shown and answered, so that it does not pop up over a box of the test.
+    ''' Opens Form1 as the program does and waits for the countdown to unlock it and for the licence
+    ''' check to end (dsys77) with its demo message (Timer3) shown and answered, so that the message
+    ''' does not pop up over a box of the test.
     ''' </summary>
     Friend Shared Function Ready() As Form1
         Dim f = wall.My.MyProject.Forms.Form1
         f.Show()
-        Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled AndAlso f.m_raschet.Visible AndAlso UI.Dialogs.Contains("Сообщение программы: Программа работает в демонстрационном режиме !") AndAlso Not f.Timer3.Enabled, 15))
+        Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled AndAlso f.m_raschet.Visible AndAlso Module1.dsys77 = 4 AndAlso Not f.Timer3.Enabled, 15))
         Return f
     End Function
 
@@ -58,6 +59,9 @@ Public Class CalcTests
         If Not f.eewf.Checked Then f.eewf.PerformClick()
         If f.edwed.Checked Then f.edwed.PerformClick()
         If f.jjj.Checked Then f.jjj.PerformClick()
+        f.m_sdvig_ydk.Checked = False
+        UI.Answers.Enqueue("2.5")
+        f.fvgg.PerformClick()
         UI.Answers.Enqueue("1,2")
         f.kprklkf.PerformClick()
         Assert.Equal("1.2 - Коэффициент привидения расчетных нагрузок к нормативным", f.kprklkf.Text)
