@@ -104,6 +104,8 @@ Partial Public Class grunt
                 pb1.Value = i
                 Application.DoEvents()
                 pb1.Refresh()
+                ' The sheet-pile constants below are keyed on the current row, so it follows i.
+                DBGrid2.CurrentCell = DBGrid2(0, i)
             End If
             If RadioButton6.Checked = True Then
                 ' In check mode the index is forced to the selected row. That row either exits
