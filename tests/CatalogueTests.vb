@@ -28,7 +28,7 @@ Public Class CatalogueTests
                        g.Tab1.SelectedIndex = 2
                        body(g)
                    Finally
-                       g.RadioButton6.Checked = True
+                       g.RadioButton6.Checked = True : g.llmm2_.PerformClick()
                        g.Close()
                        wall.My.MyProject.Forms.Form3.Hide()
                        f1.kl.Visible = kl
@@ -152,6 +152,19 @@ Public Class CatalogueTests
                        g.Button8.PerformClick()
                        Dim W = Math.PI * (0.53 ^ 4 - 0.51 ^ 4) / 32 / 0.53
                        Assert.Equal(Format(M(g) * 0.53 / W / (245 * 101.9716212978 / 1.025), "0.0##"), g.TextBox12.Text)
+                   End Sub)
+    End Sub
+
+    ''' <summary>The raised responsibility level ("Повышенный") counts with Yn = 1.1, as Form1's first level.</summary>
+    <Fact>
+    Public Sub RaisedResponsibilityLevelCountsYn()
+        OnSteelTab(Sub(g)
+                       g.Button7.PerformClick()
+                       g.ComboBox1.SelectedIndex = 3
+                       g.DBGrid2.CurrentCell = g.DBGrid2(0, RowOf(g, "Л5"))
+                       g.llmm1_.PerformClick()
+                       g.Button8.PerformClick()
+                       Assert.Equal(Format(1.1 * M(g) / 0.003 / (305 * 101.9716212978 / 1.025), "0.0##"), g.TextBox12.Text)
                    End Sub)
     End Sub
 End Class
