@@ -41,15 +41,16 @@ Public Class CatalogueTests
     ''' manager, so Mono never activates Form10: the activation is raised here as one would.</summary>
     Private Shared Sub ChooseDocument(ByVal g As grunt, ByVal k As Integer)
         Dim t As New Timer With {.Interval = 50}
+        ' Clicked on every tick while the chooser is open: a click before it is ready does nothing.
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
-                               If f Is Nothing Then Return
-                               t.Stop()
+                               If f Is Nothing OrElse Not f.Visible Then Return
                                GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
                                CType(f.Controls.Find("Button" & k, True)(0), Button).PerformClick()
                            End Sub
         t.Start()
         g.Button6.PerformClick()
+        t.Stop()
     End Sub
 
     ''' <summary>The design moment per metre of wall that grunt's Command3 left in nmspr.</summary>
