@@ -27,11 +27,19 @@ Public Module UI
     ''' input box or a file dialog (its path; Nothing cancels it). With none queued a message box gets its first button and an input box OK.</summary>
     Public ReadOnly Answers As New Queue(Of Object)
     Private answerer As System.Windows.Forms.Timer
+    ' The button each answered box was given and when: a click that a box on top swallowed is
+    ' made again.
+    Private ReadOnly clicked As New Dictionary(Of Form, Tuple(Of Button, DateTime))
 
     ''' <summary>Answers the modal message and input boxes on the UI thread, as a user would.</summary>
     Private Sub AnswerBoxes()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Modal OrElse f.Tag Is "answered" Then Continue For
+            If Not f.Modal Then Continue For
+            If f.Tag Is "answered" Then
+                Dim c As Tuple(Of Button, DateTime) = Nothing
+                If clicked.TryGetValue(f, c) AndAlso (DateTime.Now - c.Item2).TotalSeconds > 1 Then Click(c.Item1)
+                Continue For
+            End If
             If f.GetType().Name = "DialogForm" Then
                 ' A file dialog: the answer is the file's path; none cancels it. Its form is
                 ' shown again by the next call, so the mark goes when it hides.
@@ -55,7 +63,7 @@ Public Module UI
                 Dialogs.Add(f.Text & ": " & CStr(box.GetValue(f)))
                 Dim buttons = CType(f.GetType().GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Button())
                 Dim wanted = If(answer IsNot Nothing, CType(answer, DialogResult), buttons.First(Function(b) b IsNot Nothing).DialogResult)
-                Click(buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = wanted))
+                Click(If(buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.DialogResult = wanted), buttons.First(Function(b) b IsNot Nothing)))
             Else
                 Dialogs.Add(f.Text & ": " & String.Join(" ", f.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
                 If answer IsNot Nothing Then input.Text = CStr(answer)
@@ -66,6 +74,7 @@ Public Module UI
 
     ''' <summary>Clicks after this tick, so a box the click opens is answered too.</summary>
     Private Sub Click(ByVal b As Button)
+        clicked(b.FindForm()) = Tuple.Create(b, DateTime.Now)
         b.BeginInvoke(New Action(AddressOf b.PerformClick))
     End Sub
 
