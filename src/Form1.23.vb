@@ -23,6 +23,9 @@ Partial Friend Class Form1
             bt(i) = CType(Form_gr.Tb1.Items("ToolStripButton" & i), ToolStripButton).Checked
         Next
 
+        ' Mono keeps the old formatting when the same text is set again (Windows replaces it), and
+        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first.
+        Form3.R1.Clear()
         Form3.R1.Text = t2.Text
         Form3.R1.Refresh()
         Form3.R1.SelectionStart = 1

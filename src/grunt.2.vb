@@ -81,6 +81,9 @@ Partial Public Class grunt
         b1 = -Form_kr.ToolStripButton7.Checked
         bpr = -Form_kr.Option1.Checked
 
+        ' Mono keeps the old formatting when the same text is set again (Windows replaces it), and
+        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first.
+        Form3.R1.Clear()
         Form3.R1.Text = t2.Text
         Form3.R1.Refresh()
         ' The selection starts at index 1, so the first character keeps its own formatting.

@@ -9,12 +9,13 @@ Partial Class grunt
     ''' the report: the active pressure of the layers (formula 4 with E = 0), the wall turns about a
     ''' point O below the excavation where the bending moment from the top returns to zero (the
     ''' equilibrium of active and passive pressure), and the embedment is that depth plus 20 % for the
-    ''' counter-pressure below O. On failure b_kr is set.
+    ''' counter-pressure below O. b_kr is cleared first and set on failure.
     ''' </summary>
     Private Sub Command3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command3.Click
         Dim n, j As Integer
         Dim hk, ztot, z, zt As Double
         s13 = vbCrLf
+        b_kr = False
 
         n = dgv1.RowCount
         hk = Val(TextBox1.Text) / 1000

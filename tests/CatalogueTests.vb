@@ -4,7 +4,8 @@ Imports wall
 Public Class CatalogueTests
 
     ''' <summary>Opens grunt from Form1's menu (kl hidden, so the depth is not cut to 2 mm) with two
-    ''' layers, γ = 1.8, φ = 20°, c = 0, under a 2000 mm excavation (the unregistered limit), goes to
+    ''' layers, γ = 1.8, φ = 20°, c = 0, under a 2000 mm excavation (the unregistered limit) and no
+    ''' surcharge, goes to
     ''' its steel tab, runs the body, then closes grunt (it only hides) and puts back kl and the
     ''' catalogue choice.</summary>
     Private Shared Sub OnSteelTab(ByVal body As Action(Of grunt))
@@ -25,6 +26,7 @@ Public Class CatalogueTests
                        g.TextBox1.Text = "2000"
                        g.CheckBox1.Checked = False : g.CheckBox4.Checked = False : g.Check3.Checked = False
                        g.Combo3.SelectedIndex = 4
+                       g._t1_6.Text = ""
                        g.Tab1.SelectedIndex = 2
                        body(g)
                    Finally

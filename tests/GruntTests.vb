@@ -105,6 +105,11 @@ Public Class GruntTests
                        G.Command3.PerformClick()
                        Assert.True(b_kr)
                        Assert.Contains("Расчет заделки: Не задана глубина котлована H.", UI.Dialogs)
+                       ' The refusal does not carry over to the next calculation.
+                       G.TextBox1.Text = "2000"
+                       G.Command3.PerformClick()
+                       Assert.False(b_kr)
+                       Assert.InRange(Val(G.TextBox5.Text), 2219, 2225)
                    Finally
                        b_kr = False
                        CloseAll()
