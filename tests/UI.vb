@@ -1,6 +1,8 @@
 Imports System.Collections.Concurrent
 Imports System.Threading
 
+<Assembly: TestCollectionOrderer("WallTests.ByName", "WallTests")>
+
 ''' <summary>
 ''' Runs each test body on one long-lived STA thread: My.Forms default instances belong to the
 ''' thread that made them, so every test must see the same Form1.
@@ -110,3 +112,13 @@ Public Module UI
         Return condition()
     End Function
 End Module
+
+''' <summary>The test classes share the program's one set of forms, so they run in one order, by
+''' name, rather than in xunit's order, which changes from run to run.</summary>
+Public Class ByName
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal collections As IEnumerable(Of Xunit.Abstractions.ITestCollection)) As IEnumerable(Of Xunit.Abstractions.ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return collections.OrderBy(Function(c) c.DisplayName, StringComparer.Ordinal)
+    End Function
+End Class
