@@ -39,16 +39,16 @@ Public Class CatalogueTests
                End Sub)
     End Sub
 
-    ''' <summary>Clicks Button6 and, in the chooser Form10, the k-th document. Xvfb has no window
-    ''' manager, so Mono never activates Form10: the activation is raised here as one would.</summary>
+    ''' <summary>Clicks Button6 and, in the chooser Form10, the k-th document once the window
+    ''' manager's activation has shown it.</summary>
     Private Shared Sub ChooseDocument(ByVal g As grunt, ByVal k As Integer)
         Dim t As New Timer With {.Interval = 50}
         ' Clicked on every tick while the chooser is open: a click before it is ready does nothing.
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.OfType(Of Form10)().FirstOrDefault()
                                If f Is Nothing OrElse Not f.Visible Then Return
-                               GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
-                               CType(f.Controls.Find("Button" & k, True)(0), Button).PerformClick()
+                               Dim b = CType(f.Controls.Find("Button" & k, True)(0), Button)
+                               If b.Visible Then b.PerformClick()
                            End Sub
         t.Start()
         g.Button6.PerformClick()

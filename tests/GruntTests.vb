@@ -50,7 +50,6 @@ Public Class GruntTests
             f.Hide()
         Next
         F1.kl.Visible = kl
-        F1.Enabled = True
     End Sub
 
     ''' <summary>
@@ -127,9 +126,8 @@ Public Class GruntTests
                        UI.Dialogs.Clear()
                        G.Command14.PerformClick()
                        Dim kr = wall.My.MyProject.Forms.Form_kr
-                       ' Under Xvfb (no window manager) showing it raises no Activated: the user's
-                       ' "Исходные данные" draws it.
-                       kr.Command2.PerformClick()
+                       ' Its activation by the window manager draws it.
+                       Assert.True(UI.PumpUntil(Function() Form.ActiveForm Is kr, 5))
                        Assert.NotNull(kr.p1.Image)
                        Assert.Empty(UI.Dialogs)
                    Finally

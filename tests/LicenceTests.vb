@@ -16,17 +16,11 @@ Public Class LicenceTests
         Return Module1.stempdir_ & f.GetProcessorID() & ".txt"
     End Function
 
-    ''' <summary>
-    ''' Types as the keyboard does: each character's KeyPress, then the character in the box
-    ''' (SendKeys reaches no window here, under Xvfb without a window manager).
-    ''' </summary>
+    ''' <summary>Types on the keyboard (SendKeys) into the box, which has the focus.</summary>
     Private Shared Sub Type(ByVal box As TextBox, ByVal text As String)
-        Dim press = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        For Each c In text
-            Dim e As New KeyPressEventArgs(c)
-            press.Invoke(box, {e})
-            If Not e.Handled Then box.Text &= e.KeyChar
-        Next
+        Assert.True(UI.PumpUntil(Function() box.Focused, 5))
+        SendKeys.SendWait(text)
+        UI.PumpUntil(Function() box.Text = text, 5)
     End Sub
 
     ''' <summary>Picks the file in the next file dialog the program opens, as a user would.</summary>

@@ -124,9 +124,8 @@ Public Class ReinforcementTests
                    f.Show()
                    UI.PumpUntil(Function() f.Frame1.Enabled AndAlso f.m_raschet.Visible, 15)
                    f.m_krep.PerformClick()
-                   UI.PumpUntil(Function() g.Visible, 2)
-                   ' The window manager's activation, which bare Xvfb does not send (grunt_Activated).
-                   g.GetType().GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {EventArgs.Empty})
+                   ' The window manager activates grunt, which fills in the concrete (grunt_Activated).
+                   UI.PumpUntil(Function() Form.ActiveForm Is g, 5)
                    Try
                        g.t1_10.Text = "2"
                        g.Command6.PerformClick()

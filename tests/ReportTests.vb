@@ -39,10 +39,8 @@ Public Class ReportTests
                    If Not f.Command14.CanSelect Then f.Command9.PerformClick()
                    f.Command14.PerformClick()
                    Dim gr = wall.My.MyProject.Forms.Form_gr
-                   Assert.True(gr.Visible)
-                   ' Under Xvfb without a window manager the window is never activated, so the
-                   ' drawing is asked for with the "Нагрузки" preset.
-                   gr.Command3.PerformClick()
+                   ' The window manager activates it, which draws it.
+                   Assert.True(UI.PumpUntil(Function() Form.ActiveForm Is gr, 5))
                    Dim b = CType(gr.p1.Image, Bitmap)
                    Dim inked = 0
                    For x = 0 To b.Width - 1 Step 2

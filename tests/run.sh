@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Builds the program and its tests, runs the tests under Mono and Xvfb on one thread, and ends
-# with the line "N passed, N failed".
+# with the line "N passed, N failed". The Xvfb display runs a window manager (openbox), as every
+# desktop does: it activates the windows, which raises the forms' Activated events.
 set -e
 cd "$(dirname "$0")/.."
 dotnet build tests/WallTests.vbproj -c Release -v q -nologo -clp:ErrorsOnly
@@ -12,7 +13,7 @@ export PATH="$PWD/stubs/bin:$PATH"
 runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 xml=$(mktemp)
 set +e
-xvfb-run -a -s "-screen 0 1600x1200x24" mono "$runner" tests/bin/Release/net48/WallTests.dll -noshadow -parallel none -xml "$xml" "$@"
+xvfb-run -a -s "-screen 0 1600x1200x24" sh -c 'openbox >/dev/null 2>&1 & sleep 1; exec mono "$0" "$@"' "$runner" tests/bin/Release/net48/WallTests.dll -noshadow -parallel none -xml "$xml" "$@"
 rc=$?
 set -e
 passed=$(grep -o 'passed="[0-9]*"' "$xml" | head -1 | grep -o '[0-9]*' || echo 0)
