@@ -12,9 +12,10 @@ Partial Friend Class Form1
         Dim i As Double = dee
         Dim a As Double
 
-        ' A zero angle exits here because Tan(i) is a divisor further down. Only dm3_3, dq3_3,
-        ' dm3_3_, dq3_3_ and dm3_3tr are zeroed; dqh03, dqh33 and dqc3 keep their earlier values.
+        ' A zero angle exits here because Tan(i) is a divisor further down, with the section's
+        ' forces and shears zeroed.
         If dee = 0 Then
+            dqh03 = 0 : dqh33 = 0 : dqc3 = 0
             dm3_3 = 0
             dq3_3 = 0
             dm3_3_ = 0

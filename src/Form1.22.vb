@@ -280,9 +280,11 @@ Partial Friend Class Form1
             S_Res_Kdn = Replace(Format(Val(Replace(S_Res_Kdn, ",", ".")), "0.0##"), ",", ".")
             fkk = Val(S_Res_Kdn)
             t1(6).Text = "АК" & " K=" & S_Res_Kdn
-            ' Replacing Items(1) raises this event again; bcmb3 makes that call return.
+            ' Replacing Items(1) may raise this event again (Windows does, Mono does not); bcmb3
+            ' makes that call return and is cleared after it either way.
             bcmb3 = True
             Combo3.Items(1) = t1(6).Text
+            bcmb3 = False
         End If
         If Combo3.SelectedIndex = 2 Then
             Text21.ReadOnly = True
@@ -397,7 +399,8 @@ Partial Friend Class Form1
     ''' </summary>
     Public Sub gt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles gt.Click, sfg.Click, sdgt.Click, sdgt1.Click, sdgt2.Click, sdgt3.Click, sdgt4.Click, sdgt5.Click, sdgt6.Click, sdgt7.Click, m_fi1.Click
         Dim m As System.Windows.Forms.ToolStripMenuItem
-        t1(12).Text = Replace(CStr(Val(Mid(eventSender.Text, InStr(eventSender.Text, "=") + 1))), ",", ".")
+        ' m_fi1 ("f - другое значение") leaves the value to be typed into t1(12).
+        If eventSender Is m_fi1 Then t1(12).Focus() Else t1(12).Text = Replace(CStr(Val(Mid(eventSender.Text, InStr(eventSender.Text, "=") + 1))), ",", ".")
         For Each m In New System.Windows.Forms.ToolStripMenuItem() {ffr, gt, sfg, sdgt, sdgt1, sdgt2, sdgt3, sdgt4, sdgt5, sdgt6, sdgt7, m_fi1}
             m.Checked = m Is eventSender
         Next m

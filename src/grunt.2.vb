@@ -438,10 +438,12 @@ L1:
 			If LstCache > 0 Then S_Res_Kdn = Strings.Left(S_Res_Kdn, LstCache - 1) & "." & Strings.Right(S_Res_Kdn, Len(S_Res_Kdn) - LstCache)
 			fkk_ = Val(S_Res_Kdn)
             _t1_6.Text = "АК" & " K=" & S_Res_Kdn
-            ' Replacing Items(1) raises SelectedIndexChanged again, and bcmb3 makes that nested
-            ' call exit without asking for K a second time.
+            ' Replacing Items(1) may raise SelectedIndexChanged again (Windows does, Mono does
+            ' not), and bcmb3 makes that nested call exit without asking for K a second time; it is
+            ' cleared after it either way.
             bcmb3 = True
             Combo3.Items(1) = _t1_6.Text
+            bcmb3 = False
 
 		End If
 		If Combo3.SelectedIndex = 2 Then

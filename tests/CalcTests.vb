@@ -102,6 +102,19 @@ Public Class CalcTests
                    Assert.Equal(0.856, Val(f.Text22(0).Text.Replace(",", ".")), 3)
                    Assert.Equal(0.435, Val(f.Text22(2).Text.Replace(",", ".")), 3)
                    Assert.Equal(System.Drawing.Color.Lime, f.Text22(0).BackColor)
+                   ' Sliding by СП43 with cI > 0: Ydk = 0.67 unless m_sdvig_ydk is ticked.
+                   Assert.Contains("Fsr = Fu*tg(Ydk*ФI-Бета)+B*CI+Er", t)
+                   f.m_sdvig_ydk.PerformClick()
+                   Assert.True(f.m_sdvig_ydk.Checked)
+                   f.Command3.PerformClick()
+                   Assert.Contains("Fsr = Fu*tg(ФI-Бета)+B*CI+Er", f.t2.Text)
+                   ' By Velichkin and Kozlov, with the friction preset "f = 0.45".
+                   f.lin1.PerformClick()
+                   f.sdgt2.PerformClick()
+                   Assert.Equal("0.45", f.t1(12).Text)
+                   f.Command3.PerformClick()
+                   Assert.Equal(0.45, Num(f.t2.Text, "Коэффициент трения подошвы по грунту = "), 3)
+                   Assert.Contains("Fsr = P(I)*Коэф.тр.+Pb2(I) = ", f.t2.Text)
                End Sub)
     End Sub
 
@@ -188,7 +201,13 @@ Public Class CalcTests
                    Assert.Equal("3.5", f.Text21.Text)
                    f.Command3.PerformClick()
                    Assert.Equal(4.768, Num(f.t2.Text, "Q2(ya1) = "), 3)
+                   ' АК with its K, then the user's own load again.
+                   UI.Answers.Enqueue("11")
+                   f.Combo3.SelectedIndex = 1
+                   Assert.Equal("АК K=11.0", f.t1(6).Text)
                    f.Combo3.SelectedIndex = 4
+                   Assert.Equal("", f.t1(6).Text)
+                   Assert.False(f.t1(6).ReadOnly)
                End Sub)
     End Sub
 
