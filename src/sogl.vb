@@ -25,6 +25,8 @@ Public Class sogl
 
         b_sogla = False
 
+        ' The menu left Form1 disabled, and a disabled form ignores Close() under Mono.
+        Form1.Enabled = True
         Form1.Close()
 
         Me.Close()

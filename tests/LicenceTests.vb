@@ -58,15 +58,12 @@ Public Class LicenceTests
                                                          End Sub
                    f.ToolStripMenuItem3.PerformClick()
                    Dim s = wall.My.MyProject.Forms.sogl
-                   ' Mono drops Close() on a disabled form (Windows closes it), so Form1, disabled by
-                   ' the menu item, is enabled again here to let sogl's close reach it.
-                   f.Enabled = True
+                   Assert.False(f.Enabled)
                    AddHandler f.FormClosing, keep
                    Try
                        s.Button2.PerformClick()
                    Finally
                        RemoveHandler f.FormClosing, keep
-                       f.Enabled = True
                    End Try
                    Assert.Contains("Соглашение: Для работы с программой необходимо принять соглашение.", UI.Dialogs)
                    Assert.False(File.Exists(Record(f)))
