@@ -142,6 +142,8 @@ Partial Friend Class Form1
             Next j
         Next i
 
+        ' The meshes' bars start at 12 mm.
+        Combo4.SelectedIndex = 1 : Combo5.SelectedIndex = 1 : Combo7.SelectedIndex = 1 : Combo8.SelectedIndex = 1 : Combo9.SelectedIndex = 1 : Combo10.SelectedIndex = 1
         obnov()
         yyy()
         ttime = TimeOfDay

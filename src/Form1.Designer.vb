@@ -1483,19 +1483,19 @@ Partial Class Form1
         Me._Text1_2.Visible = False
         Me.P1.Controls.Add(Me._Text1_2)
         Me._Label6_0.Name = "_Label6_0"
-        Me._Label6_0.Location = New System.Drawing.Point(400, 232)
-        Me._Label6_0.Size = New System.Drawing.Size(40, 18)
-        Me._Label6_0.Visible = False
+        Me._Label6_0.Location = New System.Drawing.Point(8, 350)
+        Me._Label6_0.Size = New System.Drawing.Size(124, 18)
+        Me._Label6_0.Text = "Стенка S2 / S1, мм"
         Me.P1.Controls.Add(Me._Label6_0)
         Me._Label6_8.Name = "_Label6_8"
-        Me._Label6_8.Location = New System.Drawing.Point(400, 232)
-        Me._Label6_8.Size = New System.Drawing.Size(40, 18)
-        Me._Label6_8.Visible = False
+        Me._Label6_8.Location = New System.Drawing.Point(136, 350)
+        Me._Label6_8.Size = New System.Drawing.Size(124, 18)
+        Me._Label6_8.Text = "Плита S3, S4, мм"
         Me.P1.Controls.Add(Me._Label6_8)
         Me._Label3_1.Name = "_Label3_1"
-        Me._Label3_1.Location = New System.Drawing.Point(400, 232)
-        Me._Label3_1.Size = New System.Drawing.Size(40, 18)
-        Me._Label3_1.Visible = False
+        Me._Label3_1.Location = New System.Drawing.Point(264, 350)
+        Me._Label3_1.Size = New System.Drawing.Size(124, 18)
+        Me._Label3_1.Text = "Зуб S5, мм"
         Me.P1.Controls.Add(Me._Label3_1)
         Me._Label3_2.Name = "_Label3_2"
         Me._Label3_2.Location = New System.Drawing.Point(400, 232)
@@ -1562,6 +1562,11 @@ Partial Class Form1
         Me.Combo1.Items.AddRange(New Object() {"B10", "B15", "B20", "B25", "B30", "B35", "B40", "B45", "B50", "B55", "B60", "Задать вручную"})
         Me.Combo2.Items.AddRange(New Object() {"2142 (A240)", "3570 (A400)", "4437 (A500)", "4233 (B500)"})
         Me.Combo6.Items.AddRange(New Object() {"2448 (A240)", "4080 (A400)", "5100 (A500)", "5100 (B500)"})
+        ' The meshes' bar diameters, mm, under the labels of their pairs: Combo5 / Combo4 the stem's
+        ' faces S1 / S2, Combo7 / Combo8 the slab, Combo9 / Combo10 the tooth (balka reads the index).
+        Dim ds() As Object = {"10", "12", "14", "16", "18", "20", "22", "25", "28", "32", "36", "40"}
+        Me.Combo4.Items.AddRange(ds) : Me.Combo5.Items.AddRange(ds) : Me.Combo7.Items.AddRange(ds)
+        Me.Combo8.Items.AddRange(ds) : Me.Combo9.Items.AddRange(ds) : Me.Combo10.Items.AddRange(ds)
         Me.Combo3.Items.AddRange(New Object() {"СК", "АК", "НК-80", "НГ-60", "Нагрузка пользователя"})
         Me.Combo3.SelectedIndex = 4
         ' The item the licence routines select is hidden text that the source does not hold; an empty

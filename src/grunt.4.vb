@@ -182,7 +182,7 @@ Partial Public Class grunt
 
             kz = InStr(1, rs, ",", CompareMethod.Text) : If kz > 0 Then rs = Strings.Left(rs, kz - 1) & "." & Strings.Right(rs, Len(rs) - kz)
 
-            rs2 = Val(rs)
+            If k < 1 Then rs2 = Val(rs)
 
         End If
 
@@ -197,7 +197,7 @@ Partial Public Class grunt
 
             kz = InStr(1, rs, ",", CompareMethod.Text) : If kz > 0 Then rs = Strings.Left(rs, kz - 1) & "." & Strings.Right(rs, Len(rs) - kz)
 
-            rs1 = Val(rs)
+            If k < 1 Then rs1 = Val(rs)
 
         End If
 

@@ -75,6 +75,31 @@ Public Class ReinforcementTests
                    Dim t = f.t2.Text, s1 = t.LastIndexOf("Сетка S1")
                    Dim part = t.Substring(s1, t.IndexOf("Сетка S2", s1) - s1)
                    Assert.True(part.Contains("Требуемая площадь") Or part.Contains("нет расчетного усилия"), part)
+
+                   ' The crack check (edee) with a long-lasting limit of 0.1 mm (mksewji): a 0.15 m
+                   ' stem cracks (S2, bars from Combo4), its widths grow with the bars from 10 to
+                   ' 12 mm and pass the limit; the 0.4 m slab (S3) stays below Mcrc.
+                   f.Check1.Checked = False
+                   f.edee.PerformClick()
+                   UI.Answers.Enqueue("0.1")
+                   f.mksewji.PerformClick()
+                   f.t1(0).Text = "0.15"
+                   Dim widths As New List(Of Double)
+                   For Each i In {0, 1}
+                       f.Combo4.SelectedIndex = i
+                       f.Command8.PerformClick()
+                       Assert.True(UI.PumpUntil(Function() Not f.Timer1.Enabled, 60))
+                       Assert.StartsWith("Acrc:", f.Text23.Text)
+                       widths.Add(Val(f.Text23.Text.Substring(5)))
+                   Next
+                   Assert.True(widths(1) > widths(0) AndAlso widths(0) > 1, String.Join(" ", widths))
+                   Assert.Equal(System.Drawing.Color.Red, f.Text23.BackColor)
+                   t = f.t2.Text
+                   Dim s3 = t.LastIndexOf("Сетка S3")
+                   part = t.Substring(s3, t.IndexOf("Сетка S4", s3) - s3)
+                   Assert.Contains("(М < Mcrc)", part)
+                   Assert.DoesNotContain("acrc", part)
+                   f.edee.PerformClick()
                    f.Command7.PerformClick()
                    Assert.False(f.Frame3.Visible)
                End Sub)
@@ -159,6 +184,23 @@ Public Class ReinforcementTests
                        Assert.Equal("Qb:" & Format(q1 / qb, "0.0###"), g._Text8_3.Text)
                        Assert.Matches("^M:0[,.]\d+$", g._Text8_1.Text)
                        Assert.Equal("---", g._Text8_0.Text)
+
+                       ' The crack check, piles 3 m apart: a width within the limits; with 30 т/м2 on
+                       ' top and bars of 12 mm the steel's stress passes Rs,ser.
+                       g.CheckBox3.Checked = True
+                       g.TextBox7.Text = "3000"
+                       g.Button4.PerformClick()
+                       Assert.True(UI.PumpUntil(Function() Not g.Timer1.Enabled, 40))
+                       Assert.Matches("^Acrc:0[,.]\d*[1-9]\d* \(продолж\.\)$", g.Text23.Text)
+                       Assert.Matches("^Acrc:0[,.]\d*[1-9]\d* \(непродолж\.\)$", g.Text24.Text)
+                       g.Tab1.SelectedIndex = 0
+                       g._t1_6.Text = "30"
+                       g.Tab1.SelectedTab = g.TabPage2
+                       g.Combo8.SelectedIndex = 0
+                       g.Button4.PerformClick()
+                       Assert.True(UI.PumpUntil(Function() Not g.Timer1.Enabled, 40))
+                       Assert.Equal("Acrc:Gs! (продолж.)", g.Text23.Text)
+                       Assert.Equal(System.Drawing.Color.Red, g.Text23.BackColor)
                    Finally
                        g.Close()
                    End Try

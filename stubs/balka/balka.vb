@@ -13,14 +13,25 @@
 '   Rb and the bars at ±Rs gives Mu; utilisation M/Mu, required total area from Mu(As) = M;
 '   shear as above on the square of equal area, stirrups (one hoop: 2 legs) Qsw = 0.75·Rsw·Asw/s·h0
 '   (grunt's diameters, cover a and stirrup step s in mm).
-' Answered plainly: crack width ("---": not computed, so the crack inputs, load ratios and mesh
-' choices of 1.rms are not read), no axial force in the wall (N ratio 0), fields the readers skip
-' carry the section's own intermediate figures. The reports Form3 loads
-' (sys$$$s2..s5.rrr for meshes S2..S5, sysvamax.rrr for the pile) are the same texts as RTF.
+' - cracks, when the caller asks (Form1: header line 8 "#TRUE#"; grunt: its first line "#TRUE#"):
+'   M(II) = M/k1 (k1 = M(I)/M(II)), M(long) = k2·M(II); Mcrc = Rbt,ser·Wpl with Wpl = 1.3·W (W of
+'   the rectangle b·h²/6, of the pile's circle πD³/32); M(II) <= Mcrc gives "М < Mcrc"; else
+'   σs = M(II)/(zs·As), zs = 0.8·h0, As the tension steel (the required area of a mesh, the
+'   pile's bars on the tension side), σs > Rs,ser gives "Rs,ser < Gs"; else the widths
+'   acrc = φ1·φ2·φ3·ψs·σs/Es·ls, φ2 = 0.5, φ3 = 1, ψs = 1 - 0.8·Mcrc/M, ls = 0.5·Abt/As·ds within
+'   10ds..40ds and 10..40 cm (Abt half the section): long-lasting acrc(M(long), φ1 = 1.4), short
+'   acrc(M(II), 1) - acrc(M(long), 1) + the long-lasting one, each answered as its share of the
+'   caller's limit (short: mksewji1, long: mksewji) after "Acrc:". The bar diameter ds of a mesh
+'   is its combo's index (idxA) in the list 10..40 mm.
+' Answered plainly: no axial force in the wall (N ratio 0); fields the readers skip carry the
+' section's own intermediate figures. The reports Form3 loads (sys$$$s2..s5.rrr for meshes
+' S2..S5, sysvamax.rrr for the pile) are the same texts as RTF.
 Imports System.Math
 
 Module balka
     Const Es As Double = 2040000  ' кгс/см2 (200 000 МПа)
+    ' The bar diameters of Form1's mesh combos (Combo4/5/7/8/9/10), mm.
+    ReadOnly Diameters() As Double = {10, 12, 14, 16, 18, 20, 22, 25, 28, 32, 36, 40}
 
     Sub Main(ByVal args() As String)
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
@@ -100,6 +111,10 @@ Module balka
 
     ' One wall mesh: As, μ, report, Qb ratio, Qa, two crack fields, M and Mult, (N ratio).
     Function Mesh(ByVal f As List(Of String), ByVal k As Integer, ByVal withN As Boolean) As List(Of Object)
+        ' Header lines j = 5.. are at f.Count - 85 + j, before the five blocks.
+        Dim c() As String = {"---", "---"}, asked As Boolean = f(f.Count - 77) = "#TRUE#"
+        Dim lim1 As Double = V(f(f.Count - 80)), lim2 As Double = V(f(f.Count - 79))
+        Dim Rsser As Double = V(f(f.Count - 74)), Rbtser As Double = V(f(f.Count - 72))
         Dim M As Double = V(f(k + 2)), Q As Double = V(f(k + 3)), Rs As Double = V(f(k + 4))
         Dim a As Double = V(f(k + 5)), Rb As Double = V(f(k + 6)), Rbt As Double = V(f(k + 7))
         Dim h As Double = V(f(k + 8)) * 100, b As Double = V(f(k + 9)) * 100, h0 As Double = h - a
@@ -108,9 +123,11 @@ Module balka
         Dim t As String = "b = " & N(b) & " см, h = " & N(h) & " см, a = " & N(a) & " см, h0 = h - a = " & N(h0) & " см" & vbCrLf &
             "Rb = " & N(Rb) & " кгс/см2, Rbt = " & N(Rbt) & " кгс/см2, Rs = " & N(Rs) & " кгс/см2" & vbCrLf &
             "M = " & N(M / 100000) & " тс*м, Q = " & N(Q / 1000) & " тс" & vbCrLf
+        Dim ds As Double = Diameters(Max(0, CInt(V(f(k + 12))))) / 10, k1 As Double = V(f(k)), k2 As Double = V(f(k + 1))
         Dim r As New List(Of Object)
         If M = 0 And Q = 0 Then
-            r.AddRange({"none", "", t, "Qb:0", "---", "---", "---", "0", "1"})
+            If asked Then c = Cracks(0, k1, k2, 1.3 * b * h ^ 2 / 6, Rbtser, Rsser, 0, 0, 0, ds, lim1, lim2, t)
+            r.AddRange({"none", "", t, "Qb:0", "---", c(0), c(1), "0", "1"})
         ElseIf h0 <= 0 Or Rb <= 0 Or Rbt <= 0 Or Rs <= 0 Then
             r.AddRange({"!", "", t & "Прочность сечения не обеспечена (неверные данные сечения)" & vbCrLf, "Qb:!", "---", "---", "---", "!", "1"})
         Else
@@ -126,9 +143,13 @@ Module balka
                 sMu = Format(As_ / (b * h0) * 100, "0.00#")
                 t &= "ξ = 1 - (1 - 2*Aм)^0.5 = " & N(xi) & " < ξR" & vbCrLf & "Прочность сечения обеспечена" & vbCrLf &
                     "Требуемая площадь растянутой арматуры As = Rb*b*ξ*h0/Rs = " & sA & " см2 (μ = " & sMu & " %)" & vbCrLf
+                If asked Then c = Cracks(M, k1, k2, 1.3 * b * h ^ 2 / 6, Rbtser, Rsser, 0.8 * h0, As_, b * h / 2, ds, lim1, lim2, t)
+            ElseIf asked Then
+                c = Cracks(M, k1, k2, 1.3 * b * h ^ 2 / 6, Rbtser, Rsser, 0, 0, 0, ds, lim1, lim2, t)
             End If
-            t &= "Qb = 0.5*Rbt*b*h0 = " & N(Qb / 1000) & " тс, Q/Qb = " & N(Q / Qb) & vbCrLf & "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
-            r.AddRange({sA, sMu, t, "Qb:" & N(Q / Qb), "---", "---", "---", Format(M, "0.###"), Format(Mult, "0.###")})
+            t &= "Qb = 0.5*Rbt*b*h0 = " & N(Qb / 1000) & " тс, Q/Qb = " & N(Q / Qb) & vbCrLf
+            If Not asked Then t &= "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
+            r.AddRange({sA, sMu, t, "Qb:" & N(Q / Qb), "---", c(0), c(1), Format(M, "0.###"), Format(Mult, "0.###")})
         End If
         If withN Then r.Add("0")
         Return r
@@ -178,9 +199,43 @@ Module balka
             k3 = 0
             t &= "Qsw = 0.75*Rsw*Asw/sw*h0 = " & N(0.75 * Rsw * 2 * PI * dw ^ 2 / 4 / sw * h0 / 1000) & " тс, " & sQa & vbCrLf
         End If
-        t &= "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
+        ' Cracks: the bars of the tension half, their centroid 2(R - a)/π beyond the centre.
+        Dim c() As String = {"---", "---"}
+        If f(0) = "#TRUE#" Then
+            c = Cracks(M, V(f(45)), V(f(T_ - 10)), 1.3 * PI * (2 * R) ^ 3 / 32, V(f(36)), V(f(38)), 0.8 * (R + 2 * (R - a) / PI), As_ / 2, PI * R ^ 2 / 2, d, V(f(43)), V(f(44)), t)
+        Else
+            t &= "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
+        End If
         Return New List(Of Object)({False, Format(M, "0.###"), Format(Mu0, "0.###"), N(xi), Format(Q, "0.###"), Format(Qb, "0.###"),
-            need, Format(As_, "0.00"), CInt(nb), CInt(d * 10), "Qb:" & Format(Q / Qb, "0.0###"), sQa, "---", "---", Format(M / Mu0, "0.0###"),
+            need, Format(As_, "0.00"), CInt(nb), CInt(d * 10), "Qb:" & Format(Q / Qb, "0.0###"), sQa, c(0), c(1), Format(M / Mu0, "0.0###"),
             0, "---", "---", k3, 2})
+    End Function
+
+    ' The crack check (see the header; kgf, cm, limits in mm): the long-lasting and the short
+    ' field, its lines added to t. zs = 0 means no tension steel was found.
+    Function Cracks(ByVal M As Double, ByVal k1 As Double, ByVal k2 As Double, ByVal Wpl As Double, ByVal Rbtser As Double, ByVal Rsser As Double,
+                    ByVal zs As Double, ByVal As_ As Double, ByVal Abt As Double, ByVal ds As Double, ByVal lim1 As Double, ByVal lim2 As Double, ByRef t As String) As String()
+        Dim M2 As Double = M / k1, Ml As Double = k2 * M2, Mcrc As Double = Rbtser * Wpl
+        t &= "Трещиностойкость: M(II) = M/" & N(k1) & " = " & N(M2 / 100000) & " тс*м, M(дл) = " & N(k2) & "*M(II) = " & N(Ml / 100000) &
+            " тс*м, Mcrc = Rbt,ser*Wpl = " & N(Mcrc / 100000) & " тс*м" & vbCrLf
+        If M2 <= Mcrc Then
+            t &= "M(II) <= Mcrc: трещины не образуются (М < Mcrc)" & vbCrLf
+            Return {"М < Mcrc", "М < Mcrc"}
+        End If
+        If zs = 0 Then
+            t &= "Ширина раскрытия трещин не рассчитывалась: нет растянутой арматуры" & vbCrLf
+            Return {"---", "---"}
+        End If
+        t &= "σs = M(II)/(zs*As) = " & N(M2 / (zs * As_)) & " кгс/см2, zs = 0.8*h0 = " & N(zs) & " см, As = " & Format(As_, "0.00") & " см2, ds = " & N(ds * 10) & " мм" & vbCrLf
+        If M2 / (zs * As_) > Rsser Then
+            t &= "σs > Rs,ser = " & N(Rsser) & " кгс/см2 (Rs,ser < Gs)" & vbCrLf
+            Return {"Acrc:Rs,ser < Gs", "Acrc:Rs,ser < Gs"}
+        End If
+        Dim ls As Double = Min(Max(0.5 * Abt / As_ * ds, Max(10 * ds, 10)), Min(40 * ds, 40))
+        ' The width in mm under the moment Mx; none below Mcrc.
+        Dim acrc = Function(Mx As Double, phi1 As Double) If(Mx <= Mcrc, 0, phi1 * 0.5 * (1 - 0.8 * Mcrc / Mx) * Mx / (zs * As_) / Es * ls * 10)
+        Dim along As Double = acrc(Ml, 1.4), ashort As Double = acrc(M2, 1) - acrc(Ml, 1) + along
+        t &= "ls = " & N(ls) & " см, acrc,дл = " & N(along) & " мм (допустимо " & N(lim2) & "), acrc,непр = " & N(ashort) & " мм (допустимо " & N(lim1) & ")" & vbCrLf
+        Return {"Acrc:" & Format(along / lim2, "0.0###"), "Acrc:" & Format(ashort / lim1, "0.0###")}
     End Function
 End Module
