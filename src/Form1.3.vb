@@ -35,7 +35,7 @@ Partial Friend Class Form1
     Public WithEvents _t1_15 As System.Windows.Forms.TextBox
     Public WithEvents _t1_14 As System.Windows.Forms.TextBox
     Public WithEvents _t1_13 As System.Windows.Forms.TextBox
-    ' Command5: no job the code implies; hidden.
+    ' Command5 "Подбор": the selection of b, h, B1 and B up to t1(13)–t1(16) (Form1.26.vb).
     Public WithEvents Command5 As System.Windows.Forms.Button
     Public WithEvents _t1_12 As System.Windows.Forms.TextBox
     Public WithEvents _t1_11 As System.Windows.Forms.TextBox

@@ -952,29 +952,25 @@ Partial Class Form1
         Me.Image1.Size = New System.Drawing.Size(300, 110)
         Me.Frame1.Controls.Add(Me.Image1)
         Me._t1_13.Name = "_t1_13"
-        Me._t1_13.Location = New System.Drawing.Point(320, 686)
-        Me._t1_13.Size = New System.Drawing.Size(60, 20)
-        Me._t1_13.Visible = False
+        Me._t1_13.Location = New System.Drawing.Point(470, 688)
+        Me._t1_13.Size = New System.Drawing.Size(50, 20)
         Me.Frame1.Controls.Add(Me._t1_13)
         Me._t1_14.Name = "_t1_14"
-        Me._t1_14.Location = New System.Drawing.Point(320, 686)
-        Me._t1_14.Size = New System.Drawing.Size(60, 20)
-        Me._t1_14.Visible = False
+        Me._t1_14.Location = New System.Drawing.Point(525, 688)
+        Me._t1_14.Size = New System.Drawing.Size(50, 20)
         Me.Frame1.Controls.Add(Me._t1_14)
         Me._t1_15.Name = "_t1_15"
-        Me._t1_15.Location = New System.Drawing.Point(320, 686)
-        Me._t1_15.Size = New System.Drawing.Size(60, 20)
-        Me._t1_15.Visible = False
+        Me._t1_15.Location = New System.Drawing.Point(470, 714)
+        Me._t1_15.Size = New System.Drawing.Size(50, 20)
         Me.Frame1.Controls.Add(Me._t1_15)
         Me._t1_16.Name = "_t1_16"
-        Me._t1_16.Location = New System.Drawing.Point(320, 686)
-        Me._t1_16.Size = New System.Drawing.Size(60, 20)
-        Me._t1_16.Visible = False
+        Me._t1_16.Location = New System.Drawing.Point(525, 714)
+        Me._t1_16.Size = New System.Drawing.Size(50, 20)
         Me.Frame1.Controls.Add(Me._t1_16)
         Me.Label43.Name = "Label43"
-        Me.Label43.Location = New System.Drawing.Point(320, 686)
-        Me.Label43.Size = New System.Drawing.Size(60, 18)
-        Me.Label43.Visible = False
+        Me.Label43.Location = New System.Drawing.Point(320, 691)
+        Me.Label43.Size = New System.Drawing.Size(145, 18)
+        Me.Label43.Text = "bmax / hmax, м"
         Me.Frame1.Controls.Add(Me.Label43)
         Me._Label3_3.Name = "_Label3_3"
         Me._Label3_3.Location = New System.Drawing.Point(320, 686)
@@ -982,9 +978,9 @@ Partial Class Form1
         Me._Label3_3.Visible = False
         Me.Frame1.Controls.Add(Me._Label3_3)
         Me.Label42.Name = "Label42"
-        Me.Label42.Location = New System.Drawing.Point(320, 686)
-        Me.Label42.Size = New System.Drawing.Size(60, 18)
-        Me.Label42.Visible = False
+        Me.Label42.Location = New System.Drawing.Point(320, 717)
+        Me.Label42.Size = New System.Drawing.Size(145, 18)
+        Me.Label42.Text = "B1max / Bmax, м"
         Me.Frame1.Controls.Add(Me.Label42)
         Me.Label28.Name = "Label28"
         Me.Label28.Location = New System.Drawing.Point(320, 686)
@@ -992,9 +988,9 @@ Partial Class Form1
         Me.Label28.Visible = False
         Me.Frame1.Controls.Add(Me.Label28)
         Me.Command5.Name = "Command5"
-        Me.Command5.Location = New System.Drawing.Point(320, 686)
-        Me.Command5.Size = New System.Drawing.Size(60, 24)
-        Me.Command5.Visible = False
+        Me.Command5.Location = New System.Drawing.Point(472, 650)
+        Me.Command5.Size = New System.Drawing.Size(110, 28)
+        Me.Command5.Text = "Подбор"
         Me.Frame1.Controls.Add(Me.Command5)
         Me.Command6.Name = "Command6"
         Me.Command6.Location = New System.Drawing.Point(320, 686)
@@ -1599,6 +1595,7 @@ Partial Class Form1
         Me.Image4.Visible = False
         Me.PictureBox1.Visible = False
         Me.pb1.Visible = False
+        Me.pb1.SetBounds(320, 744, 255, 16)
         Me.Frame1.Enabled = False
         Me.Frame2.Enabled = False
         Me.Frame3.Visible = False
@@ -1722,7 +1719,7 @@ Partial Class Form1
         Me.Controls.Add(Me.Image4)
         Me.Controls.Add(Me.Image3)
         Me.Controls.Add(Me.PictureBox1)
-        Me.Controls.Add(Me.pb1)
+        Me.Frame1.Controls.Add(Me.pb1)
         Me.Controls.Add(Me.MainMenu1)
         Me.MainMenuStrip = Me.MainMenu1
         Me.Name = "Form1"

@@ -211,4 +211,50 @@ Public Class CalcTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Подбор (Command5): with Q2 = 2 т/м2 the wall slides at B = 1.6 and 1.7 m; the selection
+    ''' up to Bmax = 2.1 m keeps the least concrete that passes, B = 1.8 m, and reports it.
+    ''' </summary>
+    <Fact>
+    Public Sub SelectionWidensTheBaseUntilTheWallPasses()
+        UI.Run(Sub()
+                   Dim f = Ready()
+                   EnterWall(f)
+                   f.t1(6).Text = "2"
+                   f.t1(8).Text = "1.6"
+                   f.t1(16).Text = "2.1"
+                   f.Command3.PerformClick()
+                   Assert.True(f.t2.BackColor.Equals(System.Drawing.Color.Red))
+                   UI.Dialogs.Clear()
+                   f.Command5.PerformClick()
+                   Assert.Equal("1.8", f.t1(8).Text)
+                   Assert.Equal({"0.3", "0.4", "1.3"}, {f.t1(0).Text, f.t1(4).Text, f.t1(7).Text})
+                   Assert.False(f.t2.BackColor.Equals(System.Drawing.Color.Red))
+                   Assert.Contains("Объем бетона", f.t2.Text)
+                   Assert.Empty(UI.Dialogs)
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' With Rbt = 10 т/м2 every variant fails the shear check, which counts with jjj ticked: no
+    ''' variant passes, the message says so and the typed B comes back.
+    ''' </summary>
+    <Fact>
+    Public Sub SelectionWithoutAPassingVariantKeepsTheTypedValues()
+        UI.Run(Sub()
+                   Dim f = Ready()
+                   EnterWall(f)
+                   f.Check1.Checked = False
+                   f.t1(6).Text = "2"
+                   f.t1(8).Text = "1.6"
+                   f.t1(16).Text = "2.1"
+                   f.Text2(25).Text = "10"
+                   f.jjj.PerformClick()
+                   UI.Dialogs.Clear()
+                   f.Command5.PerformClick()
+                   Assert.Equal({"Подбор: Ни один вариант в заданных пределах не проходит проверки !"}, UI.Dialogs.ToArray())
+                   Assert.Equal("1.6", f.t1(8).Text)
+                   f.jjj.PerformClick()
+               End Sub)
+    End Sub
 End Class
