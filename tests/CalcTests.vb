@@ -223,8 +223,10 @@ Public Class CalcTests
                    f.t1(6).Text = "2"
                    f.t1(8).Text = "1.6"
                    f.t1(16).Text = "2.1"
+                   f.Check1.Checked = False
                    f.Command3.PerformClick()
                    Assert.True(f.t2.BackColor.Equals(System.Drawing.Color.Red))
+                   f.Check1.Checked = True
                    UI.Dialogs.Clear()
                    f.Command5.PerformClick()
                    Assert.Equal("1.8", f.t1(8).Text)
