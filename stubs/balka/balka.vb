@@ -124,9 +124,10 @@ Module balka
             "Rb = " & N(Rb) & " кгс/см2, Rbt = " & N(Rbt) & " кгс/см2, Rs = " & N(Rs) & " кгс/см2" & vbCrLf &
             "M = " & N(M / 100000) & " тс*м, Q = " & N(Q / 1000) & " тс" & vbCrLf
         Dim ds As Double = Diameters(Max(0, CInt(V(f(k + 12))))) / 10, k1 As Double = V(f(k)), k2 As Double = V(f(k + 1))
+        Dim Wpl As Double = 1.3 * b * h ^ 2 / 6, As_ As Double = 0
         Dim r As New List(Of Object)
         If M = 0 And Q = 0 Then
-            If asked Then c = Cracks(0, k1, k2, 1.3 * b * h ^ 2 / 6, Rbtser, Rsser, 0, 0, 0, ds, lim1, lim2, t)
+            If asked Then c = Cracks(0, k1, k2, Wpl, Rbtser, Rsser, 0, 0, 0, ds, lim1, lim2, t)
             r.AddRange({"none", "", t, "Qb:0", "---", c(0), c(1), "0", "1"})
         ElseIf h0 <= 0 Or Rb <= 0 Or Rbt <= 0 Or Rs <= 0 Then
             r.AddRange({"!", "", t & "Прочность сечения не обеспечена (неверные данные сечения)" & vbCrLf, "Qb:!", "---", "---", "---", "!", "1"})
@@ -138,15 +139,14 @@ Module balka
                 t &= "Aм >= Ar: нужна сжатая арматура или большее сечение" & vbCrLf & "Прочность сечения не обеспечена" & vbCrLf
                 sA = "!"
             ElseIf M > 0 Then
-                Dim xi As Double = 1 - Sqrt(1 - 2 * am), As_ As Double = Rb * b * xi * h0 / Rs
+                Dim xi As Double = 1 - Sqrt(1 - 2 * am)
+                As_ = Rb * b * xi * h0 / Rs
                 sA = Format(As_, "0.00")
                 sMu = Format(As_ / (b * h0) * 100, "0.00#")
                 t &= "ξ = 1 - (1 - 2*Aм)^0.5 = " & N(xi) & " < ξR" & vbCrLf & "Прочность сечения обеспечена" & vbCrLf &
                     "Требуемая площадь растянутой арматуры As = Rb*b*ξ*h0/Rs = " & sA & " см2 (μ = " & sMu & " %)" & vbCrLf
-                If asked Then c = Cracks(M, k1, k2, 1.3 * b * h ^ 2 / 6, Rbtser, Rsser, 0.8 * h0, As_, b * h / 2, ds, lim1, lim2, t)
-            ElseIf asked Then
-                c = Cracks(M, k1, k2, 1.3 * b * h ^ 2 / 6, Rbtser, Rsser, 0, 0, 0, ds, lim1, lim2, t)
             End If
+            If asked Then c = Cracks(M, k1, k2, Wpl, Rbtser, Rsser, 0.8 * h0, As_, b * h / 2, ds, lim1, lim2, t)
             t &= "Qb = 0.5*Rbt*b*h0 = " & N(Qb / 1000) & " тс, Q/Qb = " & N(Q / Qb) & vbCrLf
             If Not asked Then t &= "Ширина раскрытия трещин не рассчитывалась" & vbCrLf
             r.AddRange({sA, sMu, t, "Qb:" & N(Q / Qb), "---", c(0), c(1), Format(M, "0.###"), Format(Mult, "0.###")})
@@ -212,7 +212,7 @@ Module balka
     End Function
 
     ' The crack check (see the header; kgf, cm, limits in mm): the long-lasting and the short
-    ' field, its lines added to t. zs = 0 means no tension steel was found.
+    ' field, its lines added to t. As = 0 means no tension steel was found.
     Function Cracks(ByVal M As Double, ByVal k1 As Double, ByVal k2 As Double, ByVal Wpl As Double, ByVal Rbtser As Double, ByVal Rsser As Double,
                     ByVal zs As Double, ByVal As_ As Double, ByVal Abt As Double, ByVal ds As Double, ByVal lim1 As Double, ByVal lim2 As Double, ByRef t As String) As String()
         Dim M2 As Double = M / k1, Ml As Double = k2 * M2, Mcrc As Double = Rbtser * Wpl
@@ -222,7 +222,7 @@ Module balka
             t &= "M(II) <= Mcrc: трещины не образуются (М < Mcrc)" & vbCrLf
             Return {"М < Mcrc", "М < Mcrc"}
         End If
-        If zs = 0 Then
+        If As_ = 0 Then
             t &= "Ширина раскрытия трещин не рассчитывалась: нет растянутой арматуры" & vbCrLf
             Return {"---", "---"}
         End If
