@@ -70,6 +70,12 @@ Public Class GruntTests
                        Assert.InRange(m1, 1.79, 1.81)
                        Assert.Equal("48.6", G.dgv1.Item(8, 1).Value)
                        Assert.Contains("hz = " & G.TextBox5.Text & " мм", wall.My.MyProject.Forms.Form3.R1.Text)
+                       Assert.Equal("Bold/Blue", ReportTests.Style(wall.My.MyProject.Forms.Form3.R1, "*** Расчет ***"))
+                       ' Closed as a user closes it, the report comes again with its emphasis.
+                       wall.My.MyProject.Forms.Form3.Close()
+                       G.Command3.PerformClick()
+                       Assert.Equal("Bold/Blue", ReportTests.Style(wall.My.MyProject.Forms.Form3.R1, "*** Расчет ***"))
+                       Assert.True(G.Visible And F1.Visible)
                    Finally
                        CloseAll()
                    End Try

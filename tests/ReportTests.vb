@@ -54,17 +54,15 @@ Public Class ReportTests
                End Sub)
     End Sub
 
-    ''' <summary>Mono drops a RichTextBox's character formatting when its window handle is first
-    ''' made (on Windows the selection setters make it first), so the tests make it beforehand.</summary>
+    ''' <summary>"Отчет" on the calculated wall, with a report window left open closed first.</summary>
     Private Shared Function Report() As Form3
         Dim f = CalculatedWall()
         If wall.My.MyProject.Forms.Form3.Visible Then wall.My.MyProject.Forms.Form3.Close()
-        Dim h = wall.My.MyProject.Forms.Form3.R1.Handle
         f.Command1.PerformClick()
         Return wall.My.MyProject.Forms.Form3
     End Function
 
-    Private Shared Function Style(ByVal r As RichTextBox, ByVal marker As String) As String
+    Friend Shared Function Style(ByVal r As RichTextBox, ByVal marker As String) As String
         r.Select(r.Text.IndexOf(marker) + 1, 2)
         Return r.SelectionFont.Style.ToString() & "/" & r.SelectionColor.Name
     End Function
@@ -90,6 +88,13 @@ Public Class ReportTests
                    Assert.Contains("*** ", r.Text)
                    Assert.Equal("Расчет стены", f3.Frame1.Text)
                    f3.Close()
+
+                   ' Closed as a user closes it, the report opens again with its emphasis.
+                   f3 = Report()
+                   Assert.True(f3.Visible)
+                   Assert.Equal("Bold/Blue", Style(f3.R1, "*** Расчет ***"))
+                   Assert.True(wall.My.MyProject.Forms.Form1.Visible)
+                   f3.Close()
                End Sub)
     End Sub
 
@@ -109,23 +114,22 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>The report is saved as RTF beside the project file whose name Form1's title
-    ''' shows: the path is cut out of the title at the right places.</summary>
+    ''' shows after Save as: the path is cut out of the title at the right places.</summary>
     <Fact>
     Public Sub SaveReportWritesTheRtfBesideTheProject()
         UI.Run(Sub()
                    Dim f = CalculatedWall()
-                   Dim title = f.Text
                    Dim rps = Path.Combine(Path.GetTempPath(), "стена1.rps")
                    Dim rtf = Path.ChangeExtension(rps, "rtf")
                    File.Delete(rtf)
-                   f.Text = "ZENMETRO - Расчет подпорной стены ( " & rps & " )"
+                   UI.Answers.Enqueue(rps)
+                   f.sohrk.PerformClick()
                    Dim f3 = Report()
                    Assert.Equal("Отчеты ( " & rtf & " )", f3.Text)
                    f3.dsf.PerformClick()
                    Assert.True(UI.PumpUntil(Function() UI.Dialogs.LastOrDefault() = "Сохранение отчета: Отчет сохранен !", 3))
                    Assert.True(File.Exists(rtf))
                    f3.Close()
-                   f.Text = title
                End Sub)
     End Sub
 End Class
