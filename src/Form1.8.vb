@@ -91,7 +91,7 @@ errorhandler:
 		' Writing "100" raises TextChanged again, and the grid is then rebuilt with 101 rows.
 		If Index = 10 And Val(t1(10).Text) > 100 Then t1(10).Text = "100"
 		' Changing t1(12) clears every method option, so one must be chosen again.
-		If Index = 12 Then ffr.Checked = False : gt.Checked = False : sfg.Checked = False : sdgt.Checked = False : sdgt1.Checked = False : sdgt2.Checked = False : sdgt3.Checked = False : sdgt4.Checked = False : sdgt6.Checked = False : sdgt7.Checked = False
+		If Index = 12 Then ffr.Checked = False : gt.Checked = False : sfg.Checked = False : sdgt.Checked = False : sdgt1.Checked = False : sdgt2.Checked = False : sdgt3.Checked = False : sdgt4.Checked = False : sdgt5.Checked = False : sdgt6.Checked = False : sdgt7.Checked = False
 	End Sub
 	Private Sub Text19_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text19.TextChanged
 		If Not IsInitializing Then Exit Sub

@@ -115,6 +115,10 @@ Public Class CalcTests
                    f.Command3.PerformClick()
                    Assert.Equal(0.45, Num(f.t2.Text, "Коэффициент трения подошвы по грунту = "), 3)
                    Assert.Contains("Fsr = P(I)*Коэф.тр.+Pb2(I) = ", f.t2.Text)
+                   ' A value typed over a preset takes its tick away.
+                   f.sdgt5.PerformClick()
+                   f.t1(12).Text = "0.4"
+                   Assert.False(f.sdgt5.Checked)
                End Sub)
     End Sub
 
