@@ -586,11 +586,11 @@ Partial Friend Class Form1
             End If
 
             If m_bok_sp.Checked = True Then
-                db2r_w = nsverhu * Val(t1(9).Text) * dyyr - Val(t1(27).Text) / Math.Tan(dfi22) * (1 - dyy_ahc) * nsverhu / (nsverhu + nsnizu)
+                db2r_w = nsverhu * Val(t1(9).Text) * dyyr - Val(t1(27).Text) / Math.Tan(dfi22) * (1 - dyyr_ahc) * nsverhu / (nsverhu + nsnizu)
             End If
 
             If m_bok_sp.Checked = True Then
-                db2r_w2 = (nsverhu * Val(t1(9).Text) + nsnizu * Val(tb3.Text)) * dyyr - Val(t1(27).Text) / Math.Tan(dfi22) * (1 - dyy_ahc)
+                db2r_w2 = (nsverhu * Val(t1(9).Text) + nsnizu * Val(tb3.Text)) * dyyr - Val(t1(27).Text) / Math.Tan(dfi22) * (1 - dyyr_ahc)
             End If
             dx34s_w_ = db2r_w
             If (dx34s_w_ < 0) And (Val(t1(27).Text) > 0) Then
@@ -1173,7 +1173,8 @@ L1:
                             If itr = 0 And Check1.CheckState = 1 Then t2.Text = t2.Text + "Пассивное сопротивление грунта по формуле 22:" + s13
                             ' Passive resistance. Example at β = 0 with Yr capped to 1:
                             ' 1.8·1.5²/2 = 2.03 т. The cohesion term is 0 because Yr − 1 = 0.
-                            er = (gammaI * hr ^ 2 * yr / 2 + cohesion * hr * (yr - 1) / Math.Tan(phi)) * pb2Part
+                            ' At ФI = 0 the cohesion term tends to 2·CI·hr, and is 0 once Yr is capped at 1.
+                            er = (gammaI * hr ^ 2 * yr / 2 + If(phi > 0, cohesion * hr * (yr - 1) / Math.Tan(phi), If(yr > 1, 2 * cohesion * hr, 0))) * pb2Part
                             If itr = 0 And Check1.CheckState = 1 Then t2.Text = t2.Text + "Er = (YI*hr*hr*Yr/2+CI*hr*(Yr-1)/tg(фI))" + pb2Plus + qlPlus + " = " + Format(er, "0.0##") + "т" + s13
                         Else
                             er = 0
@@ -1796,11 +1797,11 @@ L2:
             dqh02 = Math.Abs(qh0Top - qh0Soil)
             dqh32 = Math.Abs(q3h0Top - q3h0Soil)
         Else
-            If dmlr < dmrr Or (dmlr = dmrr And d7 < d8 - d7 - d0) Then
+            If dmlr > dmrr Or (dmlr = dmrr And d7 < d8 - d7 - d0) Then
                 sigmaAt22LeftII = dgminr + (dgmaxr - dgminr) * (d8 - d7 - d0) / d8
-                part = sigmaAt22LeftII * (d8 - d7 - d0) ^ 2 / 2
-                dm2snr = part + (dgmaxr - sigmaAt22LeftII) * (d8 - d7 - d0) ^ 2 / 3
-                q2SoilII = (dgmaxr + sigmaAt22LeftII) / 2 * (d8 - d7 - d0)
+                part = dgminr * (d8 - d7 - d0) ^ 2 / 2
+                dm2snr = part + (sigmaAt22LeftII - dgminr) * (d8 - d7 - d0) ^ 2 / 6
+                q2SoilII = (dgminr + sigmaAt22LeftII) / 2 * (d8 - d7 - d0)
             End If
         End If
         dm2l_ = dm2snr
@@ -1815,11 +1816,11 @@ L2:
             dm2sntr = part + (dgmaxtr - sigmaAt22Tr) * (d8 - d7 - d0) ^ 2 / 3
             dq2sntr = (sigmaAt22Tr + dgmaxtr) / 2 * (d8 - d7 - d0)
         Else
-            If dmltr < dmrtr Or (dmltr = dmrtr And d7 < d8 - d7 - d0) Then
+            If dmltr > dmrtr Or (dmltr = dmrtr And d7 < d8 - d7 - d0) Then
                 sigmaAt22LeftTr = dgmintr + (dgmaxtr - dgmintr) * (d8 - d7 - d0) / d8
-                part = sigmaAt22LeftTr * (d8 - d7 - d0) ^ 2 / 2
-                dm2sntr = part + (dgmaxtr - sigmaAt22LeftTr) * (d8 - d7 - d0) ^ 2 / 3
-                dq2sntr = (dgmaxtr + sigmaAt22LeftTr) / 2 * (d8 - d7 - d0)
+                part = dgmintr * (d8 - d7 - d0) ^ 2 / 2
+                dm2sntr = part + (sigmaAt22LeftTr - dgmintr) * (d8 - d7 - d0) ^ 2 / 6
+                dq2sntr = (dgmintr + sigmaAt22LeftTr) / 2 * (d8 - d7 - d0)
             End If
         End If
         ' section4Text was built earlier and is appended only after dmm3 has run.

@@ -139,6 +139,7 @@ Partial Friend Class Form1
 					dfu2tr += ((d3 + d4) * Math.Tan(dee) - (d3 + d4 - Val(tb1.Text)) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					dfu2tr += Val(tb1.Text) ^ 2 * Math.Tan(dee) * Val(t1(9).Text) / 2
 					dfu2tr += (d8 - d7 - d0) * (d4 + d2) * Val(tb3.Text)
+					dfu2tr -= (d8 - d7 - d0) * (d3 - Val(tb1.Text) - d2) * 1
 					If (d3 + d4) * Math.Tan(dee) < d7 + d0 Then
 						dfu2tr += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * Val(tb1.Text) * Val(t1(9).Text)
 						dfu2tr += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)

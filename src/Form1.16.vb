@@ -36,9 +36,7 @@ Partial Friend Class Form1
             ' tangent grows without bound, and past 90 degrees it turns negative.
             dPvyx3 = dx4 * System.Math.Tan(i + Val(t1(11).Text) * 3.1415 / 180) / System.Math.Tan(i)
         End If
-        ' ib_ugv = 3 passes both this test and the one above, so for 3 the value computed here is
-        ' the one used.
-        If ib_ugv > 0 Then
+        If ib_ugv = 1 Or ib_ugv = 2 Then
             ' Val reads only the leading number, takes a period as the decimal separator
             ' regardless of regional settings, and returns 0 for empty or non-numeric text. tb1 is
             ' the depth printed as Hw. The Tan(i) factors cancel. The three area terms split the
@@ -339,6 +337,7 @@ Partial Friend Class Form1
                 dqh03 = dgmax * (3 * dec1 - d8 + d7 - a) ^ 2 / 6 / dec1
                 dqh03 = dqh03 - dPvyx3 * dh3 - dPvq3 * (dh3 - dqh3)
                 dqh03 = dqh03 - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
+                If strQx3_ate <> "" Then dqh03 = dqh03 - dQx3
 
                 If ib_ugv = 1 Or ib_ugv = 2 Then
                 End If
@@ -347,7 +346,7 @@ Partial Friend Class Form1
                     t2.Text = t2.Text + "При е>=B/6 и X3<=Ex+Xb поперечную силу на расстоянии" _
                        + " h0=" + Format(a, "0.0##") + "м от сечения 3-3 по I группе ПС" _
                        + " вычисляем по формуле (46):" + s13
-                    t2.Text = t2.Text + "По I группе ПС Q3-3 на расстоянии h0=" + Format(d0 - Val(Text1(20).Text) / 100, "0.0##") + "м от сечения 3-3:" + s13
+                    t2.Text = t2.Text + "По I группе ПС Q3-3 на расстоянии h0=" + Format(a, "0.0##") + "м от сечения 3-3:" + s13
                     t2.Text = t2.Text + "Qh03-3 = " + strQx3_ate + "Gmax*(3*C0-B+B1)^2/6/C0-Pvy(I)*X3-" + s13
                     t2.Text = t2.Text + "-Pvq(I)*(X3-Ex)-X3^2*(Pvy'(I)-Pvy(I))/2/(B1+b) = " + Format(dqh03, "0.0##") + "т" + s13
                 End If
@@ -357,6 +356,7 @@ Partial Friend Class Form1
                 dqh03 = dgmax * (3 * dec1 - d8 + d7 - a) ^ 2 / 6 / dec1
                 dqh03 = dqh03 - dPvyx3 * dh3 - dPvq3 * dyb
                 dqh03 = dqh03 - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
+                If strQx3_ate <> "" Then dqh03 = dqh03 - dQx3
                 If ib_ugv = 1 Or ib_ugv = 2 Then
                 End If
 
@@ -373,6 +373,7 @@ Partial Friend Class Form1
                 dqh03 = dgmin * (dh3) ^ 2 * (dgmax / dgmin + 2 * d8 / (d7 - a) - 1) / 2 / d8
                 dqh03 = dqh03 - dPvyx3 * dh3 - dPvq3 * (dh3 - dqh3)
                 dqh03 = dqh03 - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
+                If strQx3_ate <> "" Then dqh03 = dqh03 - dQx3
 
                 If ib_ugv = 1 Or ib_ugv = 2 Then
                 End If
@@ -389,6 +390,7 @@ Partial Friend Class Form1
                 dqh03 = dgmin * (dh3) ^ 2 * (dgmax / dgmin + 2 * d8 / (d7 - a) - 1) / 2 / d8
                 dqh03 = dqh03 - dPvyx3 * dh3 - dPvq3 * dyb
                 dqh03 = dqh03 - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
+                If strQx3_ate <> "" Then dqh03 = dqh03 - dQx3
 
                 If ib_ugv = 1 Or ib_ugv = 2 Then
                 End If
@@ -540,7 +542,7 @@ Partial Friend Class Form1
             dPvyx3 = dPvyx3 * System.Math.Tan(i + Val(t1(26).Text) * 3.1415 / 180) / System.Math.Tan(i)
         End If
         If ib_ugv = 0 Or ib_ugv = 3 Then
-            dPvy3 = Val(t1(9).Text) * d3
+            dPvy3 = Val(t1(9).Text) * (d3 + d4)
         End If
 
         If ib_ugv = 1 Or ib_ugv = 2 Then
@@ -622,6 +624,7 @@ Partial Friend Class Form1
             dm3_3_ = dgmaxr * (3 * dec2 - d8 + d7) ^ 3 / 18 / dec2
             dm3_3_ = dm3_3_ - dPvyx3 * dh3 ^ 2 / 2 - dPvq3 * (dh3 - dqh3) ^ 2 / 2
             dm3_3_ = dm3_3_ - dh3 ^ 3 * (dPvy3 - dPvyx3) / 6 / (d7 + d0)
+            dq3_3_ = dgmaxr * (3 * dec2 - d8 + d7) ^ 2 / 6 / dec2 - dPvyx3 * dh3 - dPvq3 * (dh3 - dqh3) - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
             If ib_ugv = 1 Or ib_ugv = 2 Then
             End If
             If strMx3 <> "" Then
@@ -641,6 +644,7 @@ Partial Friend Class Form1
             dm3_3_ = dgmaxr * (3 * dec2 - d8 + d7) ^ 3 / 18 / dec2
             dm3_3_ = dm3_3_ - dPvyx3 * dh3 ^ 2 / 2 - dPvq3 * dyb * (dh3 - dqh3 - dyb / 2)
             dm3_3_ = dm3_3_ - dh3 ^ 3 * (dPvy3 - dPvyx3) / 6 / (d7 + d0)
+            dq3_3_ = dgmaxr * (3 * dec2 - d8 + d7) ^ 2 / 6 / dec2 - dPvyx3 * dh3 - dPvq3 * dyb - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
 
             If ib_ugv = 1 Or ib_ugv = 2 Then
             End If
@@ -663,6 +667,7 @@ Partial Friend Class Form1
             dm3_3_ = dgminr * dh3 ^ 3 * (dgmaxr / dgminr + 3 * d8 / (d7) - 1) / 6 / d8
             dm3_3_ = dm3_3_ - dPvyx3 * dh3 ^ 2 / 2 - dPvq3 * (dh3 - dqh3) ^ 2 / 2
             dm3_3_ = dm3_3_ - dh3 ^ 3 * (dPvy3 - dPvyx3) / 6 / (d7 + d0)
+            dq3_3_ = dgminr * d7 ^ 2 * (dgmaxr / dgminr + 2 * d8 / d7 - 1) / 2 / d8 - dPvyx3 * dh3 - dPvq3 * (dh3 - dqh3) - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
 
             If ib_ugv = 1 Or ib_ugv = 2 Then
             End If
@@ -685,6 +690,7 @@ Partial Friend Class Form1
             dm3_3_ = dgminr * dh3 ^ 3 * (dgmaxr / dgminr + 3 * d8 / d7 - 1) / 6 / d8
             dm3_3_ = dm3_3_ - dPvyx3 * dh3 ^ 2 / 2 - dPvq3 * dyb * (dh3 - dqh3 - dyb / 2)
             dm3_3_ = dm3_3_ - dh3 ^ 3 * (dPvy3 - dPvyx3) / 6 / (d7 + d0)
+            dq3_3_ = dgminr * d7 ^ 2 * (dgmaxr / dgminr + 2 * d8 / d7 - 1) / 2 / d8 - dPvyx3 * dh3 - dPvq3 * dyb - dh3 ^ 2 * (dPvy3 - dPvyx3) / 2 / (d7 + d0)
 
             If ib_ugv = 1 Or ib_ugv = 2 Then
             End If
@@ -714,6 +720,7 @@ Partial Friend Class Form1
         'Призма обрушения для трещин
 
         dh3 = (d3 + d4) * System.Math.Tan(i) - d0
+        If dh3 > d7 + d0 Then dh3 = d7 + d0
 
         ' The crack prism reuses the group II soil inputs but takes the surcharge dx3tr and the
         ' eccentricity values dexc2tr, dec2tr, dgmaxtr and dgmintr.
@@ -730,11 +737,11 @@ Partial Friend Class Form1
             dPvyx3 = dPvyx3 * System.Math.Tan(i + Val(t1(26).Text) * 3.1415 / 180) / System.Math.Tan(i)
         End If
         If ib_ugv = 0 Or ib_ugv = 3 Then
-            dPvy3 = Val(t1(9).Text) * d3
+            dPvy3 = Val(t1(9).Text) * (d3 + d4)
         End If
 
         If ib_ugv = 1 Or ib_ugv = 2 Then
-            dPvy3 = Val(t1(9).Text) * Val(tb1.Text) + Val(tb3.Text) * (Val(t1(3).Text) - Val(tb1.Text))
+            dPvy3 = Val(t1(9).Text) * Val(tb1.Text) + Val(tb3.Text) * (d3 + d4 - Val(tb1.Text))
 
         End If
 

@@ -197,7 +197,8 @@ Partial Friend Class Form1
             If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
             If (itr >= 1 And jjj.Checked = True) Then Exit Sub
         End If
-        fki(5) = Abs(dq3_3) / (2.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100))
+        zpolk = Abs(dq3_3) / (2.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100))
+        If fki(5) < zpolk Then fki(5) = zpolk
         If dqc3 > 0 Then
             qplit = (Abs(Abs(dq3_3) - Abs(dqh33))) / dqc3
             If proverka = 1 Then t2.Text = t2.Text & "На участке длиной С3 усредненная распределенная нагрузка:" & s13

@@ -98,6 +98,10 @@ Public Class CalcTests
                    Assert.Equal(2.645, Num(t, "Опрокидывания нет. Му/Мо = "), 3)
                    ' Stem moment: the backfill triangle cut at h2 (X4·h2/(h2+h)·h2²/6) and the Q2 band.
                    Assert.Equal(3.354, Num(t, "(М1-1 справа) = Мп+Qп*H+M(Pb3(I)+Pb4(I)+Pbw) = "), 3)
+                   ' Section 3-3 of group II under the whole backfill γII'·(h2+h); with every long-term
+                   ' share 1 the crack check repeats group II.
+                   Assert.Equal(5.22, Num(t, "Pvy'(II) = YII'*(h2+h) = "), 3)
+                   Assert.Equal(Module1.dm3_3_, Module1.dm3_3tr, 6)
                    ' fki: sliding 5.090/5.943 at β = 0, overturning 1.15/2.645.
                    Assert.Equal(0.856, Val(f.Text22(0).Text.Replace(",", ".")), 3)
                    Assert.Equal(0.435, Val(f.Text22(2).Text.Replace(",", ".")), 3)
@@ -153,9 +157,14 @@ Public Class CalcTests
                    f.t1(5).Text = "1"
                    For Each c In {New Object() {"1.5", 1S}, New Object() {"2.2", 2S}, New Object() {"2.7", 3S}, New Object() {"2.9", 0S}}
                        f.tb1.Text = CStr(c(0))
+                       f.Check1.Checked = CShort(c(1)) = 3
                        f.Command3.PerformClick()
                        Assert.Equal(CShort(c(1)), Module1.ib_ugv)
                        If CShort(c(1)) = 1 Then Assert.Equal(3.335, Module1.dm1r, 3)
+                       ' The crack check (every long-term share 1) repeats group II under water too.
+                       If CShort(c(1)) = 1 Then Assert.Equal(Module1.dm3_3_, Module1.dm3_3tr, 6)
+                       ' Water within the slab (case 3) leaves the backfill dry: Pvy(I) by formula (53).
+                       If CShort(c(1)) = 3 Then Assert.Equal(Module1.dx4s * Math.Tan(Math.Atan(1.6 / 2.9) + 28 * 3.1415 / 180) / (1.6 / 2.9), Num(f.t2.Text, "Pvy(I) = X4(I)*h2/(h2+h)*tg(E+фI')+/tg(E) = "), 2)
                        ' With the water table in the front soil (case 2) the front diagram of each group
                        ' carries on at the water level from its dry triangle: YI'·V(I)·1.15, YII'·V(II).
                        If CShort(c(1)) = 2 Then Assert.Equal(Module1.dx12s, Module1.dx12s_w, 6)
@@ -166,6 +175,51 @@ Public Class CalcTests
                    Next
                    f.tb1.Text = "10"
                    f.t1(5).Text = "0"
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Branches under the sections and the sliding check. Мл = 3 тм turns the larger moment to the
+    ''' left: section 2-2 of group II takes the soil reaction from Gmin' over B-B1-b = 0.5 m. By
+    ''' СП 101 with water at 2.2 m, CII' = 0.5 lowers the backfill ordinate at the water level by
+    ''' CII'/tg(фII')·(1-Vahc(II)) over the part above it. ФI = 0 under the base leaves only
+    ''' B·CI+Er = 2.1·0.5+0.95 to hold the wall. Repeated runs give the same group II shear of 3-3.
+    ''' </summary>
+    <Fact>
+    Public Sub SectionAndSlidingBranches()
+        UI.Run(Sub()
+                   Dim f = Ready()
+                   EnterWall(f)
+                   f.Text3.Text = "3"
+                   f.Command3.PerformClick()
+                   Dim gmax = Num(f.t2.Text, "Gmax' = Fu'*(1+6*e'/B)/B = "), gmin = Num(f.t2.Text, "Gmin' = Fu'*(1-6*e'/B)/B = ")
+                   Dim s = gmin + (gmax - gmin) * 0.5 / 2.1
+                   Assert.Equal(gmin * 0.5 ^ 2 / 2 + (s - gmin) * 0.5 ^ 2 / 6, Module1.dm2l_, 3)
+                   Assert.Equal((gmin + s) / 2 * 0.5, Module1.dq2l_, 3)
+                   f.Text3.Text = "0"
+                   f.m_bok_sp.PerformClick()
+                   f.t1(11).Text = "20"
+                   f.tb1.Text = "2.2"
+                   f.Command3.PerformClick()
+                   Dim dry = Module1.dx34s_w_
+                   f.t1(27).Text = "0.5"
+                   f.Command3.PerformClick()
+                   Dim vahc = Num(f.t2.Text, "Vahc(II) = K3*[cos(фII'-E+p)/cos(E)*(1+корень(k2)]^2 = ")
+                   Assert.Equal(0.5 / Math.Tan(Math.PI / 6) * (1 - vahc) * 2.2 / 2.9, dry - Module1.dx34s_w_, 2)
+                   f.m_bok_pos.PerformClick()
+                   f.t1(11).Text = "28" : f.t1(27).Text = "0" : f.tb1.Text = "10"
+                   f.ms1.Row = 1 : f.ms1.Col = 6 : f.ms1.Text = "0"
+                   f.Command3.PerformClick()
+                   Assert.Equal(2.0, Num(f.t2.Text, "Fsr = Fu*tg(Ydk*ФI-Бета)+B*CI+Er = "), 3)
+                   Assert.True(f.t2.BackColor.Equals(System.Drawing.Color.Red))
+                   f.ms1.Row = 1 : f.ms1.Col = 6 : f.ms1.Text = "28"
+                   f.Check1.Checked = False
+                   f.ekdid2.PerformClick()
+                   f.Command3.PerformClick()
+                   Dim q = Module1.dq3_3_
+                   f.Command3.PerformClick()
+                   Assert.Equal(q, Module1.dq3_3_, 6)
+                   f.ekdid1.PerformClick()
                End Sub)
     End Sub
 
