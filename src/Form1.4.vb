@@ -66,7 +66,7 @@ Partial Friend Class Form1
         End If
 
         ' Get the value length.
-        result = RegQueryValueEx(hKey, subkey_name, 0, value_type, 0, value_length)
+        result = RegQueryValueEx(hKey, subkey_name, 0, value_type, vbNullString, value_length)
         If result <> 0 Then
             MsgBox("Error getting subkey length.")
         End If
@@ -94,6 +94,7 @@ Partial Friend Class Form1
 
         Exit Function
 ErrorHandler:
+        RegCloseKey(hKey)
     End Function
 
     Private Sub cmdGetValue_Click()

@@ -42,9 +42,9 @@ Partial Friend Class Form1
 		Text16.Text = ""
 		Text17.Text = ""
 		Text14.Text = ""
-		Dim d1 As Short
-		Dim d2 As Short
-		Dim d3 As Short
+		Dim d1 As Long
+		Dim d2 As Long
+		Dim d3 As Long
 		' -10 stays in d1..d3 only when FileLen fails, meaning the file is absent. Handlers 5, 55
 		' and 56 use this to treat a failed Kill of a missing file as harmless.
 		d1 = -10

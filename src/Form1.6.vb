@@ -691,7 +691,7 @@ Partial Friend Class Form1
         Input(1, xt)
         grunt.TextBox4.Text = xt
         Input(1, sa)
-        grunt.Text23.BackColor = System.Drawing.ColorTranslator.FromOle(sa)
+        grunt.TextBox4.BackColor = System.Drawing.ColorTranslator.FromOle(sa)
 
         ' This value is read only to keep the position in the file.
         Input(1, sa)

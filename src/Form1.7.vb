@@ -44,7 +44,7 @@ Partial Friend Class Form1
 			' sf is read from getfileOpen, so the save dialog's choice is copied there first.
 			getfileOpen.FileName = getfileSave.FileName
 			sys9 = sys8
-			On Error GoTo 0
+			On Error GoTo WriteE
 			
 			
 			
@@ -372,7 +372,7 @@ Partial Friend Class Form1
 		WriteLine(1, ColorTranslator.ToOle(grunt.Text24.BackColor))
 		WriteLine(1, ColorTranslator.ToOle(grunt.Text23.BackColor))
 		WriteLine(1, grunt.TextBox4.Text)
-		WriteLine(1, ColorTranslator.ToOle(grunt.Text23.BackColor))
+		WriteLine(1, ColorTranslator.ToOle(grunt.TextBox4.BackColor))
 		WriteLine(1, grunt.Label9.Visible)
 		WriteLine(1, grunt.Label9.Text)
 		WriteLine(1, grunt.RadioButton1.Checked)

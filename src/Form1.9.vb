@@ -62,7 +62,7 @@ Partial Friend Class Form1
 		k_ = Len(s_)
 		k = 1
 		Do While k <= k_
-			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k)
+			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k) : k = k - 1
 			k = k + 1
 		Loop 
 		If s_ = "none" Then
@@ -125,7 +125,7 @@ Partial Friend Class Form1
 		k_ = Len(s_)
 		k = 1
 		Do While k <= k_
-			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k)
+			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k) : k = k - 1
 			k = k + 1
 		Loop 
 		If s_ = "none" Then
@@ -187,7 +187,7 @@ Partial Friend Class Form1
 		k_ = Len(s_)
 		k = 1
 		Do While k <= k_
-			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k)
+			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k) : k = k - 1
 			k = k + 1
 		Loop 
 		If s_ = "none" Then
@@ -238,7 +238,7 @@ Partial Friend Class Form1
 		k_ = Len(s_)
 		k = 1
 		Do While k <= k_
-			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k)
+			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k) : k = k - 1
 			k = k + 1
 		Loop 
 		If s_ = "none" Then
@@ -289,7 +289,7 @@ Partial Friend Class Form1
 		k_ = Len(s_)
 		k = 1
 		Do While k <= k_
-			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k)
+			If Mid(s_, k, 1) = " " Then s_ = Microsoft.VisualBasic.Left(s_, k - 1) & Microsoft.VisualBasic.Right(s_, Len(s_) - k) : k = k - 1
 			k = k + 1
 		Loop 
 		If s_ = "none" Then

@@ -68,6 +68,10 @@ Public Class ProjectFileTests
                    UI.Answers.Enqueue(second)
                    f.sohrk.PerformClick()
                    Assert.Equal(File.ReadAllBytes(first), File.ReadAllBytes(second))
+                   ' A folder that is not there: the code's message, and the program goes on.
+                   UI.Answers.Enqueue(Path.Combine(Path.GetTempPath(), "wall_no_folder", "x.rps"))
+                   f.sohrk.PerformClick()
+                   Assert.True(UI.Dialogs.Any(Function(d) d.EndsWith("Ошибка записи файла")), String.Join(" | ", UI.Dialogs))
                End Sub)
     End Sub
 
