@@ -8,6 +8,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Friend Class Form_gr
 	Inherits System.Windows.Forms.Form
 	Private IsInitializing As Boolean = False
+	Private b_errs As Boolean
 	''' <summary>
 	''' Draws the whole scheme into a new bitmap the size of p1 and shows it. Inputs come straight
 	''' from Form1's controls and results from variables outside this class. The toolbar buttons
@@ -44,6 +45,7 @@ Friend Class Form_gr
 		Dim dt, lim As Integer
 		Dim sniz, sverh As Short
 		Dim sdx, sdx_ As Single
+		Dim sdx1, sdx1_ As Double
 		Dim ist, nst As Short
 		Dim a200, dugv As Short
 
@@ -330,9 +332,9 @@ Friend Class Form_gr
 					If ist = 2 Then
 						dx2s_ = sdx_
 						dx2s = sdx
-						' dx1s and dx1s_ are overwritten here and nothing restores them, so they
-						' still hold the dx12s_w values after this method returns and on the next
-						' redraw.
+						' dx1s and dx1s_ hold the dx12s_w values in this pass and are restored after
+						' the last one.
+						sdx1 = dx1s : sdx1_ = dx1s_
 						dx1s = dx12s_w
 						dx1s_ = dx12s_w_
 						sniz = 0
@@ -387,6 +389,7 @@ Friend Class Form_gr
 				Next i200
 lll:
 			Next ist
+			If nst = 2 Then dx1s = sdx1 : dx1s_ = sdx1_
 			' The surcharge takes this share of the 50-pixel scale. Example: dx3s = 2 and dx4s = 6
 			' give CInt(12.5) = 12, since CInt rounds halves to even.
 			If Option1.Checked = True Then l4 = CInt(50 * dx3s / (dx4s + dx3s))
@@ -664,7 +667,7 @@ lll:
 
 			l = 0
 			If ToolStripButton6.Checked = True And Val(Form1.Text5.Text) + Val(Form1.Text6.Text) <> 0 Then l = 500
-			gg.DrawLine(pp, CInt(pw / 2 - (b3 + t1h5 - b4 / 2) * a - 10 - dt), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a), CInt(pw / 2 - (b4) / 2 * a - 70), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a))
+			gg.DrawLine(pp, CInt(pw / 2 - (b3 + t1h5 - b4 / 2) * a - 10 - VB6.TwipsToPixelsX(l)), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a), CInt(pw / 2 - (b4) / 2 * a - 70), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a))
 			gg.DrawLine(pp, CInt(pw / 2 - (b4) / 2 * a - 57 - 5), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + (t1h10 + t1h16) * a - 5), CInt(pw / 2 - (b4) / 2 * a - 57 + 5), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + (t1h10 + t1h16) * a + 5))
 			gg.DrawLine(pp, CInt(pw / 2 - (b4) / 2 * a - 57 - 5), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + (t1h10) * a - Val(Form1.t1.Item(2).Text) * a * 1000 - 5), CInt(pw / 2 - (b4) / 2 * a - 57 + 5), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + (t1h10) * a - Val(Form1.t1.Item(2).Text) * a * 1000 + 5))
 			gg.DrawLine(pp, CInt(pw / 2 - (b4) / 2 * a - 57 - 5), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a - 5), CInt(pw / 2 - (b4) / 2 * a - 57 + 5), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + 5))
@@ -858,6 +861,7 @@ lll:
 		p1.Image = bb
 		Exit Sub
 errs:
+		b_errs = True
 		MsgBox("Ошибка отрисовки стены. Проверьте корректность заданных исходных данных.", MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Ошибка")
 	End Sub
 
@@ -923,8 +927,8 @@ err_:
 	End Sub
 
 	Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-		' Refused only once the factor is below 0.1, so from 0.1 it steps down to about 0.
-		If fsc_corr < 0.1 Then Exit Sub
+		' Refused once the factor has reached 0.1 (a Single just above or below it).
+		If fsc_corr < 0.15 Then Exit Sub
 		fsc_corr = fsc_corr - 0.1
 		ris()
 	End Sub
@@ -933,6 +937,9 @@ err_:
 	''' Redraws whenever the window gets focus, so changes made in Form1 show on return.
 	''' </summary>
 	Private Sub Form_gr_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+		' The activation that closing ris's error message brings draws nothing, or the message
+		' would come back at once.
+		If b_errs Then b_errs = False : Exit Sub
 		ris()
 	End Sub
 

@@ -401,7 +401,7 @@ Friend Class Form_kr
             If (ib_ugv = 1) And grunt.CheckBox4.Checked Then
                 pen1.Width = 2
                 pen1.Color = Color.DodgerBlue
-                ytop = 50 * (Val(grunt.TextBox1.Text) - Val(grunt.TextBox2.Text)) / 1000 / (dx4s + dx3s)
+                ytop = 50 * (Val(grunt.TextBox1.Text) - Val(grunt.TextBox2.Text)) / 1000 / adx4sdx3s
                 objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 120 + ytop), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
                 objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
                 objGraphics.DrawLine(pen1, CInt(XZ1 / 2 + xlm / 2 * yo + 120), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - yfp + hugv) * yo), CInt(XZ1 / 2 + xlm / 2 * yo + 120 + ytop), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + (yf - visota) * yo))
@@ -683,6 +683,7 @@ err_:
 9:
         ' This is reached for any runtime error in the drawing, for example an empty layer grid or
         ' a cell that cannot be read.
+        b_errs = True
         MsgBox("Ошибка отрисовки. Проверьте корректность заданных исходных данных. " & Err.Description, vbCritical, "Ошибка")
     End Sub
 
@@ -743,9 +744,8 @@ error_handler:
 
 
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
-        ' The check runs before subtracting, so zoom-out is refused only once the factor is
-        ' already below 0.1.
-        If fsc_corr < 0.1 Then Exit Sub
+        ' Refused once the factor has reached 0.1 (a Single just above or below it).
+        If fsc_corr < 0.15 Then Exit Sub
         fsc_corr = fsc_corr - 0.1
         ris()
     End Sub
@@ -754,7 +754,9 @@ error_handler:
     Private Sub Form_kr_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
 
         ' The picture is redrawn on every activation, so changes made in grunt show when switching
-        ' back.
+        ' back; not on the one that closing ris's error message brings, or the message would come
+        ' back at once.
+        If b_errs Then b_errs = False : Exit Sub
         ris()
     End Sub
 
@@ -781,6 +783,7 @@ error_handler:
     ''' before the form is loaded.
     ''' </summary>
     Private IsInitializing As Boolean = False
+    Private b_errs As Boolean
     Private Sub Form_kr_Resize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 
         If Not IsInitializing Then Return

@@ -136,6 +136,21 @@ Public Class GruntTests
                        Assert.True(UI.PumpUntil(Function() Form.ActiveForm Is kr, 5))
                        Assert.NotNull(kr.p1.Image)
                        Assert.Empty(UI.Dialogs)
+                       ' One layer with groundwater, pressure diagrams on: the water band is drawn on
+                       ' the diagrams' scale, though the layer's top ordinate is 0.
+                       kr.Close()
+                       G.t1_10.Text = "1"
+                       G.Command6.PerformClick()
+                       G.dgv1.Item(1, 0).Value = "10000"
+                       G.CheckBox4.Checked = True
+                       G.TextBox2.Text = "1000"
+                       G.Command3.PerformClick()
+                       G.Command14.PerformClick()
+                       If kr.ToolStripButton3.Checked Then kr.ToolStripButton3.PerformClick()
+                       UI.Dialogs.Clear()
+                       kr.ToolStripButton3.PerformClick()
+                       Assert.Empty(UI.Dialogs)
+                       kr.ToolStripButton3.PerformClick()
                    Finally
                        CloseAll()
                    End Try

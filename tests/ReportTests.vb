@@ -51,6 +51,31 @@ Public Class ReportTests
                    Assert.True(inked > 500, inked & " inked pixels")
                    gr.Close()
                    Assert.False(gr.Visible)
+                   ' Water in the front soil (Hw = 2.2 between h2-h1 and h2) splits the left diagram
+                   ' at the water level; the calculated ordinates stay for the next drawing.
+                   calculated = False
+                   f.tb1.Text = "2.2"
+                   f.Command3.PerformClick()
+                   Dim dx1 = Module1.dx1s
+                   If Not f.Command14.CanSelect Then f.Command9.PerformClick()
+                   f.Command14.PerformClick()
+                   ' The diagrams' button draws them (twice if they are on already).
+                   If gr.ToolStripButton3.Checked Then gr.ToolStripButton3.PerformClick()
+                   gr.ToolStripButton3.PerformClick()
+                   Assert.Equal(dx1, Module1.dx1s)
+                   gr.Close()
+                   ' With Q2 10⁹ m away its wedge cannot be drawn: the message comes once, not again
+                   ' on the activation that closing it brings.
+                   f.tb1.Text = "10" : f.Text20.Text = "1e9"
+                   f.Command3.PerformClick()
+                   f.Command14.PerformClick()
+                   If gr.ToolStripButton7.Checked Then gr.ToolStripButton7.PerformClick()
+                   UI.Dialogs.Clear()
+                   gr.ToolStripButton7.PerformClick()
+                   UI.PumpUntil(Function() False, 4)
+                   Assert.Equal(1, UI.Dialogs.Where(Function(d) d.Contains("Ошибка отрисовки")).Count())
+                   gr.Close()
+                   f.Text20.Text = "0.5"
                End Sub)
     End Sub
 
