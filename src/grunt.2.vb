@@ -264,9 +264,9 @@ L3:
                 If i = 0 Then
                     tek_str = dgv1.Columns(j - 1).HeaderText
                 Else
-                    ' Every cell Value must be non-Nothing. Cells cleared by Button1 hold "" and
+                    ' Cells cleared by Button1 hold "" and, like cells never typed into (Nothing),
                     ' print as blanks.
-                    tek_str = dgv1.Item(j - 1, i - 1).Value.ToString
+                    tek_str = Convert.ToString(dgv1.Item(j - 1, i - 1).Value)
                 End If
                 If i = 0 Then 'назначаем заголовок таблицы
                     ' The header overrides assume at least 11 columns. With fewer columns the

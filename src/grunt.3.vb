@@ -386,7 +386,6 @@ Partial Public Class grunt
 
 
         On Error GoTo 76
-        On Error GoTo 0
         r = 1
 
         Dim nadzag As Short

@@ -231,6 +231,8 @@ Partial Public Class grunt
 
 6:      itmz = 0
         FileClose(1)
+        ' After a failed read the timer still runs: the next tick reads again, and nothing is shown.
+        If Timer1.Enabled Then Exit Sub
 
         ' Colour rule: yellow by default, light green at 0.9 or below, red above 1. Red also
         ' applies to negative values, which stand for "!" results. The checks run in this order,

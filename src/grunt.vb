@@ -199,9 +199,9 @@ Partial Public Class grunt
     End Sub
     Private Sub Command6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command6.Click
         ' Val reads only the leading number and always uses "." as the decimal point, so "12 rows"
-        ' gives 12 and an empty box gives 0 rows; 2.5 rounds to 2. A negative value makes the grid
-        ' throw.
-        dgv1.RowCount = CType(Val(t1_10.Text), Int32)
+        ' gives 12 and an empty box gives 0 rows; 2.5 rounds to 2. A negative value leaves the grid
+        ' as it is.
+        If Val(t1_10.Text) >= 0 Then dgv1.RowCount = CType(Val(t1_10.Text), Int32)
     End Sub
     Private Sub m_bok_pos1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_bok_pos1.Click
         ' The two options act as a pair: clicking either one always leaves exactly one checked,

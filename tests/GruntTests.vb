@@ -64,7 +64,12 @@ Public Class GruntTests
                    Try
                        OpenSand()
                        G.CheckBox2.Checked = True
+                       ' A cell never typed into (cII of the second layer, read as 0) prints blank
+                       ' in the report's table.
+                       G.dgv1.Item(5, 1).Value = Nothing
+                       UI.Dialogs.Clear()
                        G.Command3.PerformClick()
+                       Assert.DoesNotContain(UI.Dialogs, Function(d) d.Contains("Ошибка"))
                        Assert.InRange(Val(G.TextBox5.Text), 2219, 2225)
                        Dim m1 = Val(Replace(Mid(G.Label12.Text, InStr(G.Label12.Text, "M1 = ") + 5), ",", "."))
                        Assert.InRange(m1, 1.79, 1.81)
@@ -115,6 +120,10 @@ Public Class GruntTests
                        G.Command3.PerformClick()
                        Assert.False(b_kr)
                        Assert.InRange(Val(G.TextBox5.Text), 2219, 2225)
+                       ' A negative number of layers leaves the table as it is.
+                       G.t1_10.Text = "-2"
+                       G.Command6.PerformClick()
+                       Assert.Equal(2, G.dgv1.RowCount)
                    Finally
                        b_kr = False
                        CloseAll()
