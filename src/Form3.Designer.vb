@@ -5,6 +5,9 @@
         MyBase.New()
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        ' Mono drops R1's formatting, and fails on a second showing, when its handle is made after
+        ' the text: it is made here, before any text goes in.
+        Dim hR1 As IntPtr = R1.Handle
     End Sub
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

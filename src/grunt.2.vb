@@ -82,9 +82,7 @@ Partial Public Class grunt
         bpr = -Form_kr.Option1.Checked
 
         ' Mono keeps the old formatting when the same text is set again (Windows replaces it), and
-        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first. Mono also drops the
-        ' formatting, and fails on a second showing, when the handle is made after the text: it is made first.
-        Dim hR1 As IntPtr = Form3.R1.Handle
+        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first.
         Form3.R1.Clear()
         Form3.R1.Text = t2.Text
         Form3.R1.Refresh()
