@@ -42,7 +42,7 @@ Partial Class Form1
     Public WithEvents P1 As System.Windows.Forms.Panel
     Public WithEvents Frame3 As System.Windows.Forms.GroupBox
     Public WithEvents _t1_17 As System.Windows.Forms.TextBox
-    ' Command14 "Схема": the wall's scheme in Form_gr (issue "Report and scheme").
+    ' Command14 "Схема": the wall's scheme in Form_gr.
     Public WithEvents Command14 As System.Windows.Forms.Button
     ' Command10: no job the code implies; hidden.
     Public WithEvents Command10 As System.Windows.Forms.Button

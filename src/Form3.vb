@@ -47,7 +47,7 @@ err_:
         If LCase(Microsoft.VisualBasic.Right(Form1.Text, 5)) = "rps )" Then
             ' Builds the title from the main window's title when it ends in "rps )". Mid from
             ' character 33 drops the first 32 characters (of the 36-character prefix that
-            ' Form1.6/Form1.7 write, "ы ( " stays), and the length Len - 37 also drops the
+            ' Form1.OpenProject and Form1.SaveProject write, "ы ( " stays), and the length Len - 37 also drops the
             ' trailing "rps )", which is then replaced by "rtf )": "Отчеты ( <path>.rtf )".
             Me.Text = "Отчет" & Microsoft.VisualBasic.Mid(Form1.Text, 33, Microsoft.VisualBasic.Len(Form1.Text) - 37) & "rtf )"
         Else

@@ -1,4 +1,4 @@
-' Stands in for the maker's updater obnov_2021.exe. obnov (Form1.12.vb) starts it with
+' Stands in for the maker's updater obnov_2021.exe. obnov (Form1.KeyAndUpdate.vb) starts it with
 ' "new_wl|<work folder>" when the update check has put a new version's files into <work folder>new,
 ' else with "search_wl|<work folder>", and ends the program. It moves the files of <work folder>new
 ' beside itself, into the program folder, waiting while the ending program still holds them, and on

@@ -52,7 +52,7 @@ Partial Friend Class Form1
 	Public WithEvents Frame11 As System.Windows.Forms.GroupBox
 	Public WithEvents cboHKey As System.Windows.Forms.ComboBox
 	Public WithEvents Text19 As System.Windows.Forms.TextBox
-	' Command29 "Ввод": accepts the key typed in Text19 (issue "Licence, agreement, key entry").
+	' Command29 "Ввод": accepts the key typed in Text19.
 	Public WithEvents Command29 As System.Windows.Forms.Button
 	Public WithEvents Frame8 As System.Windows.Forms.GroupBox
 	''' <summary>

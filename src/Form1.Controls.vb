@@ -35,7 +35,7 @@ Partial Friend Class Form1
     Public WithEvents _t1_15 As System.Windows.Forms.TextBox
     Public WithEvents _t1_14 As System.Windows.Forms.TextBox
     Public WithEvents _t1_13 As System.Windows.Forms.TextBox
-    ' Command5 "Подбор": the selection of b, h, B1 and B up to t1(13)–t1(16) (Form1.26.vb).
+    ' Command5 "Подбор": the selection of b, h, B1 and B up to t1(13)–t1(16) (Form1.Selection.vb).
     Public WithEvents Command5 As System.Windows.Forms.Button
     Public WithEvents _t1_12 As System.Windows.Forms.TextBox
     Public WithEvents _t1_11 As System.Windows.Forms.TextBox
@@ -45,9 +45,9 @@ Partial Friend Class Form1
     Public WithEvents Command4 As System.Windows.Forms.Button
     ' Command3 "Расчет": the wall check, raschet.
     Public WithEvents Command3 As System.Windows.Forms.Button
-    ' Command2 "Армирование": shows the reinforcement panel Frame3 (issue "Reinforcement").
+    ' Command2 "Армирование": shows the reinforcement panel Frame3.
     Public WithEvents Command2 As System.Windows.Forms.Button
-    ' Command1 "Отчет": the report, shown in Form3 (issue "Report and scheme").
+    ' Command1 "Отчет": the report, shown in Form3.
     Public WithEvents Command1 As System.Windows.Forms.Button
     Public WithEvents _t1_8 As System.Windows.Forms.TextBox
     Public WithEvents _t1_7 As System.Windows.Forms.TextBox
