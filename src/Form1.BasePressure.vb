@@ -28,7 +28,7 @@ Partial Friend Class Form1
 				j = ""
 				i = ""
 			End If
-			If dak <> 0 And rferfr.Checked Then
+			If dak <> 0 And m_otpor.Checked Then
 				h = "*(1-" & Format(dak, "0.00") & ")"
 				g = 1 - dak
 			Else
@@ -101,12 +101,12 @@ Partial Friend Class Form1
 					End If
 				End If
 				If itr = 0 And Check1.Checked And Module1.ib_ugv > 0 Then t2.Text = t2.Text & "Fu = " & Format(dfu, "0.0##") & "т" & s13 & s13
-				' Group II loads from Text6 and Text2(0) are divided by the value in kprklkf. An
+				' Group II loads from Text6 and Text2(0) are divided by the value in m_kf_nagr. An
 				' empty or zero entry there makes these results infinite.
-				dfsar = derr + Val(Text6.Text) / Val(kprklkf.Text)
+				dfsar = derr + Val(Text6.Text) / Val(m_kf_nagr.Text)
 				' c feeds only the tr variant, which scales Text6 by Text2(8) and Text2(0) by
 				' Text2(6).
-				c = dertr + Val(Text6.Text) * Val(Text2(8).Text) / Val(kprklkf.Text)
+				c = dertr + Val(Text6.Text) * Val(Text2(8).Text) / Val(m_kf_nagr.Text)
 				If itr = 0 And Check1.Checked Then t2.Text = t2.Text & "Сдвигающая сила по II группе ПС Fsa'=Pb3(II)+Pb4(II)" & j & " = " & Format(dfsar - dbw, "0.0##") & "т" & s13
 				If itr = 0 And Check1.Checked And Module1.ib_ugv = 1 Then t2.Text = t2.Text & "Сдвигающая сила с учетом давления воды по II группе ПС Fsa'(w)=Pb3(II)+Pb4(II)+Pbw" & j & " = " & Format(dfsar, "0.0##") & "т" & s13
 				dfi22 = Val(t1(26).Text) * 3.141592654 / 180
@@ -116,15 +116,15 @@ Partial Friend Class Form1
 				b = Val(ms1.Text)
 				If itr = 0 And Check1.Checked Then t2.Text = t2.Text & "Сумма проекции сил на вертикальную плоскость по II группе ПС по формуле (21):" & s13
 				If Module1.ib_ugv = 0 Then
-					dfu2 = Val(Text2(0).Text) / Val(kprklkf.Text) + dfsar * Math.Tan(dfi22 + dee) + Val(t1(9).Text) * ((d3 + d4) * (d3 + d4) * Math.Tan(dee) / 2 + (d8 - d7 - d0) * (d2 + d4))
-					dfu2tr = Val(Text2(0).Text) * Val(Text2(6).Text) / Val(kprklkf.Text) + c * Math.Tan(dfi22 + dee) + Val(t1(9).Text) * ((d3 + d4) * (d3 + d4) * Math.Tan(dee) / 2 + (d8 - d7 - d0) * (d2 + d4))
+					dfu2 = Val(Text2(0).Text) / Val(m_kf_nagr.Text) + dfsar * Math.Tan(dfi22 + dee) + Val(t1(9).Text) * ((d3 + d4) * (d3 + d4) * Math.Tan(dee) / 2 + (d8 - d7 - d0) * (d2 + d4))
+					dfu2tr = Val(Text2(0).Text) * Val(Text2(6).Text) / Val(m_kf_nagr.Text) + c * Math.Tan(dfi22 + dee) + Val(t1(9).Text) * ((d3 + d4) * (d3 + d4) * Math.Tan(dee) / 2 + (d8 - d7 - d0) * (d2 + d4))
 					If (d3 + d4) * Math.Tan(dee) < d7 + d0 Then
 						dfu2 += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * (d3 + d4) * Val(t1(9).Text)
 						dfu2tr += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * (d3 + d4) * Val(t1(9).Text)
 					End If
 				End If
 				If Module1.ib_ugv = 1 Then
-					dfu2 = Val(Text2(0).Text) / Val(kprklkf.Text) + (dfsar - dbw) * Math.Tan(dfi22 + dee)
+					dfu2 = Val(Text2(0).Text) / Val(m_kf_nagr.Text) + (dfsar - dbw) * Math.Tan(dfi22 + dee)
 					dfu2 += (d3 + d4 - Val(tb1.Text)) ^ 2 * Math.Tan(dee) * Val(tb3.Text) / 2
 					dfu2 += ((d3 + d4) * Math.Tan(dee) - (d3 + d4 - Val(tb1.Text)) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					dfu2 += Val(tb1.Text) ^ 2 * Math.Tan(dee) * Val(t1(9).Text) / 2
@@ -134,7 +134,7 @@ Partial Friend Class Form1
 						dfu2 += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * Val(tb1.Text) * Val(t1(9).Text)
 						dfu2 += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					End If
-					dfu2tr = Val(Text2(0).Text) * Val(Text2(6).Text) / Val(kprklkf.Text) + (c - dbw) * Math.Tan(dfi22 + dee)
+					dfu2tr = Val(Text2(0).Text) * Val(Text2(6).Text) / Val(m_kf_nagr.Text) + (c - dbw) * Math.Tan(dfi22 + dee)
 					dfu2tr += (d3 + d4 - Val(tb1.Text)) ^ 2 * Math.Tan(dee) * Val(tb3.Text) / 2
 					dfu2tr += ((d3 + d4) * Math.Tan(dee) - (d3 + d4 - Val(tb1.Text)) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					dfu2tr += Val(tb1.Text) ^ 2 * Math.Tan(dee) * Val(t1(9).Text) / 2
@@ -146,7 +146,7 @@ Partial Friend Class Form1
 					End If
 				End If
 				If Module1.ib_ugv > 1 Then
-					dfu2 = Val(Text2(0).Text) / Val(kprklkf.Text) + (dfsar - dbw) * Math.Tan(dfi22 + dee)
+					dfu2 = Val(Text2(0).Text) / Val(m_kf_nagr.Text) + (dfsar - dbw) * Math.Tan(dfi22 + dee)
 					dfu2 += (d3 + d4 - Val(tb1.Text)) ^ 2 * Math.Tan(dee) * Val(tb3.Text) / 2
 					dfu2 += ((d3 + d4) * Math.Tan(dee) - (d3 + d4 - Val(tb1.Text)) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					dfu2 += Val(tb1.Text) ^ 2 * Math.Tan(dee) * Val(t1(9).Text) / 2
@@ -156,7 +156,7 @@ Partial Friend Class Form1
 						dfu2 += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * Val(tb1.Text) * Val(t1(9).Text)
 						dfu2 += (d7 + d0 - (d3 + d4) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					End If
-					dfu2tr = Val(Text2(0).Text) * Val(Text2(6).Text) / Val(kprklkf.Text) + (c - dbw) * Math.Tan(dfi22 + dee)
+					dfu2tr = Val(Text2(0).Text) * Val(Text2(6).Text) / Val(m_kf_nagr.Text) + (c - dbw) * Math.Tan(dfi22 + dee)
 					dfu2tr += (d3 + d4 - Val(tb1.Text)) ^ 2 * Math.Tan(dee) * Val(tb3.Text) / 2
 					dfu2tr += ((d3 + d4) * Math.Tan(dee) - (d3 + d4 - Val(tb1.Text)) * Math.Tan(dee)) * (d3 + d4 - Val(tb1.Text)) * Val(tb3.Text)
 					dfu2tr += Val(tb1.Text) ^ 2 * Math.Tan(dee) * Val(t1(9).Text) / 2

@@ -91,20 +91,20 @@ Partial Class Form1
         Me.m_raschet = New System.Windows.Forms.ToolStripMenuItem
         Me.m_krep = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator
-        Me.grtgrt = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_sdvig = New System.Windows.Forms.ToolStripMenuItem
         Me.lin1 = New System.Windows.Forms.ToolStripMenuItem
         Me.lin2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.phigio = New System.Windows.Forms.ToolStripSeparator
-        Me.ergrtv = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator16 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_teoriya = New System.Windows.Forms.ToolStripMenuItem
         Me.m_sdvig_ydk = New System.Windows.Forms.ToolStripMenuItem
-        Me.reff = New System.Windows.Forms.ToolStripMenuItem
-        Me.yybb1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.yybb2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.yybb3 = New System.Windows.Forms.ToolStripMenuItem
-        Me.yybb4 = New System.Windows.Forms.ToolStripMenuItem
-        Me.yybb5 = New System.Windows.Forms.ToolStripMenuItem
-        Me.yybb6 = New System.Windows.Forms.ToolStripMenuItem
-        Me.edewd = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc2 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc3 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc4 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc5 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yc6 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yn = New System.Windows.Forms.ToolStripMenuItem
         Me.m_geotegh1 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_geotegh2 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_geotegh3 = New System.Windows.Forms.ToolStripMenuItem
@@ -112,71 +112,71 @@ Partial Class Form1
         Me.llmm1 = New System.Windows.Forms.ToolStripMenuItem
         Me.llmm2 = New System.Windows.Forms.ToolStripMenuItem
         Me.llmm3 = New System.Windows.Forms.ToolStripMenuItem
-        Me.erfr = New System.Windows.Forms.ToolStripMenuItem
-        Me.gt = New System.Windows.Forms.ToolStripMenuItem
-        Me.ffr = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt = New System.Windows.Forms.ToolStripMenuItem
-        Me.sfg = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt4 = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt3 = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt6 = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt7 = New System.Windows.Forms.ToolStripMenuItem
-        Me.sdgt5 = New System.Windows.Forms.ToolStripMenuItem
-        Me.m_jlyugl = New System.Windows.Forms.ToolStripSeparator
+        Me.m_trenie = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f025 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f03 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f035 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f04 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f045 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f05 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f055 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f06 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f065 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f07 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_f075 = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator10 = New System.Windows.Forms.ToolStripSeparator
         Me.m_fi1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.jjj1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.jjj = New System.Windows.Forms.ToolStripMenuItem
-        Me.fer = New System.Windows.Forms.ToolStripMenuItem
-        Me.gfefre = New System.Windows.Forms.ToolStripSeparator
-        Me.rferfr = New System.Windows.Forms.ToolStripMenuItem
-        Me.yheyh = New System.Windows.Forms.ToolStripSeparator
-        Me.fvgg = New System.Windows.Forms.ToolStripMenuItem
-        Me.rtgrt = New System.Windows.Forms.ToolStripSeparator
-        Me.edwed = New System.Windows.Forms.ToolStripMenuItem
-        Me.ijqweroij = New System.Windows.Forms.ToolStripMenuItem
-        Me.gage = New System.Windows.Forms.ToolStripSeparator
-        Me.ekdid = New System.Windows.Forms.ToolStripMenuItem
-        Me.ekdid1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ekdid2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.were = New System.Windows.Forms.ToolStripMenuItem
-        Me.gher = New System.Windows.Forms.ToolStripSeparator
+        Me.m_dop = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_q_opt = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_spravka_q = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator11 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_otpor = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator12 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_ves_betona = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_bez_ml = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_spravka_ml = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_e0 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_e1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_e2 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_spravka_e0 = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator
         Me.stgl = New System.Windows.Forms.ToolStripMenuItem
         Me.stgl1 = New System.Windows.Forms.ToolStripMenuItem
         Me.stgl2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.reger = New System.Windows.Forms.ToolStripSeparator
-        Me.eewf = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator17 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_oprokid = New System.Windows.Forms.ToolStripMenuItem
         Me.erer = New System.Windows.Forms.ToolStripMenuItem
-        Me.erfer = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_spravka_oprokid = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_bok_pos = New System.Windows.Forms.ToolStripMenuItem
         Me.m_bok_sp = New System.Windows.Forms.ToolStripMenuItem
-        Me.eded = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_seism = New System.Windows.Forms.ToolStripMenuItem
         Me._sem_1 = New System.Windows.Forms.ToolStripMenuItem
         Me._sem_2 = New System.Windows.Forms.ToolStripMenuItem
         Me._sem_3 = New System.Windows.Forms.ToolStripMenuItem
         Me._sem_4 = New System.Windows.Forms.ToolStripMenuItem
-        Me.dfcfg = New System.Windows.Forms.ToolStripMenuItem
-        Me.mksewji1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.mksewji = New System.Windows.Forms.ToolStripMenuItem
-        Me.dafbgf = New System.Windows.Forms.ToolStripSeparator
-        Me.kprklkf = New System.Windows.Forms.ToolStripMenuItem
-        Me.wweed = New System.Windows.Forms.ToolStripSeparator
+        Me.m_tr = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_shirina_nepr = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_shirina_prod = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator18 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_kf_nagr = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator19 = New System.Windows.Forms.ToolStripSeparator
         Me.kprklkf1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.fhf = New System.Windows.Forms.ToolStripSeparator
-        Me.edee = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_tr_raschet = New System.Windows.Forms.ToolStripMenuItem
         Me.m_sp = New System.Windows.Forms.ToolStripMenuItem
         Me.m_sp1 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_sp2 = New System.Windows.Forms.ToolStripMenuItem
         Me.spra1 = New System.Windows.Forms.ToolStripMenuItem
         Me.spra = New System.Windows.Forms.ToolStripMenuItem
-        Me.edwd = New System.Windows.Forms.ToolStripSeparator
+        Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator
         Me.opr = New System.Windows.Forms.ToolStripMenuItem
-        Me.dweed = New System.Windows.Forms.ToolStripMenuItem
-        Me.rtgw = New System.Windows.Forms.ToolStripSeparator
-        Me.wefer = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_sait = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator
+        Me.m_obnov = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
         Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem
@@ -436,36 +436,36 @@ Partial Class Form1
         Me.m_krep.Text = "Крепление котлована (шпунт, сваи)"
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         Me.m_raschet.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_krep, Me.ToolStripSeparator7})
-        Me.grtgrt.Name = "grtgrt"
-        Me.grtgrt.Text = "Сдвиг"
+        Me.m_sdvig.Name = "m_sdvig"
+        Me.m_sdvig.Text = "Сдвиг"
         Me.lin1.Name = "lin1"
         Me.lin1.Text = "По справочнику А.П. Величкина и В.Ш. Козлова"
         Me.lin2.Name = "lin2"
         Me.lin2.Text = "По справочному пособию к СНиП 2.09.03-85"
-        Me.phigio.Name = "phigio"
-        Me.ergrtv.Name = "ergrtv"
-        Me.ergrtv.Text = "Теория расчета"
+        Me.ToolStripSeparator16.Name = "ToolStripSeparator16"
+        Me.m_teoriya.Name = "m_teoriya"
+        Me.m_teoriya.Text = "Теория расчета"
         Me.m_sdvig_ydk.Name = "m_sdvig_ydk"
         Me.m_sdvig_ydk.Text = "Без понижения φI (Ydk = 1) при cI > 0"
         Me.m_sdvig_ydk.CheckOnClick = True
-        Me.grtgrt.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lin1, Me.lin2, Me.phigio, Me.ergrtv, Me.m_sdvig_ydk})
-        Me.reff.Name = "reff"
-        Me.reff.Text = "γc"
-        Me.yybb1.Name = "yybb1"
-        Me.yybb1.Text = "Нескальные грунты, γc = 1"
-        Me.yybb2.Name = "yybb2"
-        Me.yybb2.Text = "Нескальные грунты, γc = 0.9"
-        Me.yybb3.Name = "yybb3"
-        Me.yybb3.Text = "Нескальные грунты, γc = 0.85"
-        Me.yybb4.Name = "yybb4"
-        Me.yybb4.Text = "Скальные грунты, γc = 1"
-        Me.yybb5.Name = "yybb5"
-        Me.yybb5.Text = "Скальные грунты, γc = 0.9"
-        Me.yybb6.Name = "yybb6"
-        Me.yybb6.Text = "Скальные грунты, γc = 0.8"
-        Me.reff.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.yybb1, Me.yybb2, Me.yybb3, Me.yybb4, Me.yybb5, Me.yybb6})
-        Me.edewd.Name = "edewd"
-        Me.edewd.Text = "γn"
+        Me.m_sdvig.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lin1, Me.lin2, Me.ToolStripSeparator16, Me.m_teoriya, Me.m_sdvig_ydk})
+        Me.m_yc.Name = "m_yc"
+        Me.m_yc.Text = "γc"
+        Me.m_yc1.Name = "m_yc1"
+        Me.m_yc1.Text = "Нескальные грунты, γc = 1"
+        Me.m_yc2.Name = "m_yc2"
+        Me.m_yc2.Text = "Нескальные грунты, γc = 0.9"
+        Me.m_yc3.Name = "m_yc3"
+        Me.m_yc3.Text = "Нескальные грунты, γc = 0.85"
+        Me.m_yc4.Name = "m_yc4"
+        Me.m_yc4.Text = "Скальные грунты, γc = 1"
+        Me.m_yc5.Name = "m_yc5"
+        Me.m_yc5.Text = "Скальные грунты, γc = 0.9"
+        Me.m_yc6.Name = "m_yc6"
+        Me.m_yc6.Text = "Скальные грунты, γc = 0.8"
+        Me.m_yc.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_yc1, Me.m_yc2, Me.m_yc3, Me.m_yc4, Me.m_yc5, Me.m_yc6})
+        Me.m_yn.Name = "m_yn"
+        Me.m_yn.Text = "γn"
         Me.m_geotegh1.Name = "m_geotegh1"
         Me.m_geotegh1.Text = "γn = 1.1"
         Me.m_geotegh2.Name = "m_geotegh2"
@@ -479,75 +479,75 @@ Partial Class Form1
         Me.llmm2.Text = "γn = 1.15"
         Me.llmm3.Name = "llmm3"
         Me.llmm3.Text = "γn = 1.1"
-        Me.edewd.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_geotegh1, Me.m_geotegh2, Me.m_geotegh3, Me.ToolStripSeparator8, Me.llmm1, Me.llmm2, Me.llmm3})
-        Me.erfr.Name = "erfr"
-        Me.erfr.Text = "Коэффициент трения"
-        Me.gt.Name = "gt"
-        Me.gt.Text = "f = 0.25"
-        Me.ffr.Name = "ffr"
-        Me.ffr.Text = "f = 0.3"
-        Me.sdgt.Name = "sdgt"
-        Me.sdgt.Text = "f = 0.35"
-        Me.sfg.Name = "sfg"
-        Me.sfg.Text = "f = 0.4"
-        Me.sdgt2.Name = "sdgt2"
-        Me.sdgt2.Text = "f = 0.45"
-        Me.sdgt1.Name = "sdgt1"
-        Me.sdgt1.Text = "f = 0.5"
-        Me.sdgt4.Name = "sdgt4"
-        Me.sdgt4.Text = "f = 0.55"
-        Me.sdgt3.Name = "sdgt3"
-        Me.sdgt3.Text = "f = 0.6"
-        Me.sdgt6.Name = "sdgt6"
-        Me.sdgt6.Text = "f = 0.65"
-        Me.sdgt7.Name = "sdgt7"
-        Me.sdgt7.Text = "f = 0.7"
-        Me.sdgt5.Name = "sdgt5"
-        Me.sdgt5.Text = "f = 0.75"
-        Me.m_jlyugl.Name = "m_jlyugl"
+        Me.m_yn.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_geotegh1, Me.m_geotegh2, Me.m_geotegh3, Me.ToolStripSeparator8, Me.llmm1, Me.llmm2, Me.llmm3})
+        Me.m_trenie.Name = "m_trenie"
+        Me.m_trenie.Text = "Коэффициент трения"
+        Me.m_f025.Name = "m_f025"
+        Me.m_f025.Text = "f = 0.25"
+        Me.m_f03.Name = "m_f03"
+        Me.m_f03.Text = "f = 0.3"
+        Me.m_f035.Name = "m_f035"
+        Me.m_f035.Text = "f = 0.35"
+        Me.m_f04.Name = "m_f04"
+        Me.m_f04.Text = "f = 0.4"
+        Me.m_f045.Name = "m_f045"
+        Me.m_f045.Text = "f = 0.45"
+        Me.m_f05.Name = "m_f05"
+        Me.m_f05.Text = "f = 0.5"
+        Me.m_f055.Name = "m_f055"
+        Me.m_f055.Text = "f = 0.55"
+        Me.m_f06.Name = "m_f06"
+        Me.m_f06.Text = "f = 0.6"
+        Me.m_f065.Name = "m_f065"
+        Me.m_f065.Text = "f = 0.65"
+        Me.m_f07.Name = "m_f07"
+        Me.m_f07.Text = "f = 0.7"
+        Me.m_f075.Name = "m_f075"
+        Me.m_f075.Text = "f = 0.75"
+        Me.ToolStripSeparator10.Name = "ToolStripSeparator10"
         Me.m_fi1.Name = "m_fi1"
         Me.m_fi1.Text = "f - другое значение"
-        Me.erfr.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.gt, Me.ffr, Me.sdgt, Me.sfg, Me.sdgt2, Me.sdgt1, Me.sdgt4, Me.sdgt3, Me.sdgt6, Me.sdgt7, Me.sdgt5, Me.m_jlyugl, Me.m_fi1})
-        Me.jjj1.Name = "jjj1"
-        Me.jjj1.Text = "ДОПОЛНИТЕЛЬНО"
-        Me.jjj.Name = "jjj"
-        Me.jjj.Text = "Учет проверки по Q при оптимизации"
-        Me.fer.Name = "fer"
-        Me.fer.Text = "Справка"
-        Me.gfefre.Name = "gfefre"
-        Me.rferfr.Name = "rferfr"
-        Me.rferfr.Text = "Учитывать отпор грунта перед стеной Pb2 при сдвиге"
-        Me.yheyh.Name = "yheyh"
-        Me.fvgg.Name = "fvgg"
-        Me.fvgg.Text = "2.5 - Удельный вес бетона, т/м3"
-        Me.rtgrt.Name = "rtgrt"
-        Me.edwed.Name = "edwed"
-        Me.edwed.Text = "Не учитывать Мл и Qл в удерживающем моменте"
-        Me.ijqweroij.Name = "ijqweroij"
-        Me.ijqweroij.Text = "Справка"
-        Me.gage.Name = "gage"
-        Me.ekdid.Name = "ekdid"
-        Me.ekdid.Text = "E = 0"
-        Me.ekdid1.Name = "ekdid1"
-        Me.ekdid1.Text = "E = arctg((B1+b)/(h2+h))"
-        Me.ekdid2.Name = "ekdid2"
-        Me.ekdid2.Text = "E = arctg(B1/h2)"
-        Me.were.Name = "were"
-        Me.were.Text = "Справка"
-        Me.gher.Name = "gher"
+        Me.m_trenie.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_f025, Me.m_f03, Me.m_f035, Me.m_f04, Me.m_f045, Me.m_f05, Me.m_f055, Me.m_f06, Me.m_f065, Me.m_f07, Me.m_f075, Me.ToolStripSeparator10, Me.m_fi1})
+        Me.m_dop.Name = "m_dop"
+        Me.m_dop.Text = "ДОПОЛНИТЕЛЬНО"
+        Me.m_q_opt.Name = "m_q_opt"
+        Me.m_q_opt.Text = "Учет проверки по Q при оптимизации"
+        Me.m_spravka_q.Name = "m_spravka_q"
+        Me.m_spravka_q.Text = "Справка"
+        Me.ToolStripSeparator11.Name = "ToolStripSeparator11"
+        Me.m_otpor.Name = "m_otpor"
+        Me.m_otpor.Text = "Учитывать отпор грунта перед стеной Pb2 при сдвиге"
+        Me.ToolStripSeparator12.Name = "ToolStripSeparator12"
+        Me.m_ves_betona.Name = "m_ves_betona"
+        Me.m_ves_betona.Text = "2.5 - Удельный вес бетона, т/м3"
+        Me.ToolStripSeparator13.Name = "ToolStripSeparator13"
+        Me.m_bez_ml.Name = "m_bez_ml"
+        Me.m_bez_ml.Text = "Не учитывать Мл и Qл в удерживающем моменте"
+        Me.m_spravka_ml.Name = "m_spravka_ml"
+        Me.m_spravka_ml.Text = "Справка"
+        Me.ToolStripSeparator14.Name = "ToolStripSeparator14"
+        Me.m_e0.Name = "m_e0"
+        Me.m_e0.Text = "E = 0"
+        Me.m_e1.Name = "m_e1"
+        Me.m_e1.Text = "E = arctg((B1+b)/(h2+h))"
+        Me.m_e2.Name = "m_e2"
+        Me.m_e2.Text = "E = arctg(B1/h2)"
+        Me.m_spravka_e0.Name = "m_spravka_e0"
+        Me.m_spravka_e0.Text = "Справка"
+        Me.ToolStripSeparator15.Name = "ToolStripSeparator15"
         Me.stgl.Name = "stgl"
         Me.stgl.Text = "δ = 0 (гладкая стена)"
         Me.stgl1.Name = "stgl1"
         Me.stgl1.Text = "δ = φ/2 (шероховатая стена)"
         Me.stgl2.Name = "stgl2"
         Me.stgl2.Text = "δ = φ (ступенчатая стена)"
-        Me.reger.Name = "reger"
-        Me.eewf.Name = "eewf"
-        Me.eewf.Text = "Проверка на опрокидывание"
+        Me.ToolStripSeparator17.Name = "ToolStripSeparator17"
+        Me.m_oprokid.Name = "m_oprokid"
+        Me.m_oprokid.Text = "Проверка на опрокидывание"
         Me.erer.Name = "erer"
         Me.erer.Text = "erer"
-        Me.erfer.Name = "erfer"
-        Me.erfer.Text = "Справка"
+        Me.m_spravka_oprokid.Name = "m_spravka_oprokid"
+        Me.m_spravka_oprokid.Text = "Справка"
         Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
         Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
         Me.ToolStripMenuItem1.Text = "Боковое давление грунта"
@@ -556,9 +556,9 @@ Partial Class Form1
         Me.m_bok_sp.Name = "m_bok_sp"
         Me.m_bok_sp.Text = "По СП 101.13330.2023"
         Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_bok_pos, Me.m_bok_sp})
-        Me.jjj1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.jjj, Me.fer, Me.gfefre, Me.rferfr, Me.yheyh, Me.fvgg, Me.rtgrt, Me.edwed, Me.ijqweroij, Me.gage, Me.ekdid, Me.ekdid1, Me.ekdid2, Me.were, Me.gher, Me.stgl, Me.stgl1, Me.stgl2, Me.reger, Me.eewf, Me.erer, Me.erfer, Me.ToolStripSeparator1, Me.ToolStripMenuItem1})
-        Me.eded.Name = "eded"
-        Me.eded.Text = "К1"
+        Me.m_dop.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_q_opt, Me.m_spravka_q, Me.ToolStripSeparator11, Me.m_otpor, Me.ToolStripSeparator12, Me.m_ves_betona, Me.ToolStripSeparator13, Me.m_bez_ml, Me.m_spravka_ml, Me.ToolStripSeparator14, Me.m_e0, Me.m_e1, Me.m_e2, Me.m_spravka_e0, Me.ToolStripSeparator15, Me.stgl, Me.stgl1, Me.stgl2, Me.ToolStripSeparator17, Me.m_oprokid, Me.erer, Me.m_spravka_oprokid, Me.ToolStripSeparator1, Me.ToolStripMenuItem1})
+        Me.m_seism.Name = "m_seism"
+        Me.m_seism.Text = "К1"
         Me._sem_1.Name = "_sem_1"
         Me._sem_1.Text = "К1 = 0"
         Me._sem_2.Name = "_sem_2"
@@ -567,22 +567,22 @@ Partial Class Form1
         Me._sem_3.Text = "К1 = 0.1"
         Me._sem_4.Name = "_sem_4"
         Me._sem_4.Text = "К1 = 0.2"
-        Me.eded.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._sem_1, Me._sem_2, Me._sem_3, Me._sem_4})
-        Me.dfcfg.Name = "dfcfg"
-        Me.dfcfg.Text = "Трещиностойкость"
-        Me.mksewji1.Name = "mksewji1"
-        Me.mksewji1.Text = "0.4 (мм) - Допустимая ширина непродолжительного раскрытия"
-        Me.mksewji.Name = "mksewji"
-        Me.mksewji.Text = "0.3 (мм) - Допустимая ширина продолжительного раскрытия"
-        Me.dafbgf.Name = "dafbgf"
-        Me.kprklkf.Name = "kprklkf"
-        Me.kprklkf.Text = "1.15 - Коэффициент привидения расчетных нагрузок к нормативным"
-        Me.wweed.Name = "wweed"
+        Me.m_seism.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._sem_1, Me._sem_2, Me._sem_3, Me._sem_4})
+        Me.m_tr.Name = "m_tr"
+        Me.m_tr.Text = "Трещиностойкость"
+        Me.m_shirina_nepr.Name = "m_shirina_nepr"
+        Me.m_shirina_nepr.Text = "0.4 (мм) - Допустимая ширина непродолжительного раскрытия"
+        Me.m_shirina_prod.Name = "m_shirina_prod"
+        Me.m_shirina_prod.Text = "0.3 (мм) - Допустимая ширина продолжительного раскрытия"
+        Me.ToolStripSeparator18.Name = "ToolStripSeparator18"
+        Me.m_kf_nagr.Name = "m_kf_nagr"
+        Me.m_kf_nagr.Text = "1.15 - Коэффициент привидения расчетных нагрузок к нормативным"
+        Me.ToolStripSeparator19.Name = "ToolStripSeparator19"
         Me.kprklkf1.Name = "kprklkf1"
         Me.kprklkf1.Text = "kprklkf1"
-        Me.fhf.Name = "fhf"
-        Me.edee.Name = "edee"
-        Me.edee.Text = "Расчет по трещиностойкости"
+        Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
+        Me.m_tr_raschet.Name = "m_tr_raschet"
+        Me.m_tr_raschet.Text = "Расчет по трещиностойкости"
         Me.m_sp.Name = "m_sp"
         Me.m_sp.Text = "Нормы"
         Me.m_sp1.Name = "m_sp1"
@@ -590,19 +590,19 @@ Partial Class Form1
         Me.m_sp2.Name = "m_sp2"
         Me.m_sp2.Text = "СП52-101-2003"
         Me.m_sp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_sp1, Me.m_sp2})
-        Me.dfcfg.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mksewji1, Me.mksewji, Me.dafbgf, Me.kprklkf, Me.wweed, Me.kprklkf1, Me.fhf, Me.edee, Me.m_sp})
+        Me.m_tr.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_shirina_nepr, Me.m_shirina_prod, Me.ToolStripSeparator18, Me.m_kf_nagr, Me.ToolStripSeparator19, Me.kprklkf1, Me.ToolStripSeparator20, Me.m_tr_raschet, Me.m_sp})
         Me.spra1.Name = "spra1"
         Me.spra1.Text = "Справка"
         Me.spra.Name = "spra"
         Me.spra.Text = "Помощь"
-        Me.edwd.Name = "edwd"
+        Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
         Me.opr.Name = "opr"
         Me.opr.Text = "О программе"
-        Me.dweed.Name = "dweed"
-        Me.dweed.Text = "Сайт разработчика"
-        Me.rtgw.Name = "rtgw"
-        Me.wefer.Name = "wefer"
-        Me.wefer.Text = "Проверить обновления"
+        Me.m_sait.Name = "m_sait"
+        Me.m_sait.Text = "Сайт разработчика"
+        Me.ToolStripSeparator22.Name = "ToolStripSeparator22"
+        Me.m_obnov.Name = "m_obnov"
+        Me.m_obnov.Text = "Проверить обновления"
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
         Me.ToolStripMenuItem2.Text = "Лицензия"
@@ -614,7 +614,7 @@ Partial Class Form1
         Me.m_proxy.Name = "m_proxy"
         Me.m_proxy.Text = "Прокси-сервер"
         Me.ToolStripMenuItem2.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem3, Me.m_info_lic, Me.ToolStripSeparator9, Me.m_proxy})
-        Me.spra1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.spra, Me.edwd, Me.opr, Me.dweed, Me.rtgw, Me.wefer, Me.ToolStripSeparator2, Me.ToolStripMenuItem2})
+        Me.spra1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.spra, Me.ToolStripSeparator21, Me.opr, Me.m_sait, Me.ToolStripSeparator22, Me.m_obnov, Me.ToolStripSeparator2, Me.ToolStripMenuItem2})
         Me.kl.Name = "kl"
         Me.kl.Text = "Ключ"
         Me.m_kl_ish.Name = "m_kl_ish"
@@ -630,7 +630,7 @@ Partial Class Form1
         Me.m_kl_dir.Text = "Папка ключей"
         Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
         Me.kl.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_kl_ish, Me.ToolStripSeparator3, Me.m_kl_loc, Me.ToolStripSeparator4, Me.m_kl_reg, Me.ToolStripSeparator5, Me.m_kl_dir, Me.ToolStripSeparator6})
-        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.f, Me.m_raschet, Me.grtgrt, Me.reff, Me.edewd, Me.erfr, Me.jjj1, Me.eded, Me.dfcfg, Me.spra1, Me.kl})
+        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.f, Me.m_raschet, Me.m_sdvig, Me.m_yc, Me.m_yn, Me.m_trenie, Me.m_dop, Me.m_seism, Me.m_tr, Me.spra1, Me.kl})
         '
         ' Controls, each in its frame.
         '
@@ -1522,14 +1522,14 @@ Partial Class Form1
         ' Timer10's countdown ends.
         '
         Me.lin2.Checked = True
-        Me.yybb1.Checked = True
+        Me.m_yc1.Checked = True
         Me.m_geotegh2.Checked = True
         Me.llmm2.Checked = True
-        Me.erfr.Enabled = False
+        Me.m_trenie.Enabled = False
         Me._sem_1.Checked = True
-        Me.ekdid1.Checked = True
+        Me.m_e1.Checked = True
         Me.stgl1.Checked = True
-        Me.eewf.Checked = True
+        Me.m_oprokid.Checked = True
         Me.erer.Checked = True
         Me.m_bok_pos.Checked = True
         Me.m_sp1.Checked = True
@@ -1537,15 +1537,15 @@ Partial Class Form1
         Me.llmm2.Visible = False
         Me.llmm3.Visible = False
         Me.f.Visible = False
-        Me.erfr.Visible = False
-        Me.jjj1.Visible = False
+        Me.m_trenie.Visible = False
+        Me.m_dop.Visible = False
         Me.spra1.Visible = False
         Me.opr.Visible = False
-        Me.dfcfg.Visible = False
-        Me.reff.Visible = False
-        Me.edewd.Visible = False
-        Me.eded.Visible = False
-        Me.grtgrt.Visible = False
+        Me.m_tr.Visible = False
+        Me.m_yc.Visible = False
+        Me.m_yn.Visible = False
+        Me.m_seism.Visible = False
+        Me.m_sdvig.Visible = False
         Me.m_raschet.Visible = False
         Me.MainMenu1.Location = New System.Drawing.Point(0, 0)
         Me.MainMenu1.Name = "MainMenu1"
@@ -1586,7 +1586,7 @@ Partial Class Form1
         Me.Op1.Checked = True
         ' Without a tooth angle the offset bz1 is entered and α is locked (Check2_CheckStateChanged).
         Me._t1_20.Enabled = False
-        ' Sliding by the design manual (lin2) on non-rock soil takes no friction coefficient (yybb1_Click).
+        ' Sliding by the design manual (lin2) on non-rock soil takes no friction coefficient (m_yc1_Click).
         Me._Label6_1.Visible = False
         Me._t1_12.Visible = False
         Me.Label35.Visible = False

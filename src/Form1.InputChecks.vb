@@ -37,7 +37,7 @@ Partial Friend Class Form1
         End If
 
         'проверка на заполнение коэффициента трения
-        If Val(t1(12).Text) <= 0 And erfr.Enabled Then
+        If Val(t1(12).Text) <= 0 And m_trenie.Enabled Then
             nAnswer = MsgBox("Задайте коэффициент трения !", MsgBoxStyle.Critical, "Ошибка")
             ierr = 1
             Exit Sub
@@ -80,7 +80,7 @@ Partial Friend Class Form1
             Exit Sub
         End If
         'Проверка класса бетона при отсутствии его выбора в разделе армировании
-        If Val(Text2(25).Text) = 0 And jjj.Checked And i_krepy = 0 Then
+        If Val(Text2(25).Text) = 0 And m_q_opt.Checked And i_krepy = 0 Then
             nAnswer = MsgBox("Не задано значение Rbt ! Задайте класс бетона в разделе армирования!", MsgBoxStyle.Critical, "Ошибка")
             ierr = 1
             Exit Sub

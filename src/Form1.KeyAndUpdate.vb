@@ -279,7 +279,7 @@ Partial Friend Class Form1
         Exit Sub
     End Sub
 
-    Sub wefer_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles wefer.Click
+    Sub m_obnov_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_obnov.Click
         '
         Dim s55 As String
         Dim s66 As String
@@ -462,135 +462,135 @@ Partial Friend Class Form1
         Exit Sub
     End Sub
 
-    Public Sub were_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles were.Click
+    Public Sub m_spravka_e0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_spravka_e0.Click
         '
         MsgBox("Значение угла Е=0 не следует применять для расчета уголковых подпорных стен. Данной настройкой следует пользоваться только для получения боковой нагрузки на обычные вертикальные стены.", MsgBoxStyle.Information, "Справка")
         '
     End Sub
 
 
-    Sub yybb1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles yybb1.Click
+    Sub m_yc1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yc1.Click
         '
-        yybb1.Checked = True
-        yybb2.Checked = False
-        yybb3.Checked = False
-        yybb4.Checked = False
-        yybb5.Checked = False
-        yybb6.Checked = False
-        '
-        If lin1.Checked = True Then
-            Label6.Item(1).Visible = True
-            t1(12).Visible = True
-            '
-            Check2.Enabled = True
-            erfr.Enabled = True
-        Else
-            Label6.Item(1).Visible = False
-            t1(12).Visible = False
-            '
-            erfr.Enabled = False
-        End If
-    End Sub
-
-    Sub yybb2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles yybb2.Click
-        '
-        yybb2.Checked = True
-        yybb1.Checked = False
-        yybb3.Checked = False
-        yybb4.Checked = False
-        yybb5.Checked = False
-        yybb6.Checked = False
+        m_yc1.Checked = True
+        m_yc2.Checked = False
+        m_yc3.Checked = False
+        m_yc4.Checked = False
+        m_yc5.Checked = False
+        m_yc6.Checked = False
         '
         If lin1.Checked = True Then
             Label6.Item(1).Visible = True
             t1(12).Visible = True
             '
             Check2.Enabled = True
-            erfr.Enabled = True
+            m_trenie.Enabled = True
         Else
             Label6.Item(1).Visible = False
             t1(12).Visible = False
             '
-            erfr.Enabled = False
+            m_trenie.Enabled = False
         End If
-
     End Sub
 
-    Sub yybb3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles yybb3.Click
+    Sub m_yc2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yc2.Click
         '
-        yybb3.Checked = True
-        yybb1.Checked = False
-        yybb2.Checked = False
-        yybb4.Checked = False
-        yybb5.Checked = False
-        yybb6.Checked = False
+        m_yc2.Checked = True
+        m_yc1.Checked = False
+        m_yc3.Checked = False
+        m_yc4.Checked = False
+        m_yc5.Checked = False
+        m_yc6.Checked = False
         '
         If lin1.Checked = True Then
             Label6.Item(1).Visible = True
             t1(12).Visible = True
             '
             Check2.Enabled = True
-            erfr.Enabled = True
+            m_trenie.Enabled = True
         Else
             Label6.Item(1).Visible = False
             t1(12).Visible = False
             '
-            erfr.Enabled = False
+            m_trenie.Enabled = False
         End If
 
     End Sub
 
-    Sub yybb4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles yybb4.Click
+    Sub m_yc3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yc3.Click
         '
-        yybb4.Checked = True
-        yybb1.Checked = False
-        yybb2.Checked = False
-        yybb3.Checked = False
-        yybb5.Checked = False
-        yybb6.Checked = False
+        m_yc3.Checked = True
+        m_yc1.Checked = False
+        m_yc2.Checked = False
+        m_yc4.Checked = False
+        m_yc5.Checked = False
+        m_yc6.Checked = False
+        '
+        If lin1.Checked = True Then
+            Label6.Item(1).Visible = True
+            t1(12).Visible = True
+            '
+            Check2.Enabled = True
+            m_trenie.Enabled = True
+        Else
+            Label6.Item(1).Visible = False
+            t1(12).Visible = False
+            '
+            m_trenie.Enabled = False
+        End If
+
+    End Sub
+
+    Sub m_yc4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yc4.Click
+        '
+        m_yc4.Checked = True
+        m_yc1.Checked = False
+        m_yc2.Checked = False
+        m_yc3.Checked = False
+        m_yc5.Checked = False
+        m_yc6.Checked = False
         '
         Label6.Item(1).Visible = True
         t1(12).Visible = True
         '
-        erfr.Enabled = True
+        m_trenie.Enabled = True
         Check2.Enabled = False
         Check2.CheckState = CheckState.Checked
         t1(20).Text = "0"
 
     End Sub
 
-    Sub yybb5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles yybb5.Click
+    Sub m_yc5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yc5.Click
         '
-        yybb5.Checked = True
-        yybb1.Checked = False
-        yybb2.Checked = False
-        yybb3.Checked = False
-        yybb4.Checked = False
-        yybb6.Checked = False
+        m_yc5.Checked = True
+        m_yc1.Checked = False
+        m_yc2.Checked = False
+        m_yc3.Checked = False
+        m_yc4.Checked = False
+        m_yc6.Checked = False
         '
         Label6.Item(1).Visible = True
         t1(12).Visible = True
         '
-        erfr.Enabled = True
+        m_trenie.Enabled = True
         Check2.Enabled = False
         Check2.CheckState = CheckState.Checked
         t1(20).Text = "0"
 
     End Sub
 
-    Sub yybb6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles yybb6.Click
+    Sub m_yc6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yc6.Click
         '
-        yybb6.Checked = True
-        yybb1.Checked = False
-        yybb2.Checked = False
-        yybb3.Checked = False
-        yybb4.Checked = False
-        yybb5.Checked = False
+        m_yc6.Checked = True
+        m_yc1.Checked = False
+        m_yc2.Checked = False
+        m_yc3.Checked = False
+        m_yc4.Checked = False
+        m_yc5.Checked = False
         '
         Label6.Item(1).Visible = True
         t1(12).Visible = True
         '
-        erfr.Enabled = True
+        m_trenie.Enabled = True
         Check2.Enabled = False
         Check2.CheckState = CheckState.Checked
         t1(20).Text = "0"

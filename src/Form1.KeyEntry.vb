@@ -34,7 +34,7 @@ Partial Friend Class Form1
     End Sub
 
     ''' <summary>
-    ''' "О программе" in the help menu: the module and its version, the one wefer compares with the
+    ''' "О программе" in the help menu: the module and its version, the one m_obnov compares with the
     ''' update list.
     ''' </summary>
     Private Sub opr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles opr.Click

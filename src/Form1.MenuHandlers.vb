@@ -66,12 +66,12 @@ Partial Class Form1
 
 
     ''' <summary>
-    ''' The option is refused while ekdid is checked. Setting Checked back to False raises this
-    ''' handler again, but ekdid is still checked, so it only sets False once more and the chain
+    ''' The option is refused while m_e0 is checked. Setting Checked back to False raises this
+    ''' handler again, but m_e0 is still checked, so it only sets False once more and the chain
     ''' stops.
     ''' </summary>
     Private Sub Check1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check1.CheckedChanged
-        If ekdid.Checked = True Then
+        If m_e0.Checked = True Then
             MsgBox("В меню ДОПОЛНИТЕЛЬНО отмените нулевой угол наклона расчетной плоскости к вертикали. Для просмотра нагрузок на вертикальную стену при нулевом угле используйте кнопку СХЕМА.", MsgBoxStyle.Information)
             Check1.Checked = False
         End If

@@ -49,7 +49,7 @@ Partial Friend Class Form1
         ' These are set before reading so that a file ending before their stored values leaves
         ' them checked.
         Me.erer.Checked = True
-        Me.eewf.Checked = True
+        Me.m_oprokid.Checked = True
         Input(1, xn)
 		' A first token that neither ends in "v" nor starts with "WL" is the oldest layout with no
 		' header. That token is then the value of t1(0), so the loop starts at 1.
@@ -107,31 +107,31 @@ Partial Friend Class Form1
         Me.Text1.Item(20).Text = xt
 
         Input(1, sa)
-        Me.ffr.Checked = sa
+        Me.m_f03.Checked = sa
 
         Input(1, sa)
-        Me.gt.Checked = sa
+        Me.m_f025.Checked = sa
 
 		Input(1, sa)
-		Me.sfg.Checked = sa
+		Me.m_f04.Checked = sa
 
 		Input(1, sa)
-		Me.sdgt.Checked = sa
+		Me.m_f035.Checked = sa
 
         Input(1, sa)
-        Me.sdgt1.Checked = sa
+        Me.m_f05.Checked = sa
 
         Input(1, sa)
-        Me.sdgt2.Checked = sa
+        Me.m_f045.Checked = sa
 
         Input(1, sa)
-        Me.sdgt3.Checked = sa
+        Me.m_f06.Checked = sa
 
         Input(1, sa)
-        Me.sdgt4.Checked = sa
+        Me.m_f055.Checked = sa
 
 		Input(1, sa)
-		Me.jjj.Checked = sa
+		Me.m_q_opt.Checked = sa
 
         ' In the oldest layout the grid holds a single data row. The value from t1(10) moves into
         ' column 3 and t1(10) becomes the row count 1. Nothing further is read.
@@ -178,16 +178,16 @@ Partial Friend Class Form1
             Next i
 
             Input(1, xt)
-            Me.mksewji1.Text = xt
+            Me.m_shirina_nepr.Text = xt
 
             Input(1, xt)
-            Me.mksewji.Text = xt
+            Me.m_shirina_prod.Text = xt
 
             Input(1, xt)
-            Me.kprklkf.Text = xt
+            Me.m_kf_nagr.Text = xt
 
             Input(1, sa)
-            Me.edee.Checked = sa
+            Me.m_tr_raschet.Checked = sa
 
             Input(1, xt)
             Me.t1.Item(23).Text = xt
@@ -212,25 +212,25 @@ Partial Friend Class Form1
         End If
 
         Input(1, sa)
-        Me.rferfr.Checked = sa
+        Me.m_otpor.Checked = sa
 
         Input(1, xt)
         Me.t1.Item(25).Text = xt
 
         Input(1, sa)
-        Me.yybb1.Checked = sa
+        Me.m_yc1.Checked = sa
 
         Input(1, sa)
-        Me.yybb2.Checked = sa
+        Me.m_yc2.Checked = sa
 
         Input(1, sa)
-        Me.yybb3.Checked = sa
+        Me.m_yc3.Checked = sa
 
 		Input(1, sa)
-		Me.yybb4.Checked = sa
+		Me.m_yc4.Checked = sa
 
 		Input(1, sa)
-		Me.yybb5.Checked = sa
+		Me.m_yc5.Checked = sa
 
 		Input(1, sa)
         Me.llmm1.Checked = sa
@@ -245,10 +245,10 @@ Partial Friend Class Form1
         Me.m_geotegh1.Checked = sa
 
         Input(1, sa)
-        Me.sdgt5.Checked = sa
+        Me.m_f075.Checked = sa
 
         Input(1, sa)
-        Me.yybb6.Checked = sa
+        Me.m_yc6.Checked = sa
 
 		' Columns 5 to 7 come in a second pass, using the row count set above.
 		For n = 1 To ms1.Rows - 1
@@ -284,10 +284,10 @@ Partial Friend Class Form1
         Me.Check2.Enabled = sa
 
         Input(1, sa)
-        Me.erfr.Enabled = sa
+        Me.m_trenie.Enabled = sa
 
         Input(1, xt)
-        Me.fvgg.Text = xt
+        Me.m_ves_betona.Text = xt
 
         Input(1, xt)
         Me.t1.Item(27).Text = xt
@@ -323,7 +323,7 @@ Partial Friend Class Form1
         End If
 
         Input(1, sa)
-        Me.edwed.Checked = sa
+        Me.m_bez_ml.Checked = sa
 
         Input(1, sa)
         Me.Check3.CheckState = CShort(sa)
@@ -348,7 +348,7 @@ Partial Friend Class Form1
 
 
 		Input(1, sa)
-		Me.ekdid.Checked = sa
+		Me.m_e0.Checked = sa
 
 		Input(1, sa)
 		Me.stgl.Checked = sa
@@ -359,27 +359,27 @@ Partial Friend Class Form1
         Input(1, sa)
         Me.stgl2.Checked = sa
 
-		If (Me.ekdid.Checked = True) Then Me.ekdid1.Checked = False : Me.ekdid2.Checked = False
+		If (Me.m_e0.Checked = True) Then Me.m_e1.Checked = False : Me.m_e2.Checked = False
 
         Input(1, sa)
-        Me.ekdid1.Checked = sa
+        Me.m_e1.Checked = sa
 
         Input(1, sa)
-        Me.ekdid2.Checked = sa
+        Me.m_e2.Checked = sa
 
-		' The ekdid group, were and gher are shown only while ekdid2 is unchecked.
-		If (Me.ekdid2.Checked = False) Then
-			Me.ekdid.Visible = True
-            Me.ekdid1.Visible = True
-            Me.ekdid2.Visible = True
-            Me.were.Visible = True
-            Me.gher.Visible = True
+		' The m_e0 group, m_spravka_e0 and ToolStripSeparator15 are shown only while m_e2 is unchecked.
+		If (Me.m_e2.Checked = False) Then
+			Me.m_e0.Visible = True
+            Me.m_e1.Visible = True
+            Me.m_e2.Visible = True
+            Me.m_spravka_e0.Visible = True
+            Me.ToolStripSeparator15.Visible = True
 		Else
-			Me.ekdid.Visible = False
-            Me.ekdid1.Visible = False
-            Me.ekdid2.Visible = False
-            Me.were.Visible = False
-            Me.gher.Visible = False
+			Me.m_e0.Visible = False
+            Me.m_e1.Visible = False
+            Me.m_e2.Visible = False
+            Me.m_spravka_e0.Visible = False
+            Me.ToolStripSeparator15.Visible = False
 		End If
 
 		For i = 0 To 8
@@ -390,7 +390,7 @@ Partial Friend Class Form1
         Input(1, sa)
         Me.erer.Checked = sa
 		Input(1, sa)
-        Me.eewf.Checked = sa
+        Me.m_oprokid.Checked = sa
 		Input(1, sa)
 		Me.Op1.Checked = sa
 		Input(1, sa)
@@ -449,10 +449,10 @@ Partial Friend Class Form1
 		Me.kprklkf1.Checked = sa
 
         Input(1, sa)
-        Me.sdgt6.Checked = sa
+        Me.m_f065.Checked = sa
 
         Input(1, sa)
-        Me.sdgt7.Checked = sa
+        Me.m_f07.Checked = sa
 
         Input(1, sa)
         Me.m_sp1.Checked = sa
@@ -595,11 +595,11 @@ Partial Friend Class Form1
         grunt.rb2.Checked = sa
 
         Input(1, sa)
-        grunt.mksewji.Checked = sa
+        grunt.m_shirina_prod.Checked = sa
         Input(1, sa)
-        grunt.mksewji1.Checked = sa
+        grunt.m_shirina_nepr.Checked = sa
         Input(1, xt)
-        grunt.kprklkf.Text = xt
+        grunt.m_kf_nagr.Text = xt
 
         Input(1, n)
         grunt.Combo1.SelectedIndex = n

@@ -12,47 +12,47 @@ Partial Class Form1
     Public WithEvents f As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents lin1 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents lin2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents phigio As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents ergrtv As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents grtgrt As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yybb1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yybb2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yybb3 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yybb4 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yybb5 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yybb6 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents reff As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_teoriya As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_sdvig As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yc As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents llmm1 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents llmm2 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents llmm3 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents edewd As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents gt As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents ffr As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sfg As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt4 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt3 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt6 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt7 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents sdgt5 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents m_jlyugl As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_yn As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f025 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f03 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f035 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f04 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f045 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f05 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f055 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f06 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f065 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f07 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_f075 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
     Public WithEvents m_fi1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents erfr As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents jjj As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents fer As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents gfefre As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents rferfr As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents yheyh As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents fvgg As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents rtgrt As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents edwed As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents ijqweroij As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents gage As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents ekdid As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents ekdid1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents ekdid2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents were As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents gher As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_trenie As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_q_opt As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_spravka_q As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_otpor As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_ves_betona As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_bez_ml As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_spravka_ml As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents m_e0 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_e1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_e2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_spravka_e0 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
 End Class

@@ -88,7 +88,7 @@ Partial Friend Class Form1
         drb33_ = Math.Max(0, Val(Text20.Text) - h2 * Math.Tan(dti22))
         drb33 = Math.Max(0, Math.Min(Val(t1(7).Text), Val(Text20.Text) + Val(Text21.Text) + h2 * Math.Tan(dti22)) - drb33_)
         dp33 = q2_y(h2, dti2) * drb3
-        dp33r = q2_y(h2, dti22) / Val(kprklkf.Text) * drb33
+        dp33r = q2_y(h2, dti22) / Val(m_kf_nagr.Text) * drb33
         dp33tr = dp33r * Val(t1(24).Text)
         If itr = 0 And Check1.CheckState = 1 Then
             t2.Text = t2.Text + "Полезная нагрузка Q2 над плитной частью справа по I группе ПС: b4(I) = " + Format(drb3_, "0.0##") + "м, b3(I) = " + Format(drb3, "0.0##") + "м" + s13
@@ -125,7 +125,7 @@ Partial Friend Class Form1
     ''' </summary>
     Private Sub sech_1()
         Dim m, mr, za, xa, xar, l, lr, h0, q1max As Double
-        Dim kn As Double = Val(kprklkf.Text)
+        Dim kn As Double = Val(m_kf_nagr.Text)
         ' справа
         If ib_ugv = 0 Then za = d3 + d4 : xa = dx4 : xar = dx4r Else za = Val(tb1.Text) : xa = dx34s : xar = dx34s_
         dq1sp = epura(za, xa, d3 + d4, dx4, d3, m)
@@ -214,8 +214,8 @@ Partial Friend Class Form1
         If Check3.CheckState <> 1 Then t2.Text = t2.Text & "Привязка нагрузки Q2 к стене а = " & Format(Val(Text20.Text), "0.0##") & "м, ширина нагрузки Q2 b0 = " & Format(Val(Text21.Text), "0.0##") & "м" & s13
         t2.Text = t2.Text & "Pв = " & Format(Val(Text2(0).Text), "0.0##") & "т, Мл = " & Format(Val(Text3.Text), "0.0##") & "тм, Мп = " & Format(Val(Text4.Text), "0.0##") & "тм, Qл = " & Format(Val(Text5.Text), "0.0##") & "т, Qп = " & Format(Val(Text6.Text), "0.0##") & "т" & s13
         t2.Text = t2.Text & "Засыпка: YI' = " & Format(Val(t1(25).Text), "0.0##") & "т/м3, YII' = " & Format(Val(t1(9).Text), "0.0##") & "т/м3, фI' = " & Format(Val(t1(11).Text), "0.0##") & ", фII' = " & Format(Val(t1(26).Text), "0.0##") & "градусы, CI' = " & Format(Val(t1(28).Text), "0.0##") & ", CII' = " & Format(Val(t1(27).Text), "0.0##") & "т/м2" & s13
-        If erfr.Enabled Then t2.Text = t2.Text & "Коэффициент трения подошвы по грунту = " & Format(Val(t1(12).Text), "0.0##") & s13
-        t2.Text = t2.Text & "Объемный вес бетона " & Format(Val(fvgg.Text), "0.0##") & "т/м3, Кн = " & Format(Val(kprklkf.Text), "0.0##") & s13
+        If m_trenie.Enabled Then t2.Text = t2.Text & "Коэффициент трения подошвы по грунту = " & Format(Val(t1(12).Text), "0.0##") & s13
+        t2.Text = t2.Text & "Объемный вес бетона " & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3, Кн = " & Format(Val(m_kf_nagr.Text), "0.0##") & s13
         t2.Text = t2.Text & "Грунтовые слои от подошвы стены:" & s13
         For i = 1 To ms1.Rows - 1
             ms1.Row = i
@@ -335,8 +335,8 @@ Partial Friend Class Form1
     End Sub
 
     ''' <summary>
-    ''' Sliding method, one of two. The friction coefficient t1(12) is shown and used (erfr
-    ''' enabled) with lin1, or on rock (yybb4-6), as the yybb handlers do.
+    ''' Sliding method, one of two. The friction coefficient t1(12) is shown and used (m_trenie
+    ''' enabled) with lin1, or on rock (m_yc4-6), as the yybb handlers do.
     ''' </summary>
     Public Sub lin1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lin1.Click
         lin1.Checked = True
@@ -344,16 +344,16 @@ Partial Friend Class Form1
         Label6.Item(1).Visible = True
         t1(12).Visible = True
         Check2.Enabled = True
-        erfr.Enabled = True
+        m_trenie.Enabled = True
     End Sub
 
     Public Sub lin2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lin2.Click
         lin2.Checked = True
         lin1.Checked = False
-        If Not (yybb4.Checked Or yybb5.Checked Or yybb6.Checked) Then
+        If Not (m_yc4.Checked Or m_yc5.Checked Or m_yc6.Checked) Then
             Label6.Item(1).Visible = False
             t1(12).Visible = False
-            erfr.Enabled = False
+            m_trenie.Enabled = False
         End If
     End Sub
 
@@ -380,12 +380,12 @@ Partial Friend Class Form1
         m_geotegh1_Click(eventSender, eventArgs)
     End Sub
 
-    Public Sub jjj_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles jjj.Click
-        jjj.Checked = Not jjj.Checked
+    Public Sub m_q_opt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_q_opt.Click
+        m_q_opt.Checked = Not m_q_opt.Checked
     End Sub
 
-    Public Sub rferfr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rferfr.Click
-        rferfr.Checked = Not rferfr.Checked
+    Public Sub m_otpor_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_otpor.Click
+        m_otpor.Checked = Not m_otpor.Checked
     End Sub
 
     Public Sub kprklkf1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kprklkf1.Click
@@ -393,15 +393,15 @@ Partial Friend Class Form1
     End Sub
 
     ''' <summary>
-    ''' Friction presets of the base: the value follows "=" in the item's caption (ffr: "f = 0.3");
-    ''' like ffr_Click the value goes into t1(12) first (its handler clears the group), then the
+    ''' Friction presets of the base: the value follows "=" in the item's caption (m_f03: "f = 0.3");
+    ''' like m_f03_Click the value goes into t1(12) first (its handler clears the group), then the
     ''' item is checked.
     ''' </summary>
-    Public Sub gt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles gt.Click, sfg.Click, sdgt.Click, sdgt1.Click, sdgt2.Click, sdgt3.Click, sdgt4.Click, sdgt5.Click, sdgt6.Click, sdgt7.Click, m_fi1.Click
+    Public Sub m_f025_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_f025.Click, m_f04.Click, m_f035.Click, m_f05.Click, m_f045.Click, m_f06.Click, m_f055.Click, m_f075.Click, m_f065.Click, m_f07.Click, m_fi1.Click
         Dim m As System.Windows.Forms.ToolStripMenuItem
         ' m_fi1 ("f - другое значение") leaves the value to be typed into t1(12).
         If eventSender Is m_fi1 Then t1(12).Focus() Else t1(12).Text = Replace(CStr(Val(Mid(eventSender.Text, InStr(eventSender.Text, "=") + 1))), ",", ".")
-        For Each m In New System.Windows.Forms.ToolStripMenuItem() {ffr, gt, sfg, sdgt, sdgt1, sdgt2, sdgt3, sdgt4, sdgt5, sdgt6, sdgt7, m_fi1}
+        For Each m In New System.Windows.Forms.ToolStripMenuItem() {m_f03, m_f025, m_f04, m_f035, m_f05, m_f045, m_f06, m_f055, m_f075, m_f065, m_f07, m_fi1}
             m.Checked = m Is eventSender
         Next m
         sys9 = sys8
@@ -409,7 +409,7 @@ Partial Friend Class Form1
 
     ''' <summary>Value items (twins in grunt.4.vb): an input box, the number leading the caption,
     ''' where raschet and the 1.rms file read it with Val.</summary>
-    Private Sub mksewji1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mksewji1.Click
+    Private Sub m_shirina_nepr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_shirina_nepr.Click
         Dim s As String, k As Short
         s = InputBox("Введите значение МАХ допустимой ширины непродолжительного раскрытия трещины, мм", "Трещины", "")
         k = InStr(1, s, ",", CompareMethod.Text)
@@ -418,10 +418,10 @@ Partial Friend Class Form1
         k = InStr(1, s, ",", CompareMethod.Text)
         If k > 0 Then s = Strings.Left(s, k - 1) & "." & Strings.Right(s, Len(s) - k)
         If s = "" Or Val(s) = 0 Then Exit Sub
-        Me.mksewji1.Text = s & " (мм) - Допустимая ширина непродолжительного раскрытия"
+        Me.m_shirina_nepr.Text = s & " (мм) - Допустимая ширина непродолжительного раскрытия"
     End Sub
 
-    Private Sub mksewji_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mksewji.Click
+    Private Sub m_shirina_prod_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_shirina_prod.Click
         Dim s As String, k As Short
         s = InputBox("Введите значение МАХ допустимой ширины продолжительного раскрытия трещины, мм", "Трещины", "")
         k = InStr(1, s, ",", CompareMethod.Text)
@@ -430,10 +430,10 @@ Partial Friend Class Form1
         k = InStr(1, s, ",", CompareMethod.Text)
         If k > 0 Then s = Strings.Left(s, k - 1) & "." & Strings.Right(s, Len(s) - k)
         If s = "" Or Val(s) = 0 Then Exit Sub
-        Me.mksewji.Text = s & " (мм) - Допустимая ширина продолжительного раскрытия"
+        Me.m_shirina_prod.Text = s & " (мм) - Допустимая ширина продолжительного раскрытия"
     End Sub
 
-    Private Sub kprklkf_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles kprklkf.Click
+    Private Sub m_kf_nagr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_kf_nagr.Click
         Dim s As String, k As Short
         s = InputBox("Введите значение коэффициента привидения расчетных нагрузок к нормативным (>=1)", "Трещины", "")
         k = InStr(1, s, ",", CompareMethod.Text)
@@ -442,11 +442,11 @@ Partial Friend Class Form1
         k = InStr(1, s, ",", CompareMethod.Text)
         If k > 0 Then s = Strings.Left(s, k - 1) & "." & Strings.Right(s, Len(s) - k)
         If s = "" Or Val(s) < 1 Then Exit Sub
-        Me.kprklkf.Text = s & " - Коэффициент привидения расчетных нагрузок к нормативным"
-        If Val(Me.kprklkf.Text) > 1.4 Then MsgBox("Внимание! Вы задали очень большой коэффициент! Обычно он имеет значение от 1 до 1.4", MsgBoxStyle.Exclamation, "Коэффициент")
+        Me.m_kf_nagr.Text = s & " - Коэффициент привидения расчетных нагрузок к нормативным"
+        If Val(Me.m_kf_nagr.Text) > 1.4 Then MsgBox("Внимание! Вы задали очень большой коэффициент! Обычно он имеет значение от 1 до 1.4", MsgBoxStyle.Exclamation, "Коэффициент")
     End Sub
 
-    Private Sub fvgg_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles fvgg.Click
+    Private Sub m_ves_betona_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_ves_betona.Click
         Dim s As String, k As Short
         s = InputBox("Введите значение объемного веса бетона, т/м3", "Бетон", "")
         k = InStr(1, s, ",", CompareMethod.Text)
@@ -455,7 +455,7 @@ Partial Friend Class Form1
         k = InStr(1, s, ",", CompareMethod.Text)
         If k > 0 Then s = Strings.Left(s, k - 1) & "." & Strings.Right(s, Len(s) - k)
         If s = "" Or Val(s) = 0 Then Exit Sub
-        Me.fvgg.Text = s & " - Удельный вес бетона, т/м3"
+        Me.m_ves_betona.Text = s & " - Удельный вес бетона, т/м3"
     End Sub
 
     ''' <summary>Design code of the reinforcement: only СП63 can be calculated now (o_Click
@@ -470,7 +470,7 @@ Partial Friend Class Form1
         m_sp1_Click(eventSender, eventArgs)
     End Sub
 
-    Public Sub ijqweroij_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ijqweroij.Click
+    Public Sub m_spravka_ml_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_spravka_ml.Click
         MsgBox("Проверка устойчивости против опрокидывания выполняется дважды: с полезной нагрузкой Q2 и без нее. При включенной настройке вторая проверка выполняется также без внешних нагрузок Мл, Мп, Qл и Qп, приложенных к верху стены.", MsgBoxStyle.Information, "Справка")
     End Sub
 End Class

@@ -311,26 +311,26 @@ Partial Friend Class Form1
         dvb = 0
 
         ' нагрузки Р1, Р3 - удерживающие, Р2, Р4 - сдвигающие
-        If ib_ugv = 0 Then dp1 = Val(t1(8).Text) * Val(t1(4).Text) * Val(fvgg.Text)
-        If ib_ugv = 1 Or ib_ugv = 2 Then dp1 = Val(t1(8).Text) * Val(t1(4).Text) * (Val(fvgg.Text) - 1)
-        If ib_ugv = 3 Then dp1 = Val(t1(8).Text) * (Val(t1(4).Text) + Val(t1(3).Text) - Val(tb1.Text)) * (Val(fvgg.Text) - 1)
-        If ib_ugv = 3 Then dp1 = dp1 + Val(t1(8).Text) * (Val(tb1.Text) - Val(t1(3).Text)) * Val(fvgg.Text)
+        If ib_ugv = 0 Then dp1 = Val(t1(8).Text) * Val(t1(4).Text) * Val(m_ves_betona.Text)
+        If ib_ugv = 1 Or ib_ugv = 2 Then dp1 = Val(t1(8).Text) * Val(t1(4).Text) * (Val(m_ves_betona.Text) - 1)
+        If ib_ugv = 3 Then dp1 = Val(t1(8).Text) * (Val(t1(4).Text) + Val(t1(3).Text) - Val(tb1.Text)) * (Val(m_ves_betona.Text) - 1)
+        If ib_ugv = 3 Then dp1 = dp1 + Val(t1(8).Text) * (Val(tb1.Text) - Val(t1(3).Text)) * Val(m_ves_betona.Text)
 
         dp1r = (dp1) ' для расчета по II группе ПС
         p1Tr = (dp1) ' трещина
 
         ' вода вне засыпки или в пределах НСЖ
-        If ib_ugv = 0 Or ib_ugv = 3 Then dp2 = Val(t1(0).Text) * Val(t1(1).Text) * Val(fvgg.Text)
+        If ib_ugv = 0 Or ib_ugv = 3 Then dp2 = Val(t1(0).Text) * Val(t1(1).Text) * Val(m_ves_betona.Text)
         ' вода в пределах засыпки
-        If ib_ugv = 1 Or ib_ugv = 2 Then dp2 = Val(t1(0).Text) * (Val(t1(1).Text) - Val(t1(3).Text) + Val(tb1.Text)) * Val(fvgg.Text)
-        ' The part of t1(1) below tb1, of height t1(3) − tb1, takes fvgg − 1. Example: t1(0) =
-        ' 0.4, t1(1) = 3, t1(3) = 3, tb1 = 2, fvgg = 2.5 gives 0.4·2·2.5 + 0.4·1·1.5 = 2.6 т.
-        If ib_ugv = 1 Or ib_ugv = 2 Then dp2 = dp2 + Val(t1(0).Text) * (Val(t1(3).Text) - Val(tb1.Text)) * (Val(fvgg.Text) - 1)
+        If ib_ugv = 1 Or ib_ugv = 2 Then dp2 = Val(t1(0).Text) * (Val(t1(1).Text) - Val(t1(3).Text) + Val(tb1.Text)) * Val(m_ves_betona.Text)
+        ' The part of t1(1) below tb1, of height t1(3) − tb1, takes m_ves_betona − 1. Example: t1(0) =
+        ' 0.4, t1(1) = 3, t1(3) = 3, tb1 = 2, m_ves_betona = 2.5 gives 0.4·2·2.5 + 0.4·1·1.5 = 2.6 т.
+        If ib_ugv = 1 Or ib_ugv = 2 Then dp2 = dp2 + Val(t1(0).Text) * (Val(t1(3).Text) - Val(tb1.Text)) * (Val(m_ves_betona.Text) - 1)
         dp2r = (dp2) ' для расчета по II группе ПС
         p2Tr = (dp2)
         dp2 = dp2 + Val(Text2(0).Text)
-        dp2r = dp2r + Val(Text2(0).Text) / Val(kprklkf.Text)
-        p2Tr = p2Tr + Val(Text2(0).Text) * Val(Text2(6).Text) / Val(kprklkf.Text)
+        dp2r = dp2r + Val(Text2(0).Text) / Val(m_kf_nagr.Text)
+        p2Tr = p2Tr + Val(Text2(0).Text) * Val(Text2(6).Text) / Val(m_kf_nagr.Text)
 
         ' надводная часть зуба и засыпка
         If ib_ugv = 0 Or ib_ugv = 3 Then
@@ -368,11 +368,11 @@ Partial Friend Class Form1
             dp4r = dp4r + (Val(t1(2).Text) - (Val(t1(3).Text) - Val(tb1.Text))) * (Val(t1(8).Text) - Val(t1(7).Text) - Val(t1(0).Text)) * Val(t1(9).Text)
         End If
 
-        ' Surcharge t1(5) over the same width. The II group is divided by kprklkf; the crack
+        ' Surcharge t1(5) over the same width. The II group is divided by m_kf_nagr; the crack
         ' case is also multiplied by t1(23).
         dp44 = Val(t1(5).Text) * (Val(t1(8).Text) - Val(t1(7).Text) - Val(t1(0).Text))
-        dp44r = (Val(t1(5).Text) / Val(kprklkf.Text) * (Val(t1(8).Text) - Val(t1(7).Text) - Val(t1(0).Text)))
-        p44Tr = (Val(t1(5).Text) / Val(kprklkf.Text) * Val(t1(23).Text) * (Val(t1(8).Text) - Val(t1(7).Text) - Val(t1(0).Text)))
+        dp44r = (Val(t1(5).Text) / Val(m_kf_nagr.Text) * (Val(t1(8).Text) - Val(t1(7).Text) - Val(t1(0).Text)))
+        p44Tr = (Val(t1(5).Text) / Val(m_kf_nagr.Text) * Val(t1(23).Text) * (Val(t1(8).Text) - Val(t1(7).Text) - Val(t1(0).Text)))
 
         dp = (dp1 + dp2 + dp3 + dp33 + dp4 + dp44)
         dpr = (dp1r + dp2r + dp3r + dp33r + dp4r + dp44r)
@@ -464,9 +464,9 @@ Partial Friend Class Form1
         ' half that height.
         db11 = Val(t1(5).Text) * dyy
         db11 = (Val(t1(2).Text) + Val(t1(4).Text)) * db11
-        db11r = Val(t1(5).Text) * dyyr / Val(kprklkf.Text)
+        db11r = Val(t1(5).Text) * dyyr / Val(m_kf_nagr.Text)
         db11r = (Val(t1(2).Text) + Val(t1(4).Text)) * db11r
-        pq1Tr = (Val(t1(5).Text) * Val(t1(23).Text) * dyyr / Val(kprklkf.Text))
+        pq1Tr = (Val(t1(5).Text) * Val(t1(23).Text) * dyyr / Val(m_kf_nagr.Text))
         pq1Tr = (Val(t1(2).Text) + Val(t1(4).Text)) * pq1Tr
 
         ' засыпка
@@ -628,9 +628,9 @@ Partial Friend Class Form1
         ' Surcharge band on the backfill: dp33q·dyy over length Yb. The crack case uses
         ' t1(24).
         db22 = dyb1 * db22
-        db22r = dp33qtr * dyyr / Val(kprklkf.Text)
+        db22r = dp33qtr * dyyr / Val(m_kf_nagr.Text)
         db22r = dyb2 * db22r
-        pb4Tr = dp33qtr * Val(t1(24).Text) * dyyr / Val(kprklkf.Text) ' трещина
+        pb4Tr = dp33qtr * Val(t1(24).Text) * dyyr / Val(m_kf_nagr.Text) ' трещина
         pb4Tr = dyb2 * pb4Tr
 
         d4 = Val(t1(4).Text)
@@ -668,11 +668,11 @@ Partial Friend Class Form1
         ' Starting moments: the Text3 and Text4 moments plus Text5 and Text6 (printed as Qл
         ' and Qп) times the lever t1(4) + t1(1).
         dml = Val(Text3.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text)
-        dmlr = Val(Text3.Text) / Val(kprklkf.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text) / Val(kprklkf.Text)
-        dmltr = Val(Text3.Text) * Val(Text2(9).Text) / Val(kprklkf.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text) * Val(Text2(10).Text) / Val(kprklkf.Text)
+        dmlr = Val(Text3.Text) / Val(m_kf_nagr.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text) / Val(m_kf_nagr.Text)
+        dmltr = Val(Text3.Text) * Val(Text2(9).Text) / Val(m_kf_nagr.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text) * Val(Text2(10).Text) / Val(m_kf_nagr.Text)
         dmr = Val(Text4.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text)
-        dmrr = Val(Text4.Text) / Val(kprklkf.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text) / Val(kprklkf.Text)
-        dmrtr = Val(Text4.Text) / Val(kprklkf.Text) * Val(Text2(7).Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text) / Val(kprklkf.Text) * Val(Text2(8).Text)
+        dmrr = Val(Text4.Text) / Val(m_kf_nagr.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text) / Val(m_kf_nagr.Text)
+        dmrtr = Val(Text4.Text) / Val(m_kf_nagr.Text) * Val(Text2(7).Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text) / Val(m_kf_nagr.Text) * Val(Text2(8).Text)
 L0:
         slopeAngle = 0
         toothHeight = 0
@@ -989,7 +989,7 @@ L1:
                 closeBracket = ")"
                 If Val(Text5.Text) > 0 Then qlPlus = "+Qл" : qlMinus = "-Qл" Else qlPlus = "" : qlMinus = ""
                 If Val(Text6.Text) > 0 Then qrPlus = "+Qп" : qrMinus = "-Qп" Else qrPlus = "" : qrMinus = ""
-                If rferfr.Checked Then
+                If m_otpor.Checked Then
                     pb2Plus = "+Pb2(I)"
                     pb2Minus = "-Pb2(I)"
                     ' Here pb2Total and pb2Part are forces from the front pressure. A nonzero
@@ -997,13 +997,13 @@ L1:
                     pb2Total = db1 + db1_w1 + db1_w2
                     pb2Part = db1 + db1_w1 + db1_w2
                 End If
-                If Not rferfr.Checked Then
+                If Not m_otpor.Checked Then
                     pb2Minus = ""
                     pb2Plus = ""
                     pb2Total = 0
                     pb2Part = 0
                 End If
-                If dak <> 0 And rferfr.Checked Then
+                If dak <> 0 And m_otpor.Checked Then
                     pb2Plus = "+Pb2(I)*(1-" + Format(dak, "0.00") + ")"
                     pb2Minus = "-Pb2(I)*(1-" + Format(dak, "0.00") + ")"
                     pb2Part = (db1 + db1_w1 + db1_w2) * (1 - dak)
@@ -1098,7 +1098,7 @@ L1:
                 If Val(Text6.Text) > 0 Then qrPlus = "+Qп" : qrMinus = "-Qп" Else qrPlus = "" : qrMinus = ""
                 ' Here pb2Part is a plain factor, 1 or 1 − dak, that multiplies Er. In the
                 ' lin1 branch above it is a force.
-                If dak <> 0 And rferfr.Checked Then pb2Plus = "*(1-" + Format(dak, "0.00") + ")" : pb2Part = 1 - dak Else pb2Plus = "" : pb2Part = 1
+                If dak <> 0 And m_otpor.Checked Then pb2Plus = "*(1-" + Format(dak, "0.00") + ")" : pb2Part = 1 - dak Else pb2Plus = "" : pb2Part = 1
 
                 If slopeAngle = 0 Then
                     dfsa = der + Val(Text6.Text)
@@ -1155,7 +1155,7 @@ L1:
                         ' From here to the end of the pass, phi is in radians.
                         phi = phi * 3.141592654 / 180
 
-                        If rferfr.Checked Then
+                        If m_otpor.Checked Then
                             If itr = 0 And Check1.CheckState = 1 Then t2.Text = t2.Text + "Высота призмы выпора грунта по формуле 24:" + s13
                             ' Height of the passive wedge grows with β: t1(2) + t1(4) + B·tan
                             ' β. Example: 1.5 + 3·tan 15° = 2.30 m.
@@ -1245,7 +1245,7 @@ L1:
                             t2.Text = t2.Text + "Fu = " + Format(dfu, "0.0##") + "т" + s13 + s13
                         End If
 
-                        If erfr.Enabled = False Then
+                        If m_trenie.Enabled = False Then
                             ' Full φ is used only when m_sdvig_ydk is checked and cohesion is
                             ' not 0; otherwise 0.67·φ is used. Example: φ = 30°, β = 0 gives
                             ' tan 30° = 0.577 against tan 20.1° = 0.366.
@@ -1324,13 +1324,13 @@ L1:
         muTr = muTr + Val(Text3.Text) * Val(Text2(9).Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text) * Val(Text2(10).Text)
         dmo = dmo + Val(Text4.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text)
         moTr = moTr + Val(Text4.Text) * Val(Text2(7).Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text) * Val(Text2(8).Text)
-        If itr = 0 And eewf.Checked And Check1.CheckState = 1 Then dmodmu()
+        If itr = 0 And m_oprokid.Checked And Check1.CheckState = 1 Then dmodmu()
         moSaved = dmo
         muSaved = dmu
         If ikrr4 = -1 Then ikrr4 = 0
-        ' The check is made only when eewf is checked and Mo > 0; otherwise it counts as
+        ' The check is made only when m_oprokid is checked and Mo > 0; otherwise it counts as
         ' passed.
-        If eewf.Checked And dmo > 0 Then
+        If m_oprokid.Checked And dmo > 0 Then
             fki(2) = dyn / (dmu / dmo)
             If dmu / dmo < dyn Then
                 If itr = 0 And Check1.CheckState = 1 Then t2.Text = t2.Text + "Опрокидывание влево ! Му/Мо = " + Format(dmu / dmo, "0.0##") + " < " + Format(dyn, "0.00") + s13 + s13
@@ -1345,20 +1345,20 @@ L1:
         End If
 
         ' Second case: dp33 and the surcharge band are left out, and the external loads are
-        ' added only when edwed is not checked. fki(2) keeps the larger of the two ratios.
+        ' added only when m_bez_ml is not checked. fki(2) keeps the larger of the two ratios.
         dmu = dp4 * (d8 - d7 - d0) / 2 + dp2 * (d8 - d7 - d0 / 2) + dp1 * d8 / 2 + dp3 * (d8 - d7 / 2)
         muTr = dp4r * (d8 - d7 - d0) / 2 + p2Tr * (d8 - d7 - d0 / 2) + dp1 * d8 / 2 + dp3r * (d8 - d7 / 2)
         dmo = db2_plecho * db2 + db2_w1 * db2_plecho_w / 2 + db2_w2 * db2_plecho_w / 3 + dbw * dbw_plecho
         moTr = db2_plecho * db2r + db2r_w1 * db2_plecho_w / 2 + db2r_w2 * db2_plecho_w / 3 + dbw * dbw_plecho
-        If Not edwed.Checked Then
+        If Not m_bez_ml.Checked Then
             dmu = dmu + Val(Text3.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text)
             muTr = muTr + Val(Text3.Text) * Val(Text2(9).Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text5.Text) * Val(Text2(10).Text)
             dmo = dmo + Val(Text4.Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text)
             moTr = moTr + Val(Text4.Text) * Val(Text2(7).Text) + (Val(t1(4).Text) + Val(t1(1).Text)) * Val(Text6.Text) * Val(Text2(8).Text)
         End If
         If ikrr5 = -1 Then ikrr5 = 0
-        If itr = 0 And eewf.Checked And Check1.CheckState = 1 Then dmodmu1()
-        If eewf.Checked And dmo > 0 Then
+        If itr = 0 And m_oprokid.Checked And Check1.CheckState = 1 Then dmodmu1()
+        If m_oprokid.Checked And dmo > 0 Then
             ratio = dyn / (dmu / dmo)
             If fki(2) < ratio Then fki(2) = ratio
             If dmu / dmo < dyn Then
@@ -1402,7 +1402,7 @@ L1:
         If itr = 0 And Check1.CheckState = 1 Then t2.Text = t2.Text + "Приведенная ширина подошвы по формуле (29) b' = b-2*e = " + Format(bReduced, "0.0##") + "м" + s13 + s13
         ' For the three rock options the resistance is Rc·b', with no check on the
         ' inclination.
-        If yybb4.Checked Or yybb5.Checked Or yybb6.Checked Then
+        If m_yc4.Checked Or m_yc5.Checked Or m_yc6.Checked Then
             ms1.Row = 1
             ms1.Col = 3
             st10 = ms1.Text
@@ -1597,9 +1597,9 @@ L2:
         If dsys44 <> 4 Or (dsys77 <> 4 And Math.Abs(Minute(ttime) - Minute(TimeOfDay)) > 5) Then GoTo 5588
 
         ' сечение 2-2
-        dm2sv = (dp4 + dp44) * (d8 - d7 - d0) / 2 + Val(fvgg.Text) * d4 * (d8 - d7 - d0) ^ 2 / 2
-        dm2svr = (dp4r + dp44r) * (d8 - d7 - d0) / 2 + Val(fvgg.Text) * d4 * (d8 - d7 - d0) ^ 2 / 2
-        dm2svtr = (dp4r + p44Tr) * (d8 - d7 - d0) / 2 + Val(fvgg.Text) * d4 * (d8 - d7 - d0) ^ 2 / 2
+        dm2sv = (dp4 + dp44) * (d8 - d7 - d0) / 2 + Val(m_ves_betona.Text) * d4 * (d8 - d7 - d0) ^ 2 / 2
+        dm2svr = (dp4r + dp44r) * (d8 - d7 - d0) / 2 + Val(m_ves_betona.Text) * d4 * (d8 - d7 - d0) ^ 2 / 2
+        dm2svtr = (dp4r + p44Tr) * (d8 - d7 - d0) / 2 + Val(m_ves_betona.Text) * d4 * (d8 - d7 - d0) ^ 2 / 2
         If itr = 0 And Check1.CheckState = 1 Then
             t2.Text = t2.Text + "<<< Сечение 2-2 >>>" + s13
             t2.Text = t2.Text + "По I группе ПС (М2-2 сверху) = [(P4(I)+Pq1(I))*(B-B1-b)]/2 = " + Format(dm2sv, "0.0##") + "тм" + s13
@@ -1635,7 +1635,7 @@ L2:
         If qh0Top < 0 Then qh0Top = 0
         If q3h0Top < 0 Then q3h0Top = 0
         If itr = 0 And Check1.CheckState = 1 Then
-            t2.Text = t2.Text + "По I группе ПС (Q2-2 сверху) = P4(I)+Pq1(I)+(B-B1-b)*" + Format(Val(fvgg.Text), "0.0##") + "т/м3 = " + Format(dq2sv, "0.0##") + "т" + s13
+            t2.Text = t2.Text + "По I группе ПС (Q2-2 сверху) = P4(I)+Pq1(I)+(B-B1-b)*" + Format(Val(m_ves_betona.Text), "0.0##") + "т/м3 = " + Format(dq2sv, "0.0##") + "т" + s13
             t2.Text = t2.Text + "По I группе ПС (Q2-2 сверху) на расстоянии h0=" + Format(d4 - Val(Text1(20).Text) / 100, "0.0##") + "м от сечения 2-2:" + s13
             If qh0Top > 0 Then
                 t2.Text = t2.Text + "(Qh02 сверху) = (Q2-2 сверху)-(Q2-2 сверху)/(B-B1-b)*h0 = " + Format(qh0Top, "0.0##") + "т" + s13
@@ -1656,8 +1656,8 @@ L2:
 
         ' сечение 4-4
         dm4 = (der + Val(Text6.Text)) * toothHeight / 2
-        dm4r = (derr + Val(Text6.Text) / Val(kprklkf.Text)) * toothHeight / 2
-        dm4tr = (dertr + Val(Text6.Text) / Val(kprklkf.Text) * Val(Text2(8).Text)) * toothHeight / 2
+        dm4r = (derr + Val(Text6.Text) / Val(m_kf_nagr.Text)) * toothHeight / 2
+        dm4tr = (dertr + Val(Text6.Text) / Val(m_kf_nagr.Text) * Val(Text2(8).Text)) * toothHeight / 2
         If toothHeight = 0 Then
             shearI = 0
             shearTr = 0
@@ -1845,13 +1845,13 @@ L2:
             dx4s_ = dx4r
         End If
         If d8 > 2.1001000000000003 And (dsysss <> Val(sys999) And dsysss + 1 <> Val(sys999) And dsysss - 1 <> Val(sys999)) Then GoTo 5588
-        If (jjj.Checked And itr >= 1) Or itr = 0 Then
+        If (m_q_opt.Checked And itr >= 1) Or itr = 0 Then
             proverka_naQ()
             If syscheck = "" Then GoTo 5588
             ' On a repeat pass, a red background ends the routine before the concrete volume
-            ' is set. So does &HC0C0FF when jjj is checked.
+            ' is set. So does &HC0C0FF when m_q_opt is checked.
             If itr >= 1 And t2.BackColor.Equals(System.Drawing.Color.Red) Then Exit Sub
-            If itr >= 1 And jjj.Checked And System.Drawing.ColorTranslator.ToOle(t2.BackColor) = &HC0C0FF Then Exit Sub
+            If itr >= 1 And m_q_opt.Checked And System.Drawing.ColorTranslator.ToOle(t2.BackColor) = &HC0C0FF Then Exit Sub
         End If
 467:
         ' Concrete area per metre: t1(4)·B + t1(0)·t1(1). Example: 0.5·3 + 0.4·3 = 2.7 м3.

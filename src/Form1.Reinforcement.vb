@@ -76,10 +76,10 @@ Partial Friend Class Form1
 		
 		WriteLine(1, Text2(0).Text)
 		WriteLine(1, Text2(6).Text)
-		WriteLine(1, mksewji1.Text)
-		WriteLine(1, mksewji.Text)
-		WriteLine(1, kprklkf.Text)
-		WriteLine(1, edee.Checked)
+		WriteLine(1, m_shirina_nepr.Text)
+		WriteLine(1, m_shirina_prod.Text)
+		WriteLine(1, m_kf_nagr.Text)
+		WriteLine(1, m_tr_raschet.Checked)
 		WriteLine(1, kprklkf1.Checked)
 		WriteLine(1, Str(Val(Text2(5).Text) / 10))
 		WriteLine(1, Combo6.Text)
@@ -324,7 +324,7 @@ Partial Friend Class Form1
 		End If
 	End Sub
 	
-	Public Sub dweed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dweed.Click
+	Public Sub m_sait_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_sait.Click
 		' Сайт разработчика
 		Dim cmd As String
 		' The address is opened through cmd start, with the temp directory as the working
@@ -338,14 +338,14 @@ Partial Friend Class Form1
 	''' The handler flips Checked itself. The state is also written to the calculation file, and
 	''' Frame7/Frame9 are shown only while it is checked.
 	''' </summary>
-	Public Sub edee_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles edee.Click
-		If edee.Checked = True Then
-			edee.Checked = False
+	Public Sub m_tr_raschet_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_tr_raschet.Click
+		If m_tr_raschet.Checked = True Then
+			m_tr_raschet.Checked = False
 			Label18.Visible = True
 			Frame7.Visible = False
 			Frame9.Visible = False
 		Else
-			edee.Checked = True
+			m_tr_raschet.Checked = True
 			Label18.Visible = False
 			Frame7.Visible = True
 			Frame9.Visible = True
@@ -354,41 +354,41 @@ Partial Friend Class Form1
 	
 	
 	
-	Public Sub edwed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles edwed.Click
-		If edwed.Checked = True Then
-			edwed.Checked = False
+	Public Sub m_bez_ml_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_bez_ml.Click
+		If m_bez_ml.Checked = True Then
+			m_bez_ml.Checked = False
 		Else
-			edwed.Checked = True
+			m_bez_ml.Checked = True
 		End If
 	End Sub
 	
-	Public Sub eewf_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles eewf.Click
-		If eewf.Checked = True Then
-			eewf.Checked = False
+	Public Sub m_oprokid_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_oprokid.Click
+		If m_oprokid.Checked = True Then
+			m_oprokid.Checked = False
 		Else
-			eewf.Checked = True
+			m_oprokid.Checked = True
 		End If
 	End Sub
 	
 	''' <summary>
-	''' ekdid, ekdid1 and ekdid2 act as one exclusive choice, so each handler clears the other two.
+	''' m_e0, m_e1 and m_e2 act as one exclusive choice, so each handler clears the other two.
 	''' </summary>
-	Public Sub ekdid_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ekdid.Click
-		ekdid.Checked = True
-		ekdid1.Checked = False
-		ekdid2.Checked = False
+	Public Sub m_e0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_e0.Click
+		m_e0.Checked = True
+		m_e1.Checked = False
+		m_e2.Checked = False
 	End Sub
 	
-	Public Sub ekdid1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ekdid1.Click
-		ekdid1.Checked = True
-		ekdid.Checked = False
-		ekdid2.Checked = False
+	Public Sub m_e1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_e1.Click
+		m_e1.Checked = True
+		m_e0.Checked = False
+		m_e2.Checked = False
 	End Sub
 	
-	Public Sub ekdid2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ekdid2.Click
-		ekdid2.Checked = True
-		ekdid1.Checked = False
-		ekdid.Checked = False
+	Public Sub m_e2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_e2.Click
+		m_e2.Checked = True
+		m_e1.Checked = False
+		m_e0.Checked = False
 	End Sub
 	
 	Public Sub erer_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles erer.Click
@@ -399,15 +399,15 @@ Partial Friend Class Form1
 		End If
 	End Sub
 	
-	Public Sub erfer_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles erfer.Click
+	Public Sub m_spravka_oprokid_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_spravka_oprokid.Click
 		Call MsgBox("Реализованная в программе теория расчета (смотри помощь) на опрокидывание не предусмотрена справочным пособием. По этой причине пользователь может отключить проверку. При оключенной проверке, программа все равно контролирует опрокидывание стены по отрыву подошвы, что предусмотрено справочным пособием.", MsgBoxStyle.Information, "Справка")
 	End Sub
 	
-	Public Sub ergrtv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ergrtv.Click
+	Public Sub m_teoriya_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_teoriya.Click
 		
 		Call MsgBox("В программе все расчеты выполняются согласно требованиям справочного пособия по проектированию подпорных стен и стен подвалов к СНиП 2.09.03-85 (СП 43.13330.2012). При выборе проверки на сдвиг по справочнику А.П. Величкина и В.Ш. Козлова при вычислении удерживающей силы для нескальных грунтов берется выбранный пользователем коэффициент трения подошвы по грунту, а также используется другая методика вычисления суммарной вертикальной силы. Для скальных грунтов всегда берется в расчет коэффициент трения.", MsgBoxStyle.Information, "Теория расчета")
 	End Sub
-	Public Sub fer_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles fer.Click
+	Public Sub m_spravka_q_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_spravka_q.Click
 		
 		
 		Call MsgBox("При подборе и общем расчете программа выполняет проверку по поперечной силе по формуле Q<=1.5*Rbt*1м*h0/C, где С=3*h0, при этом принимается Q=Qmax, что дает определенный запас. Более точный расчет на поперечную силу выполняется при расчете армирования, при этом коэффициенты использования корректируются в меньшую сторону. При включенной настройке учета проверки при оптимизации программа будет отбрасывать варианты с требуемым поперечным армированием по расчету по приведенной выше проверке на поперечную силу. При отключенной настройке в общий отчет не включаются проверки по Q.", MsgBoxStyle.Information, "Справка")
@@ -416,20 +416,20 @@ Partial Friend Class Form1
 	''' <summary>
 	''' Selecting this option resets t1(12) to 0.3 and clears every competing option.
 	''' </summary>
-	Public Sub ffr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ffr.Click
+	Public Sub m_f03_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_f03.Click
 		t1(12).Text = "0.3"
-		ffr.Checked = True
-		gt.Checked = False
+		m_f03.Checked = True
+		m_f025.Checked = False
 		sys9 = sys8
-		sfg.Checked = False
-		sdgt.Checked = False
-		sdgt1.Checked = False
-		sdgt2.Checked = False
-		sdgt3.Checked = False
-		sdgt4.Checked = False
-		sdgt5.Checked = False
-		sdgt6.Checked = False
-		sdgt7.Checked = False
+		m_f04.Checked = False
+		m_f035.Checked = False
+		m_f05.Checked = False
+		m_f045.Checked = False
+		m_f06.Checked = False
+		m_f055.Checked = False
+		m_f075.Checked = False
+		m_f065.Checked = False
+		m_f07.Checked = False
 		m_fi1.Checked = False
 	End Sub
 End Class

@@ -11,9 +11,9 @@ Partial Friend Class Form1
 		' are computed elsewhere, and this method only formats them. The "0.0##" format gives one
 		' to three decimals, for example 2.4567 → "2.457" and 3 → "3.0".
 		If ib_ugv = 0 Then
-			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*h*1м*" & Format(Val(fvgg.Text), "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*H*1м*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*H*1м*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
+			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*h*1м*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*H*1м*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*H*1м*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по I группе ПС P3(I) = B1*h2*YI'*1м = " & Format(dp3, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по II группе ПС P3(II) = B1*h2*YII'*1м = " & Format(dp3r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта слева по I группе ПС P4(I) = (B-B1-b)*h1*YI'*1м = " & Format(dp4, "0.0##") & "т" & s13
@@ -22,11 +22,11 @@ Partial Friend Class Form1
 
 		
 		If ib_ugv = 1 Then
-			' The unit weight is printed reduced by 1 t/m3 for the submerged part. fvgg is read
+			' The unit weight is printed reduced by 1 t/m3 for the submerged part. m_ves_betona is read
 			' with Val, which accepts only a period as the decimal sign, so "2,4" is read as 2.
-			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*h*1м*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*1м*(H-h2+Hw))*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*1м*(H-h2+Hw)*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
+			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*h*1м*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*1м*(H-h2+Hw))*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*1м*(H-h2+Hw)*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по I группе ПС P3(I) = B1*1м*(Hw*YI'+(h2-Hw)*YIsb') = " & Format(dp3, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по II группе ПС P3(II) = B1*1м*(Hw*YII'+(h2-Hw)*YIIsb') = " & Format(dp3r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта слева по I группе ПС P4(I) = (B-B1-b)*1м*h1*YsbI' = " & Format(dp4, "0.0##") & "т" & s13
@@ -35,9 +35,9 @@ Partial Friend Class Form1
 		
 		
 		If ib_ugv = 2 Then
-			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*h*1м*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*1м*(H-h2+Hw))*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*1м*(H-h2+Hw)*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
+			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*h*1м*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*1м*(H-h2+Hw))*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*1м*(H-h2+Hw)*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+b*1м*(h2-Hw)*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по I группе ПС P3(I) = B1*1м*(Hw*YI'+(h2-Hw)*YIsb') = " & Format(dp3, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по II группе ПС P3(II) = B1*1м*(Hw*YII'+(h2-Hw)*YIIsb') = " & Format(dp3r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта слева по I группе ПС P4(I) = (B-B1-b)*1м*(h1-(h2-Hw)*YI'+(h2-Hw)*YsbI') = " & Format(dp4, "0.0##") & "т" & s13
@@ -48,9 +48,9 @@ Partial Friend Class Form1
 		If ib_ugv = 3 Then
 			' Here only the slab is split into a dry layer and a submerged layer. The wall and
 			' soil lines keep the full unit weight.
-			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*(Hw-h2)*1м*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+B*(h+h2-Hw)*1м*" & Format(Val(fvgg.Text) - 1, "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*H*1м*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
-			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*H*1м*" & Format(Val(fvgg.Text), "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
+			t2.Text = t2.Text & s13 & "Вес плитной части P1 = B*(Hw-h2)*1м*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+B*(h+h2-Hw)*1м*" & Format(Val(m_ves_betona.Text) - 1, "0.0##") & "т/м3 = " & Format(dp1, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по I группе ПС P2(I) = b*H*1м*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+Pв = " & Format(dp2, "0.0##") & "т" & s13
+			t2.Text = t2.Text & "Вес вертикальной части стены по II группе ПС P2(II) = b*H*1м*" & Format(Val(m_ves_betona.Text), "0.0##") & "т/м3+Pв/Кн = " & Format(dp2r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по I группе ПС P3(I) = B1*h2*YI'*1м = " & Format(dp3, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта справа по II группе ПС P3(II) = B1*h2*YII'*1м = " & Format(dp3r, "0.0##") & "т" & s13
 			t2.Text = t2.Text & "Вес грунта слева по I группе ПС P4(I) = (B-B1-b)*h1*YI'*1м = " & Format(dp4, "0.0##") & "т" & s13
@@ -276,15 +276,15 @@ Partial Friend Class Form1
 			s101 = "+Mвд"
 		End If
 		t2.Text = t2.Text & "Опрокидывающий момент без полезной:" & s13
-		' With edwed checked, the Мп and Qп terms are dropped from the Mo text, and the Мл and Qл
+		' With m_bez_ml checked, the Мп and Qп terms are dropped from the Mo text, and the Мл and Qл
 		' terms from the Mу text. dmo and dmu are printed as they stand in both cases.
-		If Not edwed.Checked Then t2.Text = t2.Text & "Mo = (h+h2)/3*Pb4(I)+Мп+Qп*(H+h)" & s101 & " = " & Format(dmo, "0.0##") & "тм" & s13
-		If edwed.Checked Then t2.Text = t2.Text & "Mo = (h+h2)/3*Pb4(I)" & s101 & " = " & Format(dmo, "0.0##") & "тм" & s13
+		If Not m_bez_ml.Checked Then t2.Text = t2.Text & "Mo = (h+h2)/3*Pb4(I)+Мп+Qп*(H+h)" & s101 & " = " & Format(dmo, "0.0##") & "тм" & s13
+		If m_bez_ml.Checked Then t2.Text = t2.Text & "Mo = (h+h2)/3*Pb4(I)" & s101 & " = " & Format(dmo, "0.0##") & "тм" & s13
 		t2.Text = t2.Text & "Удерживающий момент без полезной:" & s13
-		If Not edwed.Checked Then t2.Text = t2.Text & "Mу = P4(I)*(B-B1-b)/2+P2(I)*(B-B1-b/2)+" & s13
-		If Not edwed.Checked Then t2.Text = t2.Text & "+P1*B/2+P3(I)*(B-B1/2)+Мл+Qл*(H+h) = " & Format(dmu, "0.0##") & "тм" & s13
-		If edwed.Checked Then t2.Text = t2.Text & "Mу = P4(I)*(B-B1-b)/2+P2(I)*(B-B1-b/2)+" & s13
-		If edwed.Checked Then t2.Text = t2.Text & "+P1*B/2+P3(I)*(B-B1/2) = " & Format(dmu, "0.0##") & "тм" & s13
+		If Not m_bez_ml.Checked Then t2.Text = t2.Text & "Mу = P4(I)*(B-B1-b)/2+P2(I)*(B-B1-b/2)+" & s13
+		If Not m_bez_ml.Checked Then t2.Text = t2.Text & "+P1*B/2+P3(I)*(B-B1/2)+Мл+Qл*(H+h) = " & Format(dmu, "0.0##") & "тм" & s13
+		If m_bez_ml.Checked Then t2.Text = t2.Text & "Mу = P4(I)*(B-B1-b)/2+P2(I)*(B-B1-b/2)+" & s13
+		If m_bez_ml.Checked Then t2.Text = t2.Text & "+P1*B/2+P3(I)*(B-B1/2) = " & Format(dmu, "0.0##") & "тм" & s13
 	End Sub
 	
 	
@@ -305,28 +305,28 @@ Partial Friend Class Form1
         End If
         ' The same rule holds for dyc and s90. Options 1 and 4 both give 1, and options 2 and 5
         ' both give 0.9.
-        If (yybb1.Checked) Then
-            s90 = yybb1.Text
+        If (m_yc1.Checked) Then
+            s90 = m_yc1.Text
             dyc = 1
         End If
-        If (yybb2.Checked) Then
-            s90 = yybb2.Text
+        If (m_yc2.Checked) Then
+            s90 = m_yc2.Text
             dyc = 0.9
         End If
-        If (yybb3.Checked) Then
-            s90 = yybb3.Text
+        If (m_yc3.Checked) Then
+            s90 = m_yc3.Text
             dyc = 0.85
         End If
-        If (yybb4.Checked) Then
-            s90 = yybb4.Text
+        If (m_yc4.Checked) Then
+            s90 = m_yc4.Text
             dyc = 1
         End If
-        If (yybb5.Checked) Then
-            s90 = yybb5.Text
+        If (m_yc5.Checked) Then
+            s90 = m_yc5.Text
             dyc = 0.9
         End If
-        If (yybb6.Checked) Then
-            s90 = yybb6.Text
+        If (m_yc6.Checked) Then
+            s90 = m_yc6.Text
             dyc = 0.8
         End If
         Dim ii As Short
@@ -351,25 +351,25 @@ Partial Friend Class Form1
 	Private Sub raschet_E()
 		' This heading is written when itr is 0 and E is not forced to zero. It does not depend on
 		' Check1.
-		If itr = 0 And Not ekdid.Checked Then
+		If itr = 0 And Not m_e0.Checked Then
 			t2.Text = t2.Text & "Угол наклона расчетной плоскости к вертикали (формула 14):" & s13
 		End If
 				
-		' If none of ekdid, ekdid1 or ekdid2 is checked, dee keeps its value from the previous
+		' If none of m_e0, m_e1 or m_e2 is checked, dee keeps its value from the previous
 		' call.
-		If ekdid2.Checked Then
+		If m_e2.Checked Then
 			' dee is kept in radians and converted to degrees only for printing. Val returns
 			' Double, so h2 = 0 gives Infinity instead of an exception. Atan then returns 90°, and
 			' the cap below applies.
 			dee = System.Math.Atan(Val(t1(7).Text) / Val(t1(3).Text))
 			If itr = 0 And Check1.CheckState = System.Windows.Forms.CheckState.Checked Then t2.Text = t2.Text & "E = arctg(B1/h2) = " & Format(dee * 180 / 3.141592654, "0.0##") & "градусы" & s13
 		End If
-		If ekdid1.Checked Then
+		If m_e1.Checked Then
 			' The same Double division applies here. A zero h2 + h gives 90° before the cap.
 			dee = System.Math.Atan((Val(t1(7).Text) + Val(t1(0).Text)) / (Val(t1(3).Text) + Val(t1(4).Text)))
 			If itr = 0 And Check1.CheckState = System.Windows.Forms.CheckState.Checked Then t2.Text = t2.Text & "E = arctg((B1+b)/(h2+h)) = " & Format(dee * 180 / 3.141592654, "0.0##") & "градусы" & s13
 		End If
-		If ekdid.Checked Then
+		If m_e0.Checked Then
 			dee = 0
 			If itr = 0 And Check1.CheckState = System.Windows.Forms.CheckState.Checked Then t2.Text = t2.Text & "Принимаем E = 0" & s13
 		End If

@@ -100,15 +100,15 @@ Partial Friend Class Form1
 		WriteLine(1, Combo2.Text)
 		WriteLine(1, Text1(20).Text)
 		
-		WriteLine(1, ffr.Checked)
-		WriteLine(1, gt.Checked)
-		WriteLine(1, sfg.Checked)
-		WriteLine(1, sdgt.Checked)
-		WriteLine(1, sdgt1.Checked)
-		WriteLine(1, sdgt2.Checked)
-		WriteLine(1, sdgt3.Checked)
-		WriteLine(1, sdgt4.Checked)
-		WriteLine(1, jjj.Checked)
+		WriteLine(1, m_f03.Checked)
+		WriteLine(1, m_f025.Checked)
+		WriteLine(1, m_f04.Checked)
+		WriteLine(1, m_f035.Checked)
+		WriteLine(1, m_f05.Checked)
+		WriteLine(1, m_f045.Checked)
+		WriteLine(1, m_f06.Checked)
+		WriteLine(1, m_f055.Checked)
+		WriteLine(1, m_q_opt.Checked)
 		
 		WriteLine(1, t1(21).Text)
 		
@@ -129,11 +129,11 @@ Partial Friend Class Form1
 			WriteLine(1, Text2(ts).Text)
 		Next ts
 		
-		WriteLine(1, mksewji1.Text)
-		WriteLine(1, mksewji.Text)
-		WriteLine(1, kprklkf.Text)
+		WriteLine(1, m_shirina_nepr.Text)
+		WriteLine(1, m_shirina_prod.Text)
+		WriteLine(1, m_kf_nagr.Text)
 		
-		WriteLine(1, edee.Checked)
+		WriteLine(1, m_tr_raschet.Checked)
 		
 		WriteLine(1, t1(23).Text)
 		WriteLine(1, t1(24).Text)
@@ -141,20 +141,20 @@ Partial Friend Class Form1
 		WriteLine(1, Text2(4).Text)
 		WriteLine(1, Text2(5).Text)
 		WriteLine(1, Combo6.Text)
-		WriteLine(1, rferfr.Checked)
+		WriteLine(1, m_otpor.Checked)
 		
 		WriteLine(1, t1(25).Text)
 		
-		WriteLine(1, yybb1.Checked)
-		WriteLine(1, yybb2.Checked)
-		WriteLine(1, yybb3.Checked)
-		WriteLine(1, yybb4.Checked)
-		WriteLine(1, yybb5.Checked)
+		WriteLine(1, m_yc1.Checked)
+		WriteLine(1, m_yc2.Checked)
+		WriteLine(1, m_yc3.Checked)
+		WriteLine(1, m_yc4.Checked)
+		WriteLine(1, m_yc5.Checked)
 		WriteLine(1, llmm1.Checked)
 		WriteLine(1, llmm2.Checked)
 		WriteLine(1, llmm3.Checked)
-		WriteLine(1, sdgt5.Checked)
-		WriteLine(1, yybb6.Checked)
+		WriteLine(1, m_f075.Checked)
+		WriteLine(1, m_yc6.Checked)
 		
 		For ww = 1 To ms1.Rows - 1
 			ms1.Row = ww
@@ -176,8 +176,8 @@ Partial Friend Class Form1
 		WriteLine(1, Label6.Item(1).Visible)
 		WriteLine(1, t1(12).Visible)
 		WriteLine(1, Check2.Enabled)
-		WriteLine(1, erfr.Enabled)
-		WriteLine(1, fvgg.Text)
+		WriteLine(1, m_trenie.Enabled)
+		WriteLine(1, m_ves_betona.Text)
 		
 		
 		WriteLine(1, t1(27).Text)
@@ -200,7 +200,7 @@ Partial Friend Class Form1
 		WriteLine(1, Combo3.SelectedIndex)
 		WriteLine(1, fkk)
 		
-		WriteLine(1, edwed.Checked)
+		WriteLine(1, m_bez_ml.Checked)
 		
 		WriteLine(1, Check3.CheckState)
 		WriteLine(1, Text20.Visible)
@@ -211,22 +211,22 @@ Partial Friend Class Form1
 		WriteLine(1, t1(29).Text)
 		WriteLine(1, stext20, stext21)
 		
-		WriteLine(1, ekdid.Checked)
+		WriteLine(1, m_e0.Checked)
 		
 		WriteLine(1, stgl.Checked)
 		WriteLine(1, stgl1.Checked)
 		
 		WriteLine(1, stgl2.Checked)
 		
-		WriteLine(1, ekdid1.Checked)
-		WriteLine(1, ekdid2.Checked)
+		WriteLine(1, m_e1.Checked)
+		WriteLine(1, m_e2.Checked)
 		
 		For ts = 0 To 8
 			WriteLine(1, fki(ts))
 		Next ts
 		
 		WriteLine(1, erer.Checked)
-		WriteLine(1, eewf.Checked)
+		WriteLine(1, m_oprokid.Checked)
 		
 		WriteLine(1, Op1.Checked)
 		WriteLine(1, Op2.Checked)
@@ -254,8 +254,8 @@ Partial Friend Class Form1
 		
 		WriteLine(1, kprklkf1.Checked)
 		
-		WriteLine(1, sdgt6.Checked)
-		WriteLine(1, sdgt7.Checked)
+		WriteLine(1, m_f065.Checked)
+		WriteLine(1, m_f07.Checked)
 		WriteLine(1, m_sp1.Checked)
 		WriteLine(1, m_sp2.Checked)
 		WriteLine(1, m_sp.Text)
@@ -328,9 +328,9 @@ Partial Friend Class Form1
 		WriteLine(1, grunt.m_udel.Checked)
 		WriteLine(1, grunt.rb1.Checked)
 		WriteLine(1, grunt.rb2.Checked)
-		WriteLine(1, grunt.mksewji.Checked)
-		WriteLine(1, grunt.mksewji1.Checked)
-		WriteLine(1, grunt.kprklkf.Text)
+		WriteLine(1, grunt.m_shirina_prod.Checked)
+		WriteLine(1, grunt.m_shirina_nepr.Checked)
+		WriteLine(1, grunt.m_kf_nagr.Text)
 		WriteLine(1, grunt.Combo1.SelectedIndex)
 		
 		WriteLine(1, grunt._Text2_24.Text)

@@ -24,7 +24,7 @@ Partial Friend Class Form1
         proverka = 0
         ' proverka = 1 only on the first pass with both boxes checked. It gates every report line,
         ' while the checks, the colouring and the ratios run on every call.
-        If itr = 0 And Check1.CheckState = CheckState.Checked And jjj.Checked = True Then
+        If itr = 0 And Check1.CheckState = CheckState.Checked And m_q_opt.Checked = True Then
             proverka = 1
             t2.Text = t2.Text & s13 & "{Проверка сечений на действие поперечной силы без учета поперечной арматуры согласно требований СП63.13330.2018}" & s13 & s13
             t2.Text = t2.Text & "Материал: " & s13
@@ -55,11 +55,11 @@ Partial Friend Class Form1
             ' Light red marks a shear failure, since OLE colours are BGR and &HC0C0FF has full
             ' red. A red background set before is left as it is.
             If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-            ' On later passes with jjj checked, the first failing section ends the method. Later
+            ' On later passes with m_q_opt checked, the first failing section ends the method. Later
             ' sections are then not checked and get no new fki ratios, and their ikrr flags keep
-            ' their earlier values. On the first pass, or with jjj off, checking carries on and
+            ' their earlier values. On the first pass, or with m_q_opt off, checking carries on and
             ' ratios above 1 are recorded.
-            If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+            If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
         End If
         'для расчета площади поперечной арматуры сечения 1-1 сначала задаем без учета длины наклонной трещины и заново высчитаем при надобности
         fki(4) = Abs(dq1sl - dq1sp) / (2.5 * Val(Text2(25).Text) * 1 * (Val(t1(0).Text) - Val(Text1(20).Text) / 100))
@@ -89,7 +89,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q1max > 1.5*Rbt*b*h0^2/C1=" & Format(1.5 * Val(Text2(25).Text) * 1 * (Val(t1(0).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc1 + dqc1 * qplit, "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 ' Utilisation ratio for the inclined-crack check. fki(4) keeps the larger of this
                 ' ratio and the 2.5*Rbt*b*h0 ratio, so a value above 1 means transverse
@@ -109,7 +109,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "Q1max > корень(6*Rbt*1м*h0^2*q1) = " & Format(Sqrt(6 * Val(Text2(25).Text) * (Val(t1(0).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit), "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If itr >= 1 And jjj.Checked = True Then Exit Sub
+                    If itr >= 1 And m_q_opt.Checked = True Then Exit Sub
                 End If
                 qukr = Abs(dq1sl - dq1sp) / Sqrt(6 * Val(Text2(25).Text) * (Val(t1(0).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit)
                 If fki(4) < qukr Then fki(4) = qukr
@@ -133,7 +133,7 @@ Partial Friend Class Form1
             If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q2max > 2.5*Rbt*b*h0 = " & Format(2.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100), "0.0##") & "т" & s13
             If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
             If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-            If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+            If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
         End If
         ' Unlike fki(4), fki(5) is only raised here, so a larger value already stored is kept. Val
         ' returns Double, so a zero Rbt or h0 makes this division give Infinity or NaN rather than
@@ -158,7 +158,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q2max > 1.5*Rbt*b*h0^2/C2 = " & Format(1.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc2 + dqc2 * qplit, "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 zpolk = Abs(dq2sn - dq2sv) / (1.5 * Val(Text2(25).Text) * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc2 + dqc2 * qplit)
                 If fki(5) < zpolk Then fki(5) = zpolk
@@ -172,7 +172,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "Q2max > корень(6*Rbt*1м*h0^2*q1) = " & Format(Sqrt(6 * Val(Text2(25).Text) * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit), "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 zpolk = Abs(dq2sn - dq2sv) / Sqrt(6 * Val(Text2(25).Text) * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit)
                 If fki(5) < zpolk Then fki(5) = zpolk
@@ -195,7 +195,7 @@ Partial Friend Class Form1
             If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q3max > 2.5*Rbt*b*h0 = " & Format(2.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100), "0.0##") & "т" & s13
             If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
             If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-            If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+            If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
         End If
         zpolk = Abs(dq3_3) / (2.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100))
         If fki(5) < zpolk Then fki(5) = zpolk
@@ -214,7 +214,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q3max > 1.5*Rbt*b*h0^2/C3 = " & Format(1.5 * Val(Text2(25).Text) * 1 * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc3 + dqc3 * qplit, "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 qukr = Abs(dq3_3) / (1.5 * Val(Text2(25).Text) * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc3 + dqc3 * qplit)
                 If fki(5) < qukr Then fki(5) = qukr
@@ -228,7 +228,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "Q3max > корень(6*Rbt*1м*h0^2*q1) = " & Format(Sqrt(6 * Val(Text2(25).Text) * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit), "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 qukr = Abs(dq3_3) / Sqrt(6 * Val(Text2(25).Text) * (Val(t1(4).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit)
                 If fki(5) < qukr Then fki(5) = qukr
@@ -253,7 +253,7 @@ Partial Friend Class Form1
             If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q4max > 2.5*Rbt*b*h0 = " & Format(2.5 * Val(Text2(25).Text) * 1 * (Val(t1(18).Text) - Val(Text1(20).Text) / 100), "0.0##") & "т" & s13
             If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
             If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-            If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+            If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
         End If
         fki(6) = Abs(dq4) / (2.5 * Val(Text2(25).Text) * 1 * (Val(t1(18).Text) - Val(Text1(20).Text) / 100))
         If dqc4 > 0 Then
@@ -273,7 +273,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "По формуле 8.57 Q4max > 1.5*Rbt*b*h0^2/C4 = " & Format(1.5 * Val(Text2(25).Text) * 1 * (Val(t1(18).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc4 + dqc4 * qplit, "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 cnakt = Abs(dq4) / (1.5 * Val(Text2(25).Text) * (Val(t1(18).Text) - Val(Text1(20).Text) / 100) ^ 2 / dqc4 + dqc4 * qplit)
                 If fki(6) < cnakt Then fki(6) = cnakt
@@ -287,7 +287,7 @@ Partial Friend Class Form1
                     If proverka = 1 Then t2.Text = t2.Text & "Q4max > корень(6*Rbt*1м*h0^2*q1) = " & Format(Sqrt(6 * Val(Text2(25).Text) * (Val(t1(18).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit), "0.0##") & "т" & s13
                     If proverka = 1 Then t2.Text = t2.Text & "Проверка не выполняется - поперечное армирование по расчету" & s13 & s13
                     If Not t2.BackColor.Equals(Color.Red) Then t2.BackColor = ColorTranslator.FromOle(&HC0C0FF)
-                    If (itr >= 1 And jjj.Checked = True) Then Exit Sub
+                    If (itr >= 1 And m_q_opt.Checked = True) Then Exit Sub
                 End If
                 cnakt = Abs(dq4) / Sqrt(6 * Val(Text2(25).Text) * (Val(t1(18).Text) - Val(Text1(20).Text) / 100) ^ 2 * qplit)
                 If fki(6) < cnakt Then fki(6) = cnakt

@@ -61,7 +61,7 @@ errorhandler:
 			wl = MsgBox("Учет зуба реализован только в методике проверки на сдвиг по справочнику А.П. Величкина и В.Ш. Козлова  !", MsgBoxStyle.Information, "Предупреждение")
 			t1(20).Text = "0"
 		End If
-		If Index = 20 And Val(t1(20).Text) > 0 And (yybb4.Checked Or yybb5.Checked Or yybb6.Checked) Then
+		If Index = 20 And Val(t1(20).Text) > 0 And (m_yc4.Checked Or m_yc5.Checked Or m_yc6.Checked) Then
 			wl = MsgBox("Учет зуба реализован только для нескальных грунтов  !", MsgBoxStyle.Information, "Предупреждение")
 			t1(20).Text = "0"
 		End If
@@ -91,7 +91,7 @@ errorhandler:
 		' Writing "100" raises TextChanged again, and the grid is then rebuilt with 101 rows.
 		If Index = 10 And Val(t1(10).Text) > 100 Then t1(10).Text = "100"
 		' Changing t1(12) clears every method option, so one must be chosen again.
-		If Index = 12 Then ffr.Checked = False : gt.Checked = False : sfg.Checked = False : sdgt.Checked = False : sdgt1.Checked = False : sdgt2.Checked = False : sdgt3.Checked = False : sdgt4.Checked = False : sdgt5.Checked = False : sdgt6.Checked = False : sdgt7.Checked = False
+		If Index = 12 Then m_f03.Checked = False : m_f025.Checked = False : m_f04.Checked = False : m_f035.Checked = False : m_f05.Checked = False : m_f045.Checked = False : m_f06.Checked = False : m_f055.Checked = False : m_f075.Checked = False : m_f065.Checked = False : m_f07.Checked = False
 	End Sub
 	Private Sub Text19_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text19.TextChanged
 		If Not IsInitializing Then Exit Sub

@@ -56,15 +56,15 @@ Partial Friend Class Form1
             Frame1.Enabled = True
             Frame2.Enabled = True
             f.Visible = True
-            erfr.Visible = True
-            jjj1.Visible = True
+            m_trenie.Visible = True
+            m_dop.Visible = True
             spra1.Visible = True
             opr.Visible = True
-            dfcfg.Visible = True
-            reff.Visible = True
-            edewd.Visible = True
-            eded.Visible = True
-            grtgrt.Visible = True
+            m_tr.Visible = True
+            m_yc.Visible = True
+            m_yn.Visible = True
+            m_seism.Visible = True
+            m_sdvig.Visible = True
             m_raschet.Visible = True
 
 

@@ -560,8 +560,8 @@ lll:
 				pp.Width = 2
 				gg.DrawRectangle(pp, 0, CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(2).Text) * a * 1000 - 30), CInt(pw / 2 - (b3 + t1h5 - b4 / 2) * a), 30)
 				If Option1.Checked = True Then gg.DrawString("Q1=" & Form1.t1.Item(5).Text & "т/м2", fnt, Brushes.Black, 20, ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(2).Text) * a * 1000 - 50)
-				' Group 2 loads are the entered value divided by Form1.kprklkf.
-				If Option2.Checked = True Then gg.DrawString("Q1=" & Format(Val(Form1.t1.Item(5).Text) / Val(Form1.kprklkf.Text), "0.0##") & "т/м2", fnt, Brushes.Black, 20, ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(2).Text) * a * 1000 - 50)
+				' Group 2 loads are the entered value divided by Form1.m_kf_nagr.
+				If Option2.Checked = True Then gg.DrawString("Q1=" & Format(Val(Form1.t1.Item(5).Text) / Val(Form1.m_kf_nagr.Text), "0.0##") & "т/м2", fnt, Brushes.Black, 20, ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(2).Text) * a * 1000 - 50)
 
 				For i200 = CInt(pw / 2 - (b3 + t1h5 - b4 / 2) * a - VB6.TwipsToPixelsX(200)) To 0 Step CInt(-VB6.TwipsToPixelsX(200))
 					pp.Width = 1
@@ -579,7 +579,7 @@ lll:
 					gg.DrawRectangle(pp, CInt(pw / 2 - (b3 - b4 / 2) * a + Val(Form1.Text20.Text) * 1000 * a), CInt(ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(3).Text) * 1000 * a - 30), CInt(Val(Form1.Text21.Text) * 1000 * a), 30)
 
 					If Option1.Checked = True Then gg.DrawString("Q2=" & Form1.t1.Item(6).Text & "т/м2  (b0=" & Format(Val(Form1.Text21.Text), "0.0##") & "м)", fnt, Brushes.Black, pw / 2 - (b3 - b4 / 2) * a + Val(Form1.Text20.Text) * 1000 * a + 20, ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(3).Text) * 1000 * a - 55)
-					If Option2.Checked = True Then gg.DrawString("Q2=" & Format(Val(Form1.t1.Item(6).Text) / Val(Form1.kprklkf.Text), "0.0##") & "т/м2  (b0=" & Format(Val(Form1.Text21.Text), "0.0##") & "м)", fnt, Brushes.Black, pw / 2 - (b3 - b4 / 2) * a + Val(Form1.Text20.Text) * 1000 * a + 20, ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(3).Text) * 1000 * a - 55)
+					If Option2.Checked = True Then gg.DrawString("Q2=" & Format(Val(Form1.t1.Item(6).Text) / Val(Form1.m_kf_nagr.Text), "0.0##") & "т/м2  (b0=" & Format(Val(Form1.Text21.Text), "0.0##") & "м)", fnt, Brushes.Black, pw / 2 - (b3 - b4 / 2) * a + Val(Form1.Text20.Text) * 1000 * a + 20, ph / 2 - (t1h10 + t1h16 + t1h9) / 2 * a + t1h10 * a - Val(Form1.t1.Item(3).Text) * 1000 * a - 55)
 
 					For i200 = CInt(pw / 2 - (b3 - b4 / 2) * a + Val(Form1.Text20.Text) * 1000 * a + VB6.TwipsToPixelsX(200)) To CInt(pw / 2 - (b3 - b4 / 2) * a + Val(Form1.Text20.Text) * 1000 * a + Val(Form1.Text21.Text) * 1000 * a) Step CInt(VB6.TwipsToPixelsX(200))
 						pp.Width = 1
@@ -736,7 +736,7 @@ lll:
 				If Option1.Checked = True Then
 					gg.DrawString("Pд = " & Format(Math.Abs(Val(Form1.Text2(0).Text)), "0.0##") & "т", fntb, Brushes.Black, 5, 5)
 				Else
-					gg.DrawString("Pд = " & Format(Math.Abs(Val(Form1.Text2(0).Text)) / Val(Form1.kprklkf.Text), "0.0##") & "т", fntb, Brushes.Black, 5, 5)
+					gg.DrawString("Pд = " & Format(Math.Abs(Val(Form1.Text2(0).Text)) / Val(Form1.m_kf_nagr.Text), "0.0##") & "т", fntb, Brushes.Black, 5, 5)
 				End If
 			End If
 			' The sign of Text5 - Text6 sets the arrow's direction; only the size is printed.
@@ -755,7 +755,7 @@ lll:
 				If Option1.Checked = True Then
 					gg.DrawString("Qд = " & Format(Math.Abs(Val(Form1.Text5.Text) - Val(Form1.Text6.Text)), "0.0##") & "т", fntb, Brushes.Black, 5, 25)
 				Else
-					gg.DrawString("Qд = " & Format(Math.Abs(Val(Form1.Text5.Text) - Val(Form1.Text6.Text)) / Val(Form1.kprklkf.Text), "0.0##") & "т", fntb, Brushes.Black, 5, 25)
+					gg.DrawString("Qд = " & Format(Math.Abs(Val(Form1.Text5.Text) - Val(Form1.Text6.Text)) / Val(Form1.m_kf_nagr.Text), "0.0##") & "т", fntb, Brushes.Black, 5, 25)
 				End If
 			End If
 			If Val(Form1.Text3.Text) - Val(Form1.Text4.Text) <> 0 Then
@@ -773,7 +773,7 @@ lll:
 				If Option1.Checked = True Then
 					gg.DrawString("Mд = " & Format(Math.Abs(Val(Form1.Text3.Text) - Val(Form1.Text4.Text)), "0.0##") & "тм", fntb, Brushes.Black, 5, 45)
 				Else
-					gg.DrawString("Mд = " & Format(Math.Abs(Val(Form1.Text3.Text) - Val(Form1.Text4.Text)) / Val(Form1.kprklkf.Text), "0.0##") & "тм", fntb, Brushes.Black, 5, 45)
+					gg.DrawString("Mд = " & Format(Math.Abs(Val(Form1.Text3.Text) - Val(Form1.Text4.Text)) / Val(Form1.m_kf_nagr.Text), "0.0##") & "тм", fntb, Brushes.Black, 5, 45)
 				End If
 
 				p1.Font = VB6.FontChangeBold(p1.Font, False)

@@ -214,8 +214,8 @@ Friend Class Form_kr
         ' layer's bottom. Example: 6.0 with TextBox1 = 500, ip = 3500 and dh = 4000 gives 6.0 *
         ' 3000 / 3500 = 5.14.
         dx2s = Val(ss) * (ip - Val(grunt.TextBox1.Text)) / (dh - Val(grunt.TextBox1.Text))
-        ' The group 2 value is the group 1 value divided by the factor in kprklkf.
-        dx2s_ = dx2s / Val(grunt.kprklkf.Text)
+        ' The group 2 value is the group 1 value divided by the factor in m_kf_nagr.
+        dx2s_ = dx2s / Val(grunt.m_kf_nagr.Text)
         dh = 0
         ip = Val(grunt.TextBox1.Text) + ihz_public
 
@@ -516,9 +516,9 @@ Friend Class Form_kr
                     ' and sits 30 px tall on the ground line.
                     objGraphics.DrawRectangle(pen1, CInt(XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo), CInt(XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 30), CInt(Val(grunt.Text21.Text) * yo), CInt(30))
                     If Option1.Checked Then objGraphics.DrawString("Q2=" & grunt._t1_6.Text & "т/м2" & "  (b0=" & Format(Val(grunt.Text21.Text), "0") & " мм)", shrift, Brushes.Black, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 20, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55)
-                    ' For group 2 the load is shown divided by Form1.kprklkf and rounded to whole
+                    ' For group 2 the load is shown divided by Form1.m_kf_nagr and rounded to whole
                     ' units.
-                    If Option2.Checked Then objGraphics.DrawString("Q2=" & Format((Val(grunt._t1_6.Text) / Val(Form1.kprklkf.Text)), "0") & "т/м2" & "  (b0=" & Format(Val(grunt.Text21.Text), "0") & " мм)", shrift, Brushes.Black, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 20, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55)
+                    If Option2.Checked Then objGraphics.DrawString("Q2=" & Format((Val(grunt._t1_6.Text) / Val(Form1.m_kf_nagr.Text)), "0") & "т/м2" & "  (b0=" & Format(Val(grunt.Text21.Text), "0") & " мм)", shrift, Brushes.Black, XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + 20, XZ2 / 2 - (yf + ip1y + xma) / 2 * yo + yf * yo - yfp * yo - 55)
                     ' Downward arrows are drawn every 200 twips inside the strip.
                     For i = XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + TwipsToPixelsX(200) To XZ1 / 2 - (ys - xlm / 2) * yo + Val(grunt.Text20.Text) * yo + Val(grunt.Text21.Text) * yo Step TwipsToPixelsX(200)
                         pen1.Width = 1

@@ -485,21 +485,21 @@ Partial Public Class grunt
 
         WriteLine(1, 1) 'p_centr_plstud
 
-        WriteLine(1, mksewji1.Text) 'p_mksew_ji
+        WriteLine(1, m_shirina_nepr.Text) 'p_mksew_ji
 
-        WriteLine(1, mksewji.Text) 'p_mksew_ji
+        WriteLine(1, m_shirina_prod.Text) 'p_mksew_ji
 
 
-        ' The ratio nmspr/nmspr_ is capped at 1.4 and at kprklkf. For example, 30/20 = 1.5 becomes
-        ' 1.4, and with kprklkf 1.2 it becomes "1.200".
+        ' The ratio nmspr/nmspr_ is capped at 1.4 and at m_kf_nagr. For example, 30/20 = 1.5 becomes
+        ' 1.4, and with m_kf_nagr 1.2 it becomes "1.200".
         If nmspr_ > 0 And nmspr_ < nmspr Then
             Dim mdpr As Single
             mdpr = nmspr / nmspr_
             If mdpr > 1.4 Then
                 mdpr = 1.4
             End If
-            If Val(kprklkf.Text) < mdpr Then
-                mdpr = Val(kprklkf.Text)
+            If Val(m_kf_nagr.Text) < mdpr Then
+                mdpr = Val(m_kf_nagr.Text)
             End If
 
 
@@ -511,7 +511,7 @@ Partial Public Class grunt
         Else
 
 
-            WriteLine(1, kprklkf.Text) 'kprkl
+            WriteLine(1, m_kf_nagr.Text) 'kprkl
         End If
         ' One of RadioButton1–5 must be checked. Otherwise no kmnagr line is written and later
         ' values shift.

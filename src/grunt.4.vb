@@ -4,7 +4,7 @@ Partial Public Class grunt
     Dim itm, itmz As Short
     Dim b_ch, b_ifr As Boolean
 
-    Private Sub mksewji1_Click(sender As Object, e As EventArgs) Handles mksewji1.Click
+    Private Sub m_shirina_nepr_Click(sender As Object, e As EventArgs) Handles m_shirina_nepr.Click
 
         Dim s As String, k As Short
         s = InputBox("Введите значение МАХ допустимой ширины непродолжительного раскрытия трещины, мм", "Трещины", "")
@@ -22,11 +22,11 @@ Partial Public Class grunt
 
         ' The number is kept at the front of the menu text, so Val can read it back from that
         ' text.
-        Me.mksewji1.Text = s & " (мм) - Допустимая ширина непродолжительного раскрытия"
+        Me.m_shirina_nepr.Text = s & " (мм) - Допустимая ширина непродолжительного раскрытия"
 
     End Sub
 
-    Private Sub mksewji_Click(sender As Object, e As EventArgs) Handles mksewji.Click
+    Private Sub m_shirina_prod_Click(sender As Object, e As EventArgs) Handles m_shirina_prod.Click
 
         Dim s As String, k As Short
         s = InputBox("Введите значение МАХ допустимой ширины продолжительного раскрытия трещины, мм", "Трещины", "")
@@ -38,11 +38,11 @@ Partial Public Class grunt
 
         If s = "" Or Val(s) = 0 Then Exit Sub
 
-        Me.mksewji.Text = s & " (мм) - Допустимая ширина продолжительного раскрытия"
+        Me.m_shirina_prod.Text = s & " (мм) - Допустимая ширина продолжительного раскрытия"
 
     End Sub
 
-    Private Sub kprklkf_Click(sender As Object, e As EventArgs) Handles kprklkf.Click
+    Private Sub m_kf_nagr_Click(sender As Object, e As EventArgs) Handles m_kf_nagr.Click
 
         Dim s As String, k As Short
 
@@ -56,9 +56,9 @@ Partial Public Class grunt
         ' Factors below 1 are rejected. Values above 1.4 are kept, but only after a warning.
         If s = "" Or Val(s) < 1 Then Exit Sub
 
-        Me.kprklkf.Text = s & " - Коэффициент привидения расчетных нагрузок к нормативным"
+        Me.m_kf_nagr.Text = s & " - Коэффициент привидения расчетных нагрузок к нормативным"
 
-        If Val(Me.kprklkf.Text) > 1.4 Then MsgBox("Внимание! Вы задали очень большой коэффициент! Обычно он имеет значение от 1 до 1.4", MsgBoxStyle.Exclamation, "Коэффициент")
+        If Val(Me.m_kf_nagr.Text) > 1.4 Then MsgBox("Внимание! Вы задали очень большой коэффициент! Обычно он имеет значение от 1 до 1.4", MsgBoxStyle.Exclamation, "Коэффициент")
 
     End Sub
 

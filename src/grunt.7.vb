@@ -62,7 +62,7 @@ Partial Class grunt
             .sem(1).Checked = _sem1.Checked : .sem(2).Checked = _sem2.Checked : .sem(3).Checked = _sem3.Checked : .sem(4).Checked = _sem4.Checked
             ' Passive resistance by the Руководство method on a flat base (Check2 with no angle):
             ' only then does raschet give derr_grunt.
-            .lin1.Checked = False : .lin2.Checked = True : .rferfr.Checked = True
+            .lin1.Checked = False : .lin2.Checked = True : .m_otpor.Checked = True
             .Check2.Checked = True : .t1(20).Text = "0"
             ' The backfill is the top layer; its slope and the surcharge Q2 are grunt's (mm to m).
             .Check3.Checked = Check3.Checked
@@ -133,7 +133,7 @@ Partial Class grunt
             pz1(j) = Math.Max(0, s1 * la(j) - 2 * ci(j) * Math.Sqrt(la(j)))
             pz2(j) = Math.Max(0, s2 * la_(j) - 2 * cii(j) * Math.Sqrt(la_(j)))
         Next j
-        k = Val(kprklkf.Text)
+        k = Val(m_kf_nagr.Text)
 
         ' Shear and moment from the top down in 1 mm steps (pressure at mid-step, moment by the
         ' trapezoid rule); O is where the moment returns to 0, found between two steps.

@@ -35,14 +35,14 @@ Partial Class grunt
     Public WithEvents grtgrt As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents m_bok_pos1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents m_bok_sp1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents edewd As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents llmm1_ As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents llmm2_ As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents llmm3_ As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents jjj1 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents stgl_ As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents stgl1_ As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents eded As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_seism As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents _sem1 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents _sem2 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents _sem3 As System.Windows.Forms.ToolStripMenuItem
@@ -230,23 +230,23 @@ Partial Class grunt
         Me.grtgrt = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_bok_pos1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_bok_sp1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.edewd = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_yn = New System.Windows.Forms.ToolStripMenuItem()
         Me.llmm1_ = New System.Windows.Forms.ToolStripMenuItem()
         Me.llmm2_ = New System.Windows.Forms.ToolStripMenuItem()
         Me.llmm3_ = New System.Windows.Forms.ToolStripMenuItem()
         Me.jjj1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.stgl_ = New System.Windows.Forms.ToolStripMenuItem()
         Me.stgl1_ = New System.Windows.Forms.ToolStripMenuItem()
-        Me.eded = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_seism = New System.Windows.Forms.ToolStripMenuItem()
         Me._sem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me._sem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me._sem3 = New System.Windows.Forms.ToolStripMenuItem()
         Me._sem4 = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_tr = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mksewji1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mksewji = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_shirina_nepr = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_shirina_prod = New System.Windows.Forms.ToolStripMenuItem()
         Me.dafbgf = New System.Windows.Forms.ToolStripSeparator()
-        Me.kprklkf = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_kf_nagr = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_udel = New System.Windows.Forms.ToolStripMenuItem()
         Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -267,8 +267,8 @@ Partial Class grunt
         Me.m_bok_pos1.Text = "(формула 4)"
         Me.m_bok_pos1.Checked = True
         Me.m_bok_sp1.Text = "(формула П.4 СП101.13330.2023)"
-        Me.edewd.Text = "Уровень ответственности"
-        Me.edewd.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.llmm1_, Me.llmm2_, Me.llmm3_})
+        Me.m_yn.Text = "Уровень ответственности"
+        Me.m_yn.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.llmm1_, Me.llmm2_, Me.llmm3_})
         Me.llmm1_.Text = "Повышенный"
         Me.llmm2_.Text = "Нормальный"
         Me.llmm2_.Checked = True
@@ -278,20 +278,20 @@ Partial Class grunt
         Me.stgl_.Text = "Гладкая стена (б=0)"
         Me.stgl_.Checked = True
         Me.stgl1_.Text = "Шероховатая стена (б=Ф/2)"
-        Me.eded.Text = "Сейсмичность"
-        Me.eded.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._sem1, Me._sem2, Me._sem3, Me._sem4})
+        Me.m_seism.Text = "Сейсмичность"
+        Me.m_seism.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me._sem1, Me._sem2, Me._sem3, Me._sem4})
         Me._sem1.Text = "6 баллов"
         Me._sem1.Checked = True
         Me._sem2.Text = "7 баллов"
         Me._sem3.Text = "8 баллов"
         Me._sem4.Text = "9 баллов"
         Me.m_tr.Text = "Трещины"
-        Me.m_tr.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mksewji1, Me.mksewji, Me.dafbgf, Me.kprklkf, Me.ToolStripSeparator1, Me.m_udel})
-        Me.mksewji1.Text = "0.4 (мм) - Допустимая ширина непродолжительного раскрытия"
-        Me.mksewji.Text = "0.3 (мм) - Допустимая ширина продолжительного раскрытия"
-        Me.kprklkf.Text = "1.15 - Коэффициент привидения расчетных нагрузок к нормативным"
+        Me.m_tr.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_shirina_nepr, Me.m_shirina_prod, Me.dafbgf, Me.m_kf_nagr, Me.ToolStripSeparator1, Me.m_udel})
+        Me.m_shirina_nepr.Text = "0.4 (мм) - Допустимая ширина непродолжительного раскрытия"
+        Me.m_shirina_prod.Text = "0.3 (мм) - Допустимая ширина продолжительного раскрытия"
+        Me.m_kf_nagr.Text = "1.15 - Коэффициент привидения расчетных нагрузок к нормативным"
         Me.m_udel.Text = "Учитывать удерживающую способность"
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.grtgrt, Me.edewd, Me.jjj1, Me.eded, Me.m_tr})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.grtgrt, Me.m_yn, Me.jjj1, Me.m_seism, Me.m_tr})
         Me.Tab1.SetBounds(0, 24, 1000, 650)
         Me.Controls.Add(Me.Tab1)
         Me.TabPage1.Text = "Расчет заделки"

@@ -5,10 +5,10 @@ Partial Public Class grunt
     Public WithEvents TextBox7 As System.Windows.Forms.TextBox
     Public WithEvents Label13 As System.Windows.Forms.Label
     Public WithEvents Check2 As System.Windows.Forms.CheckBox
-    Public WithEvents mksewji1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents mksewji As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_shirina_nepr As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_shirina_prod As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents dafbgf As System.Windows.Forms.ToolStripSeparator
-    Public WithEvents kprklkf As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_kf_nagr As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents Timer1 As System.Windows.Forms.Timer
     Public WithEvents CheckBox2 As System.Windows.Forms.CheckBox
     Public WithEvents t2 As System.Windows.Forms.RichTextBox

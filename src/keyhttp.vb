@@ -3,15 +3,15 @@ Imports System.Configuration
 Imports System.Net
 
 ''' <summary>
-''' The update check's download window. wefer shows it with i_keyform = 1 to fetch the update list
+''' The update check's download window. m_obnov shows it with i_keyform = 1 to fetch the update list
 ''' into stempdir_, or with 4 to fetch the files of version s_newver into stempdir_ & "new" (obnov
 ''' hands them to the updater at the next start). The address comes from the setting
 ''' "update_adress" (wall.exe.config). On the server, beside the list, "312.txt" names the files of
 ''' version 312 one a line, and the folder "312/" holds them. When done it sets i_keyform to 0, or
-''' to 2 on failure, gives Form1 back its input and hides; wefer's DoEvents loop runs the download.
+''' to 2 on failure, gives Form1 back its input and hides; m_obnov's DoEvents loop runs the download.
 ''' </summary>
 Partial Friend Class keyhttp
-    ' The update list wefer reads.
+    ' The update list m_obnov reads.
     Friend Const s_spisok As String = "zenmetro_new.txt"
 
     Private WithEvents wc As WebClient

@@ -49,22 +49,22 @@ Public Class CalcTests
         Next
         f.Check1.Checked = True
         f.stgl1.PerformClick()
-        f.ekdid1.PerformClick()
-        f.yybb1.PerformClick()
+        f.m_e1.PerformClick()
+        f.m_yc1.PerformClick()
         f.m_geotegh2.PerformClick()
         f.sem(1).PerformClick()
         f.lin2.PerformClick()
         If Not f.m_bok_pos.Checked Then f.m_bok_pos.PerformClick()
-        If Not f.rferfr.Checked Then f.rferfr.PerformClick()
-        If Not f.eewf.Checked Then f.eewf.PerformClick()
-        If f.edwed.Checked Then f.edwed.PerformClick()
-        If f.jjj.Checked Then f.jjj.PerformClick()
+        If Not f.m_otpor.Checked Then f.m_otpor.PerformClick()
+        If Not f.m_oprokid.Checked Then f.m_oprokid.PerformClick()
+        If f.m_bez_ml.Checked Then f.m_bez_ml.PerformClick()
+        If f.m_q_opt.Checked Then f.m_q_opt.PerformClick()
         f.m_sdvig_ydk.Checked = False
         UI.Answers.Enqueue("2.5")
-        f.fvgg.PerformClick()
+        f.m_ves_betona.PerformClick()
         UI.Answers.Enqueue("1,2")
-        f.kprklkf.PerformClick()
-        Assert.Equal("1.2 - Коэффициент привидения расчетных нагрузок к нормативным", f.kprklkf.Text)
+        f.m_kf_nagr.PerformClick()
+        Assert.Equal("1.2 - Коэффициент привидения расчетных нагрузок к нормативным", f.m_kf_nagr.Text)
     End Sub
 
     ''' <summary>The number that follows the marker in the report (the report writes "," or ".").</summary>
@@ -114,15 +114,15 @@ Public Class CalcTests
                    Assert.Contains("Fsr = Fu*tg(ФI-Бета)+B*CI+Er", f.t2.Text)
                    ' By Velichkin and Kozlov, with the friction preset "f = 0.45".
                    f.lin1.PerformClick()
-                   f.sdgt2.PerformClick()
+                   f.m_f045.PerformClick()
                    Assert.Equal("0.45", f.t1(12).Text)
                    f.Command3.PerformClick()
                    Assert.Equal(0.45, Num(f.t2.Text, "Коэффициент трения подошвы по грунту = "), 3)
                    Assert.Contains("Fsr = P(I)*Коэф.тр.+Pb2(I) = ", f.t2.Text)
                    ' A value typed over a preset takes its tick away.
-                   f.sdgt5.PerformClick()
+                   f.m_f075.PerformClick()
                    f.t1(12).Text = "0.4"
-                   Assert.False(f.sdgt5.Checked)
+                   Assert.False(f.m_f075.Checked)
                End Sub)
     End Sub
 
@@ -214,12 +214,12 @@ Public Class CalcTests
                    Assert.True(f.t2.BackColor.Equals(System.Drawing.Color.Red))
                    f.ms1.Row = 1 : f.ms1.Col = 6 : f.ms1.Text = "28"
                    f.Check1.Checked = False
-                   f.ekdid2.PerformClick()
+                   f.m_e2.PerformClick()
                    f.Command3.PerformClick()
                    Dim q = Module1.dq3_3_
                    f.Command3.PerformClick()
                    Assert.Equal(q, Module1.dq3_3_, 6)
-                   f.ekdid1.PerformClick()
+                   f.m_e1.PerformClick()
                End Sub)
     End Sub
 
@@ -296,7 +296,7 @@ Public Class CalcTests
     End Sub
 
     ''' <summary>
-    ''' With Rbt = 10 т/м2 every variant fails the shear check, which counts with jjj ticked: no
+    ''' With Rbt = 10 т/м2 every variant fails the shear check, which counts with m_q_opt ticked: no
     ''' variant passes, the message says so and the typed B comes back.
     ''' </summary>
     <Fact>
@@ -309,12 +309,12 @@ Public Class CalcTests
                    f.t1(8).Text = "1.6"
                    f.t1(16).Text = "2.1"
                    f.Text2(25).Text = "10"
-                   f.jjj.PerformClick()
+                   f.m_q_opt.PerformClick()
                    UI.Dialogs.Clear()
                    f.Command5.PerformClick()
                    Assert.Equal({"Подбор: Ни один вариант в заданных пределах не проходит проверки !"}, UI.Dialogs.ToArray())
                    Assert.Equal("1.6", f.t1(8).Text)
-                   f.jjj.PerformClick()
+                   f.m_q_opt.PerformClick()
                End Sub)
     End Sub
 End Class

@@ -183,7 +183,7 @@ Public Class LicenceTests
                    f.m_papka.PerformClick()
                    f.m_kl_dir.PerformClick()
                    f.spra.PerformClick()
-                   f.dweed.PerformClick()
+                   f.m_sait.PerformClick()
                    f.opr.PerformClick()
                    Assert.Equal({"О программе: Расчет подпорной стены" & vbCrLf & "Версия 3.1.1"}, UI.Dialogs.Skip(n))
                End Sub)

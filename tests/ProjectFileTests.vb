@@ -32,10 +32,10 @@ Public Class ProjectFileTests
                    f.t1(0).Text = "0.45"
                    f.t1(1).Text = "2.7"
                    f.Text20.Text = "0.3"
-                   f.sdgt7.PerformClick()
+                   f.m_f07.PerformClick()
                    f.sem(3).PerformClick()
-                   f.jjj.PerformClick()
-                   Dim jjj = f.jjj.Checked
+                   f.m_q_opt.PerformClick()
+                   Dim m_q_opt = f.m_q_opt.Checked
                    f.m_krep.PerformClick()
                    Dim g = wall.My.MyProject.Forms.grunt
                    g.t1_10.Text = "2"
@@ -50,9 +50,9 @@ Public Class ProjectFileTests
                    f.t1(0).Text = "0.2"
                    f.t1(1).Text = "1.9"
                    f.Text20.Text = "0.9"
-                   f.gt.PerformClick()
+                   f.m_f025.PerformClick()
                    f.sem(1).PerformClick()
-                   f.jjj.PerformClick()
+                   f.m_q_opt.PerformClick()
                    UI.Answers.Enqueue(Nothing)
                    f.o.PerformClick()
                    Assert.Equal("0.2", f.t1(0).Text)
@@ -60,9 +60,9 @@ Public Class ProjectFileTests
                    UI.Answers.Enqueue(first)
                    f.o.PerformClick()
                    Assert.Equal({"0.45", "2.7", "0.3"}, {f.t1(0).Text, f.t1(1).Text, f.Text20.Text})
-                   Assert.True(f.sdgt7.Checked AndAlso Not f.sdgt6.Checked AndAlso Not f.sdgt5.Checked AndAlso Not f.gt.Checked)
+                   Assert.True(f.m_f07.Checked AndAlso Not f.m_f065.Checked AndAlso Not f.m_f075.Checked AndAlso Not f.m_f025.Checked)
                    Assert.True(f.sem(3).Checked AndAlso Not f.sem(1).Checked)
-                   Assert.Equal(jjj, f.jjj.Checked)
+                   Assert.Equal(m_q_opt, f.m_q_opt.Checked)
                    Assert.Equal("Песок", g.dgv1.Item(1, 0).Value)
 
                    UI.Answers.Enqueue(second)

@@ -40,16 +40,16 @@ Public Class ReinforcementTests
             f.ms1.Text = row(i)
         Next
         f.Check1.Checked = True
-        For Each item In {f.stgl1, f.ekdid1, f.yybb1, f.m_geotegh2, f.sem(1), f.lin2}
+        For Each item In {f.stgl1, f.m_e1, f.m_yc1, f.m_geotegh2, f.sem(1), f.lin2}
             item.PerformClick()
         Next
         If Not f.m_bok_pos.Checked Then f.m_bok_pos.PerformClick()
-        If Not f.rferfr.Checked Then f.rferfr.PerformClick()
-        If Not f.eewf.Checked Then f.eewf.PerformClick()
-        If f.edwed.Checked Then f.edwed.PerformClick()
-        If f.jjj.Checked Then f.jjj.PerformClick()
-        f.fvgg.Text = "2.5 - Удельный вес бетона, т/м3"
-        f.kprklkf.Text = "1.2 - Коэффициент привидения расчетных нагрузок к нормативным"
+        If Not f.m_otpor.Checked Then f.m_otpor.PerformClick()
+        If Not f.m_oprokid.Checked Then f.m_oprokid.PerformClick()
+        If f.m_bez_ml.Checked Then f.m_bez_ml.PerformClick()
+        If f.m_q_opt.Checked Then f.m_q_opt.PerformClick()
+        f.m_ves_betona.Text = "2.5 - Удельный вес бетона, т/м3"
+        f.m_kf_nagr.Text = "1.2 - Коэффициент привидения расчетных нагрузок к нормативным"
         f.Command2.PerformClick()
         f.Combo1.SelectedIndex = 2
         f.Combo2.SelectedIndex = 1
@@ -76,13 +76,13 @@ Public Class ReinforcementTests
                    Dim part = t.Substring(s1, t.IndexOf("Сетка S2", s1) - s1)
                    Assert.True(part.Contains("Требуемая площадь") Or part.Contains("нет расчетного усилия"), part)
 
-                   ' The crack check (edee) with a long-lasting limit of 0.1 mm (mksewji): a 0.15 m
+                   ' The crack check (m_tr_raschet) with a long-lasting limit of 0.1 mm (m_shirina_prod): a 0.15 m
                    ' stem cracks (S2, bars from Combo4), its widths grow with the bars from 10 to
                    ' 12 mm and pass the limit; the 0.4 m slab (S3) stays below Mcrc.
                    f.Check1.Checked = False
-                   f.edee.PerformClick()
+                   f.m_tr_raschet.PerformClick()
                    UI.Answers.Enqueue("0.1")
-                   f.mksewji.PerformClick()
+                   f.m_shirina_prod.PerformClick()
                    f.t1(0).Text = "0.15"
                    Dim widths As New List(Of Double)
                    For Each i In {0, 1}
@@ -99,7 +99,7 @@ Public Class ReinforcementTests
                    part = t.Substring(s3, t.IndexOf("Сетка S4", s3) - s3)
                    Assert.Contains("(М < Mcrc)", part)
                    Assert.DoesNotContain("acrc", part)
-                   f.edee.PerformClick()
+                   f.m_tr_raschet.PerformClick()
                    f.Command7.PerformClick()
                    Assert.False(f.Frame3.Visible)
                End Sub)

@@ -12,8 +12,8 @@ Public Class StartTests
                    Dim f = wall.My.MyProject.Forms.Form1
                    f.Show()
                    Assert.True(UI.PumpUntil(Function() f.Frame1.Enabled AndAlso f.Frame2.Enabled AndAlso f.m_raschet.Visible, 15))
-                   Assert.True(f.f.Visible AndAlso f.erfr.Visible AndAlso f.jjj1.Visible AndAlso f.spra1.Visible AndAlso f.opr.Available)
-                   Assert.True(f.dfcfg.Visible AndAlso f.reff.Visible AndAlso f.edewd.Visible AndAlso f.eded.Visible AndAlso f.grtgrt.Visible)
+                   Assert.True(f.f.Visible AndAlso f.m_trenie.Visible AndAlso f.m_dop.Visible AndAlso f.spra1.Visible AndAlso f.opr.Available)
+                   Assert.True(f.m_tr.Visible AndAlso f.m_yc.Visible AndAlso f.m_yn.Visible AndAlso f.m_seism.Visible AndAlso f.m_sdvig.Visible)
                    Assert.True(f.kl.Visible)
                    Assert.Equal("Ключ", f.kl.Text)
 

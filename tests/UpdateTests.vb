@@ -2,7 +2,7 @@ Imports System.Configuration
 Imports System.Net
 Imports wall
 
-''' <summary>Help ▸ check for updates (wefer) against a list served on this machine.</summary>
+''' <summary>Help ▸ check for updates (m_obnov) against a list served on this machine.</summary>
 Public Class UpdateTests
     ' Serves the files on 127.0.0.1 at a free port (no server when files is Nothing) and points the
     ' program's update address there while the body runs.
@@ -67,7 +67,7 @@ Public Class UpdateTests
     <Fact>
     Public Sub SameVersionIsCurrent()
         WithServer(List("3,1,1"), Sub()
-                                      wall.My.MyProject.Forms.Form1.wefer.PerformClick()
+                                      wall.My.MyProject.Forms.Form1.m_obnov.PerformClick()
                                       Assert.Contains("Обновление программы: Текущая версия программы является самой последней.", UI.Dialogs)
                                   End Sub)
     End Sub
@@ -82,7 +82,7 @@ Public Class UpdateTests
                               Dim s_new = stempdir_ & "new"
                               ' The boxes get their first buttons: OK, then Yes (download).
                               Try
-                                  wall.My.MyProject.Forms.Form1.wefer.PerformClick()
+                                  wall.My.MyProject.Forms.Form1.m_obnov.PerformClick()
                                   Assert.Equal("new readme", File.ReadAllText(Path.Combine(s_new, "readme.txt")))
                                   Assert.Equal("new history", File.ReadAllText(Path.Combine(s_new, "history.txt")))
                               Finally
@@ -95,7 +95,7 @@ Public Class UpdateTests
     <Fact>
     Public Sub NoServerNoList()
         WithServer(Nothing, Sub()
-                                wall.My.MyProject.Forms.Form1.wefer.PerformClick()
+                                wall.My.MyProject.Forms.Form1.m_obnov.PerformClick()
                                 Assert.Contains("Проверка обновлений: Не получен список обновлений.", UI.Dialogs)
                             End Sub)
     End Sub

@@ -21,7 +21,7 @@
 '   acrc = φ1·φ2·φ3·ψs·σs/Es·ls, φ2 = 0.5, φ3 = 1, ψs = 1 - 0.8·Mcrc/M, ls = 0.5·Abt/As·ds within
 '   10ds..40ds and 10..40 cm (Abt half the section): long-lasting acrc(M(long), φ1 = 1.4), short
 '   acrc(M(II), 1) - acrc(M(long), 1) + the long-lasting one, each answered as its share of the
-'   caller's limit (short: mksewji1, long: mksewji) after "Acrc:". The bar diameter ds of a mesh
+'   caller's limit (short: m_shirina_nepr, long: m_shirina_prod) after "Acrc:". The bar diameter ds of a mesh
 '   is its combo's index (idxA) in the list 10..40 mm.
 ' Answered plainly: no axial force in the wall (N ratio 0); fields the readers skip carry the
 ' section's own intermediate figures. The reports Form3 loads (sys$$$s2..s5.rrr for meshes
