@@ -109,9 +109,9 @@ Partial Class Form1
         Me.m_geotegh2 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_geotegh3 = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator
-        Me.llmm1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.llmm2 = New System.Windows.Forms.ToolStripMenuItem
-        Me.llmm3 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yn12 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yn115 = New System.Windows.Forms.ToolStripMenuItem
+        Me.m_yn11 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_trenie = New System.Windows.Forms.ToolStripMenuItem
         Me.m_f025 = New System.Windows.Forms.ToolStripMenuItem
         Me.m_f03 = New System.Windows.Forms.ToolStripMenuItem
@@ -473,13 +473,13 @@ Partial Class Form1
         Me.m_geotegh3.Name = "m_geotegh3"
         Me.m_geotegh3.Text = "γn = 1.2"
         Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
-        Me.llmm1.Name = "llmm1"
-        Me.llmm1.Text = "γn = 1.2"
-        Me.llmm2.Name = "llmm2"
-        Me.llmm2.Text = "γn = 1.15"
-        Me.llmm3.Name = "llmm3"
-        Me.llmm3.Text = "γn = 1.1"
-        Me.m_yn.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_geotegh1, Me.m_geotegh2, Me.m_geotegh3, Me.ToolStripSeparator8, Me.llmm1, Me.llmm2, Me.llmm3})
+        Me.m_yn12.Name = "m_yn12"
+        Me.m_yn12.Text = "γn = 1.2"
+        Me.m_yn115.Name = "m_yn115"
+        Me.m_yn115.Text = "γn = 1.15"
+        Me.m_yn11.Name = "m_yn11"
+        Me.m_yn11.Text = "γn = 1.1"
+        Me.m_yn.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_geotegh1, Me.m_geotegh2, Me.m_geotegh3, Me.ToolStripSeparator8, Me.m_yn12, Me.m_yn115, Me.m_yn11})
         Me.m_trenie.Name = "m_trenie"
         Me.m_trenie.Text = "Коэффициент трения"
         Me.m_f025.Name = "m_f025"
@@ -1524,7 +1524,7 @@ Partial Class Form1
         Me.lin2.Checked = True
         Me.m_yc1.Checked = True
         Me.m_geotegh2.Checked = True
-        Me.llmm2.Checked = True
+        Me.m_yn115.Checked = True
         Me.m_trenie.Enabled = False
         Me._sem_1.Checked = True
         Me.m_e1.Checked = True
@@ -1533,9 +1533,9 @@ Partial Class Form1
         Me.erer.Checked = True
         Me.m_bok_pos.Checked = True
         Me.m_sp1.Checked = True
-        Me.llmm1.Visible = False
-        Me.llmm2.Visible = False
-        Me.llmm3.Visible = False
+        Me.m_yn12.Visible = False
+        Me.m_yn115.Visible = False
+        Me.m_yn11.Visible = False
         Me.f.Visible = False
         Me.m_trenie.Visible = False
         Me.m_dop.Visible = False

@@ -233,15 +233,15 @@ Partial Friend Class Form1
 		Me.m_yc5.Checked = sa
 
 		Input(1, sa)
-        Me.llmm1.Checked = sa
+        Me.m_yn12.Checked = sa
         Me.m_geotegh3.Checked = sa
 
         Input(1, sa)
-        Me.llmm2.Checked = sa
+        Me.m_yn115.Checked = sa
         Me.m_geotegh2.Checked = sa
 
         Input(1, sa)
-        Me.llmm3.Checked = sa
+        Me.m_yn11.Checked = sa
         Me.m_geotegh1.Checked = sa
 
         Input(1, sa)
@@ -554,13 +554,13 @@ Partial Friend Class Form1
         Next n
 
         Input(1, sa)
-        grunt.llmm1_.Checked = sa
+        grunt.m_yn12_.Checked = sa
 
         Input(1, sa)
-        grunt.llmm2_.Checked = sa
+        grunt.m_yn115_.Checked = sa
 
         Input(1, sa)
-        grunt.llmm3_.Checked = sa
+        grunt.m_yn11_.Checked = sa
 
         Input(1, sa)
         grunt.stgl_.Checked = sa
@@ -778,7 +778,7 @@ Partial Friend Class Form1
         Input(1, sa)
         grunt.TextBox17.BackColor = System.Drawing.ColorTranslator.FromOle(sa)
 
-        ' These values override the ones set together with llmm1 to llmm3 above.
+        ' These values override the ones set together with m_yn12 to m_yn11 above.
         Input(1, sa)
         m_geotegh1.Checked = sa
         Input(1, sa)

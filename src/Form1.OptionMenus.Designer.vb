@@ -22,9 +22,9 @@ Partial Class Form1
     Public WithEvents m_yc5 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_yc6 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_yc As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents llmm1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents llmm2 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents llmm3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn12 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn115 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn11 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_yn As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_f025 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_f03 As System.Windows.Forms.ToolStripMenuItem

@@ -357,26 +357,26 @@ Partial Friend Class Form1
         End If
     End Sub
 
-    ''' <summary>γn, one of three: llmm1, llmm2, llmm3 stand for m_geotegh3, m_geotegh2,
+    ''' <summary>γn, one of three: m_yn12, m_yn115, m_yn11 stand for m_geotegh3, m_geotegh2,
     ''' m_geotegh1, as o_Click maps them.</summary>
-    Public Sub llmm1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles llmm1.Click
-        llmm1.Checked = True
-        llmm2.Checked = False
-        llmm3.Checked = False
+    Public Sub m_yn12_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yn12.Click
+        m_yn12.Checked = True
+        m_yn115.Checked = False
+        m_yn11.Checked = False
         m_geotegh3_Click(eventSender, eventArgs)
     End Sub
 
-    Public Sub llmm2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles llmm2.Click
-        llmm2.Checked = True
-        llmm1.Checked = False
-        llmm3.Checked = False
+    Public Sub m_yn115_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yn115.Click
+        m_yn115.Checked = True
+        m_yn12.Checked = False
+        m_yn11.Checked = False
         m_geotegh2_Click(eventSender, eventArgs)
     End Sub
 
-    Public Sub llmm3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles llmm3.Click
-        llmm3.Checked = True
-        llmm1.Checked = False
-        llmm2.Checked = False
+    Public Sub m_yn11_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_yn11.Click
+        m_yn11.Checked = True
+        m_yn12.Checked = False
+        m_yn115.Checked = False
         m_geotegh1_Click(eventSender, eventArgs)
     End Sub
 
@@ -407,8 +407,8 @@ Partial Friend Class Form1
         sys9 = sys8
     End Sub
 
-    ''' <summary>Value items (twins in grunt.4.vb): an input box, the number leading the caption,
-    ''' where raschet and the 1.rms file read it with Val.</summary>
+    ''' <summary>Value items (twins in grunt.ResultsAndCatalogue.vb): an input box, the number
+    ''' leading the caption, where raschet and the 1.rms file read it with Val.</summary>
     Private Sub m_shirina_nepr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_shirina_nepr.Click
         Dim s As String, k As Short
         s = InputBox("Введите значение МАХ допустимой ширины непродолжительного раскрытия трещины, мм", "Трещины", "")

@@ -150,9 +150,9 @@ Partial Friend Class Form1
 		WriteLine(1, m_yc3.Checked)
 		WriteLine(1, m_yc4.Checked)
 		WriteLine(1, m_yc5.Checked)
-		WriteLine(1, llmm1.Checked)
-		WriteLine(1, llmm2.Checked)
-		WriteLine(1, llmm3.Checked)
+		WriteLine(1, m_yn12.Checked)
+		WriteLine(1, m_yn115.Checked)
+		WriteLine(1, m_yn11.Checked)
 		WriteLine(1, m_f075.Checked)
 		WriteLine(1, m_yc6.Checked)
 		
@@ -311,9 +311,9 @@ Partial Friend Class Form1
 		Next
 		
 		
-		WriteLine(1, grunt.llmm1_.Checked)
-		WriteLine(1, grunt.llmm2_.Checked)
-		WriteLine(1, grunt.llmm3_.Checked)
+		WriteLine(1, grunt.m_yn12_.Checked)
+		WriteLine(1, grunt.m_yn115_.Checked)
+		WriteLine(1, grunt.m_yn11_.Checked)
 		
 		WriteLine(1, grunt.stgl_.Checked)
 		WriteLine(1, grunt.stgl1_.Checked)

@@ -32,14 +32,14 @@ Partial Class grunt
     Public WithEvents TextBox2 As System.Windows.Forms.TextBox
     Public WithEvents Command14 As System.Windows.Forms.Button
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
-    Public WithEvents grtgrt As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_bok As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents m_bok_pos1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents m_bok_sp1 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_yn As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents llmm1_ As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents llmm2_ As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents llmm3_ As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents jjj1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn12_ As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn115_ As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_yn11_ As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_stena As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents stgl_ As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents stgl1_ As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_seism As System.Windows.Forms.ToolStripMenuItem
@@ -227,14 +227,14 @@ Partial Class grunt
         Me.Label27 = New System.Windows.Forms.Label()
         Me.TextBox17 = New System.Windows.Forms.TextBox()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
-        Me.grtgrt = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_bok = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_bok_pos1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_bok_sp1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_yn = New System.Windows.Forms.ToolStripMenuItem()
-        Me.llmm1_ = New System.Windows.Forms.ToolStripMenuItem()
-        Me.llmm2_ = New System.Windows.Forms.ToolStripMenuItem()
-        Me.llmm3_ = New System.Windows.Forms.ToolStripMenuItem()
-        Me.jjj1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_yn12_ = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_yn115_ = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_yn11_ = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_stena = New System.Windows.Forms.ToolStripMenuItem()
         Me.stgl_ = New System.Windows.Forms.ToolStripMenuItem()
         Me.stgl1_ = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_seism = New System.Windows.Forms.ToolStripMenuItem()
@@ -245,7 +245,7 @@ Partial Class grunt
         Me.m_tr = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_shirina_nepr = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_shirina_prod = New System.Windows.Forms.ToolStripMenuItem()
-        Me.dafbgf = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_kf_nagr = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_udel = New System.Windows.Forms.ToolStripMenuItem()
@@ -262,19 +262,19 @@ Partial Class grunt
         Me.Column12 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
-        Me.grtgrt.Text = "Боковое давление"
-        Me.grtgrt.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_bok_pos1, Me.m_bok_sp1})
+        Me.m_bok.Text = "Боковое давление"
+        Me.m_bok.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_bok_pos1, Me.m_bok_sp1})
         Me.m_bok_pos1.Text = "(формула 4)"
         Me.m_bok_pos1.Checked = True
         Me.m_bok_sp1.Text = "(формула П.4 СП101.13330.2023)"
         Me.m_yn.Text = "Уровень ответственности"
-        Me.m_yn.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.llmm1_, Me.llmm2_, Me.llmm3_})
-        Me.llmm1_.Text = "Повышенный"
-        Me.llmm2_.Text = "Нормальный"
-        Me.llmm2_.Checked = True
-        Me.llmm3_.Text = "Пониженный"
-        Me.jjj1.Text = "Стена"
-        Me.jjj1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.stgl_, Me.stgl1_})
+        Me.m_yn.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_yn12_, Me.m_yn115_, Me.m_yn11_})
+        Me.m_yn12_.Text = "Повышенный"
+        Me.m_yn115_.Text = "Нормальный"
+        Me.m_yn115_.Checked = True
+        Me.m_yn11_.Text = "Пониженный"
+        Me.m_stena.Text = "Стена"
+        Me.m_stena.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.stgl_, Me.stgl1_})
         Me.stgl_.Text = "Гладкая стена (б=0)"
         Me.stgl_.Checked = True
         Me.stgl1_.Text = "Шероховатая стена (б=Ф/2)"
@@ -286,12 +286,12 @@ Partial Class grunt
         Me._sem3.Text = "8 баллов"
         Me._sem4.Text = "9 баллов"
         Me.m_tr.Text = "Трещины"
-        Me.m_tr.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_shirina_nepr, Me.m_shirina_prod, Me.dafbgf, Me.m_kf_nagr, Me.ToolStripSeparator1, Me.m_udel})
+        Me.m_tr.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_shirina_nepr, Me.m_shirina_prod, Me.ToolStripSeparator2, Me.m_kf_nagr, Me.ToolStripSeparator1, Me.m_udel})
         Me.m_shirina_nepr.Text = "0.4 (мм) - Допустимая ширина непродолжительного раскрытия"
         Me.m_shirina_prod.Text = "0.3 (мм) - Допустимая ширина продолжительного раскрытия"
         Me.m_kf_nagr.Text = "1.15 - Коэффициент привидения расчетных нагрузок к нормативным"
         Me.m_udel.Text = "Учитывать удерживающую способность"
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.grtgrt, Me.m_yn, Me.jjj1, Me.m_seism, Me.m_tr})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_bok, Me.m_yn, Me.m_stena, Me.m_seism, Me.m_tr})
         Me.Tab1.SetBounds(0, 24, 1000, 650)
         Me.Controls.Add(Me.Tab1)
         Me.TabPage1.Text = "Расчет заделки"

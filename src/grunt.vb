@@ -7,7 +7,7 @@ Partial Public Class grunt
     Public WithEvents Check2 As System.Windows.Forms.CheckBox
     Public WithEvents m_shirina_nepr As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents m_shirina_prod As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents dafbgf As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Public WithEvents m_kf_nagr As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents Timer1 As System.Windows.Forms.Timer
     Public WithEvents CheckBox2 As System.Windows.Forms.CheckBox

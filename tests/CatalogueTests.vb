@@ -30,7 +30,7 @@ Public Class CatalogueTests
                        g.Tab1.SelectedIndex = 2
                        body(g)
                    Finally
-                       g.RadioButton6.Checked = True : g.llmm2_.PerformClick()
+                       g.RadioButton6.Checked = True : g.m_yn115_.PerformClick()
                        g.Close()
                        wall.My.MyProject.Forms.Form3.Hide()
                        f1.kl.Visible = kl
@@ -165,7 +165,7 @@ Public Class CatalogueTests
                        g.Button7.PerformClick()
                        g.ComboBox1.SelectedIndex = 3
                        g.DBGrid2.CurrentCell = g.DBGrid2(0, RowOf(g, "Л5"))
-                       g.llmm1_.PerformClick()
+                       g.m_yn12_.PerformClick()
                        g.Button8.PerformClick()
                        Assert.Equal(Format(1.1 * M(g) / 0.003 / (305 * 101.9716212978 / 1.025), "0.0##"), g.TextBox12.Text)
                    End Sub)

@@ -1,7 +1,8 @@
 ' Stand-in for balka.exe, the outside reinforcement module (a Windows program that can't be had
 ' here). Form1's Command8 starts it as "balka.exe wall|<work folder>", grunt's Button4 as
 ' "balka.exe svaya_kr|<work folder>"; it reads <work folder>1.rms in the layout of its caller and
-' writes <work folder>1.rmo in the layout that caller's Timer1 reads (Form1.ReinforcementResult.vb, grunt.4.vb).
+' writes <work folder>1.rmo in the layout that caller's Timer1 reads (Form1.ReinforcementResult.vb,
+' grunt.ResultsAndCatalogue.vb).
 ' Each section is computed from its own input by the basic formulas of СП 63.13330 (rectangular
 ' stress block, no compression reinforcement), units kgf and cm:
 ' - wall meshes S1..S5: a rectangular section b × h (b, h in m, cover a in cm): αm = M/(Rb·b·h0²),

@@ -327,22 +327,22 @@ L1:
 		stgl_.Checked = False
 	End Sub
 
-    Public Sub llmm1__Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles llmm1_.Click
-		llmm1_.Checked = True
-		llmm2_.Checked = False
-		llmm3_.Checked = False
+    Public Sub m_yn12__Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles m_yn12_.Click
+		m_yn12_.Checked = True
+		m_yn115_.Checked = False
+		m_yn11_.Checked = False
 	End Sub
 
-    Public Sub llmm2__Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles llmm2_.Click
-		llmm2_.Checked = True
-		llmm1_.Checked = False
-		llmm3_.Checked = False
+    Public Sub m_yn115__Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles m_yn115_.Click
+		m_yn115_.Checked = True
+		m_yn12_.Checked = False
+		m_yn11_.Checked = False
 	End Sub
 
-    Public Sub llmm3__Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles llmm3_.Click
-		llmm3_.Checked = True
-		llmm2_.Checked = False
-		llmm1_.Checked = False
+    Public Sub m_yn11__Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles m_yn11_.Click
+		m_yn11_.Checked = True
+		m_yn115_.Checked = False
+		m_yn12_.Checked = False
 	End Sub
 
     Private Sub m_bok_sp_Click(sender As Object, e As EventArgs)
@@ -361,7 +361,7 @@ L1:
 
     End Sub
 
-    Private Sub llmm1__Click_1(sender As Object, e As EventArgs) Handles llmm1_.Click
+    Private Sub m_yn12__Click_1(sender As Object, e As EventArgs) Handles m_yn12_.Click
 
     End Sub
 

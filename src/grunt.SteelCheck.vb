@@ -120,15 +120,15 @@ Partial Public Class grunt
                 ' the accepted section remains.
                 t2.Text = "{Расчет стального сечения гибкого подпорного сооружения согласно требований СП16.13330.2017 " + Chr(34) + "СТАЛЬНЫЕ КОНСТРУКЦИИ" + Chr(34) + "}" + s13 + s13
                 t2.Text = t2.Text + "Исходные данные:" + s13
-                If llmm1_.Checked = True Then t2.Text = t2.Text + llmm1_.Text + s13
-                If llmm2_.Checked = True Then t2.Text = t2.Text + llmm2_.Text + s13
-                If llmm3_.Checked = True Then t2.Text = t2.Text + llmm3_.Text + s13
+                If m_yn12_.Checked = True Then t2.Text = t2.Text + m_yn12_.Text + s13
+                If m_yn115_.Checked = True Then t2.Text = t2.Text + m_yn115_.Text + s13
+                If m_yn11_.Checked = True Then t2.Text = t2.Text + m_yn11_.Text + s13
             End If
 
             ' kof_f appears in the report as Yn and multiplies every ratio.
-            If llmm1_.Checked = True Then kof_f = 1.1
-            If llmm2_.Checked = True Then kof_f = 1
-            If llmm3_.Checked = True Then kof_f = 0.8
+            If m_yn12_.Checked = True Then kof_f = 1.1
+            If m_yn115_.Checked = True Then kof_f = 1
+            If m_yn11_.Checked = True Then kof_f = 0.8
 
             Dim r2, r3, rv As Single
             Dim W As Single
