@@ -269,9 +269,9 @@ Partial Friend Class Form1
 		
 		Timer1.Enabled = True
 		
-		Form3.rfqerrerfrqe.Enabled = True
-		Form3.erfer.Enabled = True
-		Form3.eifk.Enabled = False
+		Form3.m_stena.Enabled = True
+		Form3.m_armirovanie.Enabled = True
+		Form3.m_raschet_krepi.Enabled = False
 		Exit Sub
 		
 		

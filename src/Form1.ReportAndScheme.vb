@@ -58,9 +58,9 @@ Partial Friend Class Form1
 L0:
         Form3.R1.SelectionStart = 1
         Form3.R1.SelectionLength = 0
-        Form3.rfqerrerfrqe.Enabled = True
-        Form3.erfer.Enabled = True
-        Form3.eifk.Enabled = False
+        Form3.m_stena.Enabled = True
+        Form3.m_armirovanie.Enabled = True
+        Form3.m_raschet_krepi.Enabled = False
 
         On Error GoTo L3
         Form3.R1.SaveFile(stempdir_ & "sys" & "$$$" & ".rrr")

@@ -23,9 +23,9 @@
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents R1 As System.Windows.Forms.RichTextBox
     Public WithEvents Frame1 As System.Windows.Forms.GroupBox
-    Public WithEvents ert As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents dsf As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents ваипаиапи As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents o As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents sohr As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents f As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents shr8 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents shr9 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents shr10 As System.Windows.Forms.ToolStripMenuItem
@@ -33,12 +33,12 @@
     Public WithEvents shr12 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents shr14 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents shr1 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents rfqerrerfrqe As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_stena As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents s1 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents s3 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents s4 As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents s5 As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents erfer As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents m_armirovanie As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
@@ -50,9 +50,9 @@
         Me.Frame1 = New System.Windows.Forms.GroupBox()
         Me.R1 = New System.Windows.Forms.RichTextBox()
         Me.MainMenu1 = New System.Windows.Forms.MenuStrip()
-        Me.ваипаиапи = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ert = New System.Windows.Forms.ToolStripMenuItem()
-        Me.dsf = New System.Windows.Forms.ToolStripMenuItem()
+        Me.f = New System.Windows.Forms.ToolStripMenuItem()
+        Me.o = New System.Windows.Forms.ToolStripMenuItem()
+        Me.sohr = New System.Windows.Forms.ToolStripMenuItem()
         Me.shr1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.shr8 = New System.Windows.Forms.ToolStripMenuItem()
         Me.shr9 = New System.Windows.Forms.ToolStripMenuItem()
@@ -60,17 +60,17 @@
         Me.shr11 = New System.Windows.Forms.ToolStripMenuItem()
         Me.shr12 = New System.Windows.Forms.ToolStripMenuItem()
         Me.shr14 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.rfqerrerfrqe = New System.Windows.Forms.ToolStripMenuItem()
-        Me.erfer = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_stena = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_armirovanie = New System.Windows.Forms.ToolStripMenuItem()
         Me.s1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.s3 = New System.Windows.Forms.ToolStripMenuItem()
         Me.s4 = New System.Windows.Forms.ToolStripMenuItem()
         Me.s5 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.eifk = New System.Windows.Forms.ToolStripMenuItem()
+        Me.m_raschet_krepi = New System.Windows.Forms.ToolStripMenuItem()
         Me.m_krep = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_kr_jb = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ytw56 = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_sv_ndm = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.m_stal = New System.Windows.Forms.ToolStripMenuItem()
@@ -102,30 +102,30 @@
         '
         'MainMenu1
         '
-        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ваипаиапи, Me.shr1, Me.rfqerrerfrqe, Me.erfer, Me.eifk})
+        Me.MainMenu1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.f, Me.shr1, Me.m_stena, Me.m_armirovanie, Me.m_raschet_krepi})
         Me.MainMenu1.Location = New System.Drawing.Point(0, 0)
         Me.MainMenu1.Name = "MainMenu1"
         Me.MainMenu1.Size = New System.Drawing.Size(876, 24)
         Me.MainMenu1.TabIndex = 1
         '
-        'ваипаиапи
+        'f
         '
-        Me.ваипаиапи.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ert, Me.dsf})
-        Me.ваипаиапи.Name = "ваипаиапи"
-        Me.ваипаиапи.Size = New System.Drawing.Size(49, 20)
-        Me.ваипаиапи.Text = "Файл"
+        Me.f.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.o, Me.sohr})
+        Me.f.Name = "f"
+        Me.f.Size = New System.Drawing.Size(49, 20)
+        Me.f.Text = "Файл"
         '
-        'ert
+        'o
         '
-        Me.ert.Name = "ert"
-        Me.ert.Size = New System.Drawing.Size(259, 22)
-        Me.ert.Text = "Открыть отчет системой (*.rtf)"
+        Me.o.Name = "o"
+        Me.o.Size = New System.Drawing.Size(259, 22)
+        Me.o.Text = "Открыть отчет системой (*.rtf)"
         '
-        'dsf
+        'sohr
         '
-        Me.dsf.Name = "dsf"
-        Me.dsf.Size = New System.Drawing.Size(259, 22)
-        Me.dsf.Text = "Сохранить отчет"
+        Me.sohr.Name = "sohr"
+        Me.sohr.Size = New System.Drawing.Size(259, 22)
+        Me.sohr.Text = "Сохранить отчет"
         '
         'shr1
         '
@@ -172,18 +172,18 @@
         Me.shr14.Size = New System.Drawing.Size(139, 22)
         Me.shr14.Text = "14 (высота)"
         '
-        'rfqerrerfrqe
+        'm_stena
         '
-        Me.rfqerrerfrqe.Name = "rfqerrerfrqe"
-        Me.rfqerrerfrqe.Size = New System.Drawing.Size(99, 20)
-        Me.rfqerrerfrqe.Text = "Расчет стены"
+        Me.m_stena.Name = "m_stena"
+        Me.m_stena.Size = New System.Drawing.Size(99, 20)
+        Me.m_stena.Text = "Расчет стены"
         '
-        'erfer
+        'm_armirovanie
         '
-        Me.erfer.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.s1, Me.s3, Me.s4, Me.s5})
-        Me.erfer.Name = "erfer"
-        Me.erfer.Size = New System.Drawing.Size(95, 20)
-        Me.erfer.Text = "Армирование"
+        Me.m_armirovanie.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.s1, Me.s3, Me.s4, Me.s5})
+        Me.m_armirovanie.Name = "m_armirovanie"
+        Me.m_armirovanie.Size = New System.Drawing.Size(95, 20)
+        Me.m_armirovanie.Text = "Армирование"
         '
         's1
         '
@@ -209,12 +209,12 @@
         Me.s5.Size = New System.Drawing.Size(251, 22)
         Me.s5.Text = "Армирование зуба (сетка S5)"
         '
-        'eifk
+        'm_raschet_krepi
         '
-        Me.eifk.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_krep, Me.ToolStripSeparator1, Me.m_kr_jb, Me.ytw56, Me.m_sv_ndm, Me.ToolStripSeparator2, Me.m_stal})
-        Me.eifk.Name = "eifk"
-        Me.eifk.Size = New System.Drawing.Size(96, 20)
-        Me.eifk.Text = "Расчет крепи"
+        Me.m_raschet_krepi.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.m_krep, Me.ToolStripSeparator1, Me.m_kr_jb, Me.ToolStripSeparator3, Me.m_sv_ndm, Me.ToolStripSeparator2, Me.m_stal})
+        Me.m_raschet_krepi.Name = "m_raschet_krepi"
+        Me.m_raschet_krepi.Size = New System.Drawing.Size(96, 20)
+        Me.m_raschet_krepi.Text = "Расчет крепи"
         '
         'm_krep
         '
@@ -233,10 +233,10 @@
         Me.m_kr_jb.Size = New System.Drawing.Size(243, 22)
         Me.m_kr_jb.Text = "Расчет ж/б элемента"
         '
-        'ytw56
+        'ToolStripSeparator3
         '
-        Me.ytw56.Name = "ytw56"
-        Me.ytw56.Size = New System.Drawing.Size(240, 6)
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(240, 6)
         '
         'm_sv_ndm
         '
@@ -281,9 +281,9 @@
 
     End Sub
 #End Region
-    Public WithEvents eifk As ToolStripMenuItem
+    Public WithEvents m_raschet_krepi As ToolStripMenuItem
     Public WithEvents m_kr_jb As ToolStripMenuItem
-    Public WithEvents ytw56 As ToolStripSeparator
+    Public WithEvents ToolStripSeparator3 As ToolStripSeparator
     Public WithEvents m_sv_ndm As ToolStripMenuItem
     Friend WithEvents m_krep As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator

@@ -1,5 +1,5 @@
 Partial Friend Class Form3
-    Public Sub dsf_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dsf.Click
+    Public Sub sohr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles sohr.Click
         On Error GoTo err_
         ' A title of exactly "Отчет" means the main window has no .rps file name, so there is no
         ' report path to save to.
@@ -19,14 +19,14 @@ Partial Friend Class Form3
 err_:
         MsgBox("Не могу сохранить отчет! " & Err.Description, MsgBoxStyle.Critical, "Отчет")
     End Sub
-    Public Sub ert_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ert.Click
+    Public Sub o_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles o.Click
         On Error GoTo err_
         If Me.Text = "Отчет" Then
             Dim ches As Short = MsgBox("Сохраните предварительно расчет !", MsgBoxStyle.Exclamation, "Сохранение отчета")
             Exit Sub
         End If
         If LCase(Microsoft.VisualBasic.Right(Me.Text, 5)) = "rtf )" Then
-            ' The path is taken from the title in the same way as in dsf_Click, so both handlers
+            ' The path is taken from the title in the same way as in sohr_Click, so both handlers
             ' write the same file.
             Dim at As String = Microsoft.VisualBasic.Mid(Me.Text, 10, Microsoft.VisualBasic.Len(Me.Text) - 11)
             ' Saves the current contents first, so the default viewer opens what is shown now
@@ -65,7 +65,7 @@ err_:
     End Sub
     Private Sub Form3_FormClosed(ByVal eventSender As Object, ByVal eventArgs As FormClosedEventArgs) Handles MyBase.FormClosed
     End Sub
-    Public Sub rfqerrerfrqe_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rfqerrerfrqe.Click
+    Public Sub m_stena_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_stena.Click
         On Error GoTo err_
         ' The file name is appended with no separator inserted. LoadFile(String) reads the file as
         ' RTF, so each of these files must hold RTF whatever its extension.
@@ -190,7 +190,7 @@ err_:
         redss()
     End Sub
 
-    Private Sub erfer_Click(sender As Object, e As EventArgs) Handles erfer.Click
+    Private Sub m_armirovanie_Click(sender As Object, e As EventArgs) Handles m_armirovanie.Click
 
     End Sub
 
@@ -210,7 +210,7 @@ err_:
 
     End Sub
 
-    Private Sub erkr0_Click_1(sender As Object, e As EventArgs) Handles m_kr_jb.Click
+    Private Sub m_kr_jb_Click(sender As Object, e As EventArgs) Handles m_kr_jb.Click
         ' Unlike the other loaders, this one makes the box visible before loading.
         R1.Visible = True
         On Error GoTo err_
@@ -259,10 +259,10 @@ err_:
     End Sub
 
     Private Sub Form3_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Clears the text before closing. Focus then returns to grunt when eifk is enabled,
+        ' Clears the text before closing. Focus then returns to grunt when m_raschet_krepi is enabled,
         ' otherwise to Form1.
         R1.Text = ""
-        If eifk.Enabled = True Then
+        If m_raschet_krepi.Enabled = True Then
             grunt.Activate()
         Else : Form1.Activate()
         End If

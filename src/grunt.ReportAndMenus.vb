@@ -154,9 +154,9 @@ L0:
         Form_kr.Option1.Checked = bpr
         Form3.R1.SelectionStart = 1
         Form3.R1.SelectionLength = 0
-        Form3.rfqerrerfrqe.Enabled = False
-		Form3.erfer.Enabled = False
-		Form3.eifk.Enabled = True
+        Form3.m_stena.Enabled = False
+		Form3.m_armirovanie.Enabled = False
+		Form3.m_raschet_krepi.Enabled = True
 		Form3.m_krep.Enabled = True
 		Form3.m_kr_jb.Enabled = False
 		Form3.m_sv_ndm.Enabled = False

@@ -322,9 +322,9 @@ Partial Public Class grunt
         End If
 
         If Check2.Checked = True Then
-            Form3.rfqerrerfrqe.Enabled = False
-            Form3.erfer.Enabled = False
-            Form3.eifk.Enabled = True
+            Form3.m_stena.Enabled = False
+            Form3.m_armirovanie.Enabled = False
+            Form3.m_raschet_krepi.Enabled = True
             Form3.m_krep.Enabled = False
             Form3.m_kr_jb.Enabled = True
             Form3.m_sv_ndm.Enabled = True

@@ -603,9 +603,9 @@ Partial Public Class grunt
         ' Without CheckBox5 no report is shown or saved.
         If CheckBox5.Checked = False Then Exit Sub
 
-        Form3.rfqerrerfrqe.Enabled = False
-        Form3.erfer.Enabled = False
-        Form3.eifk.Enabled = True
+        Form3.m_stena.Enabled = False
+        Form3.m_armirovanie.Enabled = False
+        Form3.m_raschet_krepi.Enabled = True
         Form3.m_krep.Enabled = False
         Form3.m_kr_jb.Enabled = False
         Form3.m_sv_ndm.Enabled = False

@@ -97,7 +97,7 @@ Public Class ReportTests
         UI.Run(Sub()
                    Dim f3 = Report()
                    Assert.True(f3.Visible)
-                   Assert.False(f3.eifk.Enabled)
+                   Assert.False(f3.m_raschet_krepi.Enabled)
                    Dim r = f3.R1
                    Assert.Contains("Рис.3 Схема нагрузок на стену по I группе ПС", r.Text)
                    Assert.Equal("Bold/Black", Style(r, "{Расчет"))
@@ -108,7 +108,7 @@ Public Class ReportTests
                    Dim rrr = Module1.stempdir_ & "sys$$$.rrr"
                    Assert.True(File.Exists(rrr))
                    r.Text = ""
-                   f3.rfqerrerfrqe.PerformClick()
+                   f3.m_stena.PerformClick()
                    ' Mono writes the .rrr as plain text with "?" for Cyrillic; the rest comes back.
                    Assert.Contains("*** ", r.Text)
                    Assert.Equal("Расчет стены", f3.Frame1.Text)
@@ -151,7 +151,7 @@ Public Class ReportTests
                    f.sohrk.PerformClick()
                    Dim f3 = Report()
                    Assert.Equal("Отчеты ( " & rtf & " )", f3.Text)
-                   f3.dsf.PerformClick()
+                   f3.sohr.PerformClick()
                    Assert.True(UI.PumpUntil(Function() UI.Dialogs.LastOrDefault() = "Сохранение отчета: Отчет сохранен !", 3))
                    Assert.True(File.Exists(rtf))
                    f3.Close()
