@@ -46,9 +46,10 @@ err_:
         Dim ff As String = Form1.Text
         If LCase(Microsoft.VisualBasic.Right(Form1.Text, 5)) = "rps )" Then
             ' Builds the title from the main window's title when it ends in "rps )". Mid from
-            ' character 33 drops the first 32 characters (of the 36-character prefix that
-            ' Form1.OpenProject and Form1.SaveProject write, "ы ( " stays), and the length Len - 37 also drops the
-            ' trailing "rps )", which is then replaced by "rtf )": "Отчеты ( <path>.rtf )".
+            ' character 33 drops the first 32 characters (of the 36-character prefix that Open
+            ' and Save in Form1.OpenProject and Form1.SaveProject write, "ы ( " stays), and the
+            ' length Len - 37 also drops the trailing "rps )", which is then replaced by "rtf )":
+            ' "Отчеты ( <path>.rtf )".
             Me.Text = "Отчет" & Microsoft.VisualBasic.Mid(Form1.Text, 33, Microsoft.VisualBasic.Len(Form1.Text) - 37) & "rtf )"
         Else
             Me.Text = "Отчет"
@@ -259,8 +260,8 @@ err_:
     End Sub
 
     Private Sub Form3_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Clears the text before closing. Focus then returns to grunt when m_raschet_krepi is enabled,
-        ' otherwise to Form1.
+        ' Clears the text before closing. Focus then returns to grunt when m_raschet_krepi is
+        ' enabled, otherwise to Form1.
         R1.Text = ""
         If m_raschet_krepi.Enabled = True Then
             grunt.Activate()
