@@ -12,6 +12,7 @@ Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Security.Cryptography
 Imports System.Drawing.Imaging
 Imports Microsoft.Win32
+Imports System.Net.NetworkInformation
 
 
 Partial Friend Class Form1
@@ -216,7 +217,7 @@ Partial Friend Class Form1
     End Sub
 
     Private Sub obnov()
-        Dim objLocalComputer As NetworkInformation = NetworkInformation.LocalComputer
+        Dim objLocalComputer As IPGlobalProperties = IPGlobalProperties.GetIPGlobalProperties()
 
         On Error GoTo 1
         File1.Path = stempdir_ & "new"
