@@ -196,11 +196,17 @@ Partial Class grunt
 
     ''' <summary>Runs one of Form1's deferred actions (1 save, 2 restore, 3 raschet) and waits for it.</summary>
     Private Sub krepy(ByVal i As Short)
+        ' Form1 is disabled while grunt shows (m_krep_Click), and through a disabled form every
+        ' control reads as disabled: the action runs with Form1 enabled, so the save keeps the
+        ' controls' own Enabled.
+        Dim en As Boolean = Form1.Enabled
+        Form1.Enabled = True
         i_krepy = i
         Form1.Timer14.Enabled = True
         Do While i_krepy <> 0
             Application.DoEvents()
         Loop
+        Form1.Enabled = en
     End Sub
 
     Private Function cell(ByVal c As Integer, ByVal r As Integer) As String

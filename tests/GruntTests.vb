@@ -22,6 +22,9 @@ Public Class GruntTests
         Assert.True(UI.PumpUntil(Function() F1.Frame1.Enabled AndAlso F1.m_raschet.Visible, 15))
         kl = F1.kl.Visible
         F1.kl.Visible = False
+        ' Sliding by friction (lin1) and no backfill slope: the tooth, friction and Q2 inputs are enabled.
+        F1.lin1.PerformClick()
+        F1.Check3.Checked = False
         F1.m_krep.PerformClick()
         UI.PumpUntil(Function() G.Visible, 2)
         G.t1_10.Text = "2"
@@ -81,6 +84,9 @@ Public Class GruntTests
                        G.Command3.PerformClick()
                        Assert.Equal("Bold/Blue", ReportTests.Style(wall.My.MyProject.Forms.Form3.R1, "*** Расчет ***"))
                        Assert.True(G.Visible And F1.Visible)
+                       ' Form1's inputs, saved and restored around the passes, are as before grunt.
+                       G.Close()
+                       Assert.True(F1.Check2.Enabled And F1.m_trenie.Enabled And F1.Combo3.Enabled)
                    Finally
                        CloseAll()
                    End Try
