@@ -24,7 +24,10 @@ Partial Friend Class Form1
         Next
 
         ' Mono keeps the old formatting when the same text is set again (Windows replaces it), and
-        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first.
+        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first. Mono also fails to
+        ' replace the text while the focused box holds a selection of several lines: the selection
+        ' is dropped first.
+        Form3.R1.Select(0, 0)
         Form3.R1.Clear()
         Form3.R1.Text = t2.Text
         Form3.R1.Refresh()

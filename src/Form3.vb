@@ -69,7 +69,10 @@ err_:
     Public Sub m_stena_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles m_stena.Click
         On Error GoTo err_
         ' The file name is appended with no separator inserted. LoadFile(String) reads the file as
-        ' RTF, so each of these files must hold RTF whatever its extension.
+        ' RTF, so each of these files must hold RTF whatever its extension. Mono fails to replace the
+        ' text while the focused box holds a selection of several lines (Windows does not): the
+        ' selection is dropped first, here and wherever the text is replaced.
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys$$$.rrr")
         Frame1.Text = "Расчет стены"
 
@@ -80,6 +83,7 @@ err_:
 
     Public Sub s1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles s1.Click
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys$$$s2.rrr")
         Frame1.Text = "Сетка S2"
 
@@ -89,6 +93,7 @@ err_:
     End Sub
     Public Sub s3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles s3.Click
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys$$$s3.rrr")
         Frame1.Text = "Сетка S3"
 
@@ -98,6 +103,7 @@ err_:
     End Sub
     Public Sub s4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles s4.Click
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys$$$s4.rrr")
         Frame1.Text = "Сетка S4"
 
@@ -107,6 +113,7 @@ err_:
     End Sub
     Public Sub s5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles s5.Click
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys$$$s5.rrr")
         Frame1.Text = "Сетка S5"
 
@@ -215,6 +222,7 @@ err_:
         ' Unlike the other loaders, this one makes the box visible before loading.
         R1.Visible = True
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sysvamax.rrr")
 
         Frame1.Text = "Расчет ж/б элемента крепи"
@@ -227,6 +235,7 @@ err_:
     Private Sub m_sv_ndm_Click_1(sender As Object, e As EventArgs) Handles m_sv_ndm.Click
         R1.Visible = True
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "ndmax_sv_sys$$$.rtf")
 
         Frame1.Text = "Расчет ж/б элемента крепи по НДМ"
@@ -238,6 +247,7 @@ err_:
 
     Private Sub m_krep_Click(sender As Object, e As EventArgs) Handles m_krep.Click
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys1$$$.rrr")
 
         Frame1.Text = "Расчет заделки"
@@ -250,6 +260,7 @@ err_:
 
     Private Sub m_stal_Click(sender As Object, e As EventArgs) Handles m_stal.Click
         On Error GoTo err_
+        R1.Select(0, 0)
         R1.LoadFile(Form1.Text1(0).Text & "sys2$$$.rrr")
 
         Frame1.Text = "Расчет cтального элемента"
@@ -260,8 +271,9 @@ err_:
     End Sub
 
     Private Sub Form3_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Clears the text before closing. Focus then returns to grunt when m_raschet_krepi is
-        ' enabled, otherwise to Form1.
+        ' Clears the text, its selection dropped first (see m_stena_Click), before closing. Focus
+        ' then returns to grunt when m_raschet_krepi is enabled, otherwise to Form1.
+        R1.Select(0, 0)
         R1.Text = ""
         If m_raschet_krepi.Enabled = True Then
             grunt.Activate()

@@ -611,7 +611,10 @@ Partial Public Class grunt
         Form3.m_sv_ndm.Enabled = False
         Form3.m_stal.Enabled = True
         ' Mono keeps the old formatting when the same text is set again (Windows replaces it), and
-        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first.
+        ' SelectionFont is then Nothing for mixed fonts: the box is emptied first. Mono also fails to
+        ' replace the text while the focused box holds a selection of several lines: the selection
+        ' is dropped first.
+        Form3.R1.Select(0, 0)
         Form3.R1.Clear()
         Form3.R1.Text = t2.Text
         Form3.R1.Refresh()

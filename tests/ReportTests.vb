@@ -92,6 +92,17 @@ Public Class ReportTests
         Return r.SelectionFont.Style.ToString() & "/" & r.SelectionColor.Name
     End Function
 
+    ''' <summary>Selects several lines of the report as a user does: a click into the text, then
+    ''' the keys.</summary>
+    Private Shared Sub KeySelect(ByVal f3 As Form3, ByVal keys As String)
+        f3.Activate()
+        Assert.True(UI.PumpUntil(Function() Form.ActiveForm Is f3, 5))
+        f3.R1.Focus()
+        SendKeys.SendWait(keys)
+        Dim r = f3.R1
+        Assert.True(r.GetLineFromCharIndex(r.SelectionStart + r.SelectionLength) > r.GetLineFromCharIndex(r.SelectionStart))
+    End Sub
+
     <Fact>
     Public Sub ReportShowsTheCalculationAndReloads()
         UI.Run(Sub()
@@ -119,7 +130,19 @@ Public Class ReportTests
                    Assert.True(f3.Visible)
                    Assert.Equal("Bold/Blue", Style(f3.R1, "*** Расчет ***"))
                    Assert.True(wall.My.MyProject.Forms.Form1.Visible)
+                   ' With lines selected by keyboard (upwards from the end, or all), a new report
+                   ' replaces the text, a sheet loads and the window closes.
+                   KeySelect(f3, "^{END}+{UP}+{UP}+{UP}")
+                   wall.My.MyProject.Forms.Form1.Command1.PerformClick()
+                   Assert.Equal("Bold/Blue", Style(f3.R1, "*** Расчет ***"))
+                   KeySelect(f3, "^a")
+                   UI.Dialogs.Clear()
+                   f3.m_stena.PerformClick()
+                   Assert.Empty(UI.Dialogs)
+                   KeySelect(f3, "^a")
                    f3.Close()
+                   UI.PumpUntil(Function() False, 1)
+                   Assert.True(wall.My.MyProject.Forms.Form1.Visible)
                End Sub)
     End Sub
 
